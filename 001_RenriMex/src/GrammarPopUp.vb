@@ -1,0 +1,7 @@
+Public Class GrammarPopUp
+
+    Friend Sub ShowPage(ByVal url As String)
+        web.Navigate(url)
+    End Sub
+
+End Class

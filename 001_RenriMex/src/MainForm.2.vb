@@ -1,0 +1,39 @@
+Imports System.ComponentModel
+Imports Syncfusion.Runtime.Serialization
+Imports Syncfusion.Windows.Forms
+Imports Syncfusion.Windows.Forms.Tools
+
+Partial Public Class MainForm
+    Inherits RibbonForm
+
+    Public Sub New()
+        Me.InitializeComponent()
+    End Sub
+
+    #Region " Fields "
+
+    Private m_lastTabName As String = String.Empty
+    '
+    ' The m_app Serialization Object which maintains the session information
+    '
+    Private m_app As New AppStateSerializer(SerializeMode.XMLFile, Application.LocalUserAppDataPath + "\tbscustomdata")
+
+    #End Region
+
+    <DebuggerNonUserCode()>
+    Protected Overloads Overrides Sub Dispose(disposing As Boolean)
+        Try
+            ' Components are released only on explicit disposal, and only if a container was
+            ' created.
+            If disposing AndAlso Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+
+        Finally
+            ' Runs in Finally so the base form is still disposed even if disposing the components
+            ' throws.
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,54 @@
+Public Class QuickSpin
+    Public Sub New()
+
+        ' This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+
+    End Sub
+    Friend Function DoQuickSpin(ByRef osd As OpenSpinDocument) As Boolean
+        Dim isDone As Boolean = False
+        wb.Navigate("http://translate.google.com/")
+        WaitForWeb(wb, 0)
+        ' A missing source box leaves the article untouched and returns False.
+        If wb.Document.GetElementById("source") IsNot Nothing Then
+            wb.Document.GetElementById("source").SetAttribute("value", osd.spinTab.spinDoc.artf.Text)
+            wb.Document.GetElementById("gt-submit").InvokeMember("click")
+            Application.DoEvents()
+
+            ' Pumps messages until the first translation fills the result box.
+            While wb.Document.GetElementById("result_box").InnerText = ""
+                Application.DoEvents()
+            End While
+            Dim origText As String = wb.Document.GetElementById("result_box").InnerText
+            Application.DoEvents()
+            ' Clicks the toolbar button labelled English before the second round.
+            For Each e As HtmlElement In wb.Document.GetElementsByTagName("DIV")
+                If e.GetAttribute("className") = "goog-inline-block goog-toolbar-button-inner-box" AndAlso e.InnerText = "English" Then
+                    e.InvokeMember("click")
+                    Application.DoEvents()
+                End If
+            Next
+            ' Clearing the result lets the next wait see the back-translation, not the old text.
+            wb.Document.GetElementById("result_box").InnerText = ""
+            wb.Document.GetElementById("source").SetAttribute("value", origText)
+            wb.Document.GetElementById("gt-submit").InvokeMember("click")
+            Application.DoEvents()
+            While wb.Document.GetElementById("result_box").InnerText = ""
+                Application.DoEvents()
+            End While
+            osd.spinTab.spinDoc.artf.Text = wb.Document.GetElementById("result_box").InnerText
+            isDone = True
+
+        End If
+        Return isDone
+    End Function
+
+    ''' <summary>
+    ''' End stops the whole application when this form closes.
+    ''' </summary>
+    Private Sub QuickSpin_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        End
+    End Sub
+End Class
