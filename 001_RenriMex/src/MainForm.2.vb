@@ -17,6 +17,10 @@ Partial Public Class MainForm
     ' The m_app Serialization Object which maintains the session information
     '
     Private m_app As New AppStateSerializer(SerializeMode.XMLFile, Application.LocalUserAppDataPath + "\tbscustomdata")
+    ' Set by RewriteSentences: the spin of the rewritten sentences.
+    Friend m_rewrittenSentences As String = ""
+    ' "1" or "0" per toolbar icon, set by ToolbarIcons.
+    Friend m_icons As New ArrayList
 
     #End Region
 

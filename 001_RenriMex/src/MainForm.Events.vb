@@ -331,7 +331,8 @@ Partial Public Class MainForm
         If osd.isNull Then
             Exit Sub
         Else
-            QuickSpin(osd)
+            Dim quick As New QuickSpin
+            quick.DoQuickSpin(osd)
         End If
     End Sub
 

@@ -45,6 +45,18 @@ Public Class QuickSpin
         Return isDone
     End Function
 
+    Private Sub WaitForWeb(ByVal browser As WebBrowser, Optional ByVal timeout As Integer = 0)
+        Dim st As Date = Now
+        Do While browser.ReadyState <> WebBrowserReadyState.Complete
+            Application.DoEvents()
+            If timeout > 0 Then
+                If Date.Now.Subtract(st).TotalSeconds >= timeout Then
+                    Exit Do
+                End If
+            End If
+        Loop
+    End Sub
+
     ''' <summary>
     ''' End stops the whole application when this form closes.
     ''' </summary>

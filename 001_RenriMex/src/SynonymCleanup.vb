@@ -5,9 +5,9 @@ Partial Public Class SynonymCleanup
 	End Sub
 	
     Public Sub SynonymCleanupLoad(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' GlobalVars.m_uniq is appended to the query, and the page is requested again on every
+        ' g_uniq is appended to the query, and the page is requested again on every
         ' load.
-        web.Navigate("http://synonyms.example/?action=app_syncleanup&uniq=" & GlobalVars.m_uniq)
+        web.Navigate("http://synonyms.example/?action=app_syncleanup&uniq=" & g_uniq)
     End Sub
 
     Public Sub BtnCloseClick(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -1,0 +1,108 @@
+' Stand-in for Syncfusion Windows Forms (not served by any registry): the tab control and its
+' pages (Syncfusion.Windows.Forms.Tools), built on the Windows Forms TabControl and TabPage.
+
+Namespace Syncfusion.Windows.Forms.Tools
+
+    Public Class TabControlAdv
+        Inherits TabControl
+        Implements ISupportInitialize
+
+        Private ReadOnly m_pages As TabPageAdvCollection
+
+        Public Sub New()
+            m_pages = New TabPageAdvCollection(Me)
+        End Sub
+
+        Public Shadows ReadOnly Property TabPages As TabPageAdvCollection
+            Get
+                Return m_pages
+            End Get
+        End Property
+
+        Public Shadows Property SelectedTab As TabPageAdv
+            Get
+                Return TryCast(MyBase.SelectedTab, TabPageAdv)
+            End Get
+            Set(value As TabPageAdv)
+                MyBase.SelectedTab = value
+            End Set
+        End Property
+
+        Public Property ActiveTabFont As Font
+        Public Property BorderStyle As BorderStyle
+        Public Property Office2007ColorScheme As Office2007Theme
+        Public Property ShowTabCloseButton As Boolean
+        Public Property TabGap As Integer
+        Public Property TabPanelBackColor As Color
+        Public Property TabStyle As Type
+        Public Property ThemesEnabled As Boolean
+
+        Private Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Private Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+
+    End Class
+
+    Public Class TabPageAdvCollection
+        Inherits TabControl.TabPageCollection
+
+        Friend Sub New(owner As TabControlAdv)
+            MyBase.New(owner)
+        End Sub
+
+        Public Shadows Function Add(page As TabPageAdv) As Integer
+            MyBase.Add(page)
+            Return IndexOf(page)
+        End Function
+
+    End Class
+
+    Public Class TabPageAdv
+        Inherits TabPage
+
+        ' Raised by Close with the page as sender; setting args.Cancel keeps the page.
+        Public Event Closing(sender As Object, args As TabPageAdvClosingEventArgs)
+
+        Public Property Image As Image
+        Public Property ImageSize As Size
+        Public Property ShowCloseButton As Boolean
+        Public Property TabFont As Font
+        Public Property TabForeColor As Color
+        Public Property ThemesEnabled As Boolean
+
+        ' The page is only taken out of its tab control, so it can be added again later.
+        Public Sub Close()
+            Dim args As New TabPageAdvClosingEventArgs(Me)
+            RaiseEvent Closing(Me, args)
+            If args.Cancel Then Return
+            If Parent IsNot Nothing Then
+                Parent.Controls.Remove(Me)
+            End If
+        End Sub
+
+    End Class
+
+    Public Class TabPageAdvClosingEventArgs
+        Inherits CancelEventArgs
+
+        Friend Sub New(page As TabPageAdv)
+            Me.TabPage = page
+        End Sub
+
+        Public ReadOnly Property TabPage As TabPageAdv
+
+    End Class
+
+    ' Tab styles named through GetType; they draw nothing.
+    Public Class TabRendererDockingWhidbey
+    End Class
+
+    Public Class TabRendererOffice2007
+    End Class
+
+    Public Class TabRendererVS2008
+    End Class
+
+End Namespace
