@@ -52,6 +52,8 @@ Module Server
                 reply = Accounts.Answer(fields)
             Case "vendor.example"
                 reply = Updates.AnswerUpdater(fields)
+            Case "updates.example"
+                reply = Updates.AnswerSynonyms(fields)
         End Select
 
         Dim data As Byte()

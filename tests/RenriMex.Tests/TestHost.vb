@@ -20,6 +20,8 @@ Public Class ProgramFixture
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not TestHost.Server.HasExited Then TestHost.Server.Kill()
+        TestHost.Server.WaitForExit()
+        Directory.Delete(TestHost.ServerData, True)
     End Sub
 End Class
 
@@ -29,6 +31,9 @@ Public Module TestHost
     Public ServerData As String
     Public ServerPort As Integer
     Public Server As Process
+
+    ''' <summary>The main window once BehindLogin has started it; use it on the UI thread only.</summary>
+    Public MainWindow As RenriMex.MainForm
 
     Private m_ui As Control
     Private m_expected As New List(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
@@ -44,6 +49,8 @@ Public Module TestHost
         probe.Stop()
         ServerData = Path.Combine(Path.GetTempPath(), "renrimex-tests-" & Process.GetCurrentProcess.Id)
         Directory.CreateDirectory(ServerData)
+        ' Each run keeps the program's data folder (LocalUserAppDataPath) in a folder of its own.
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(ServerData, "appdata"))
         Dim here As String = AppDomain.CurrentDomain.BaseDirectory
         Server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(here, "StandInServer.exe") & """ " & ServerPort & " ""exe=" & Path.Combine(here, "RenriMex.exe") & """ ""data=" & ServerData & """") With {.UseShellExecute = False})
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & ServerPort)
@@ -72,6 +79,31 @@ Public Module TestHost
         ui.IsBackground = True
         ui.Start()
         ready.WaitOne()
+    End Sub
+
+    ''' <summary>
+    ''' Starts the program as it is behind the login, on a first start (the run's data folder is empty): login is
+    ''' a subscription check that the stand-in refuses, so the test sets g_uniq and calls
+    ''' LoadGlobalSettings itself, as a successful login does, then shows the main window and closes
+    ''' the login dialog its start opens. Waits until the synonyms database has been downloaded.
+    ''' </summary>
+    Public Sub BehindLogin()
+        If MainWindow IsNot Nothing Then Exit Sub
+        OnUI(Sub()
+                 RenriMex.GlobalCode.g_uniq = "test-token"
+                 MainWindow = RenriMex.My.MyProject.Forms.MainForm
+                 RenriMex.GlobalCode.LoadGlobalSettings(MainWindow.status)
+                 Expect(Function(f) TypeOf f Is RenriMex.Login, Sub(f) f.Close())
+                 Answer("Synonyms Db", "OK")
+                 MainWindow.Show()
+             End Sub)
+        Dim waited As Integer = 0
+        While CStr(RenriMex.GlobalCode.g_settings("syns_db_date")) = "" AndAlso waited < 600
+            Threading.Thread.Sleep(100)
+            waited += 1
+        End While
+        ' The database thread saves the settings on the UI thread last.
+        OnUI(Sub() Application.DoEvents())
     End Sub
 
     ''' <summary>
