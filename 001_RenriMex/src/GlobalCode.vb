@@ -341,15 +341,7 @@ Module GlobalCode
         Next
     End Sub
 
-    Public Function AutoSaveCheck() As Boolean
-        Return False
-    End Function
-
     Public Function IdentifySynonymsLocal(ByVal txt As String) As String
-        Return txt
-    End Function
-
-    Public Function markProtectedTerms(ByVal txt As String) As String
         Return txt
     End Function
 
@@ -388,6 +380,10 @@ Module GlobalCode
 #End Region
 
 #Region "Documents"
+
+    Public Function AutoSaveCheck() As Boolean
+        Return False
+    End Function
 
     Public Sub SaveArticleToFile(ByVal osd As OpenSpinDocument)
         Throw New NotImplementedException()
@@ -569,6 +565,14 @@ Module GlobalCode
     Public Sub GenerateSpunArticles(ByVal folder As String, ByVal copies As Integer)
         Throw New NotImplementedException()
     End Sub
+
+#End Region
+
+#Region "Protect"
+
+    Public Function markProtectedTerms(ByVal txt As String) As String
+        Return txt
+    End Function
 
 #End Region
 
