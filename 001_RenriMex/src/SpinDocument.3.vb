@@ -387,9 +387,10 @@ Partial Public Class SpinDocument
         End If
         codedTxt.Append("\cf1 ")
 
-        ' The emptied rtfWorking holds a single "\par" plus CRLF in its RTF. Replacing it splices
-        ' the colour table and coded text into a valid document.
-        tmptxt = rtfWorking.Rtf.Replace("\par" & ControlChars.CrLf, codedTxt.ToString)
+        ' The emptied rtfWorking holds a single "\par" plus a line break (CRLF, or LF where the
+        ' control writes LF) in its RTF. Replacing it splices the colour table and coded text into
+        ' a valid document.
+        tmptxt = rtfWorking.Rtf.Replace(ControlChars.CrLf, ControlChars.Lf).Replace("\par" & ControlChars.Lf, codedTxt.ToString)
         rtfWorking.Rtf = tmptxt
     End Sub
 

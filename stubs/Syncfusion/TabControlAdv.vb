@@ -78,6 +78,10 @@ Namespace Syncfusion.Windows.Forms.Tools
             RaiseEvent Closing(Me, args)
             If args.Cancel Then Return
             If Parent IsNot Nothing Then
+                ' The page before becomes the selected one first: the tab control would otherwise
+                ' keep an index past its last page while it removes this one.
+                Dim tabs As TabControl = TryCast(Parent, TabControl)
+                If tabs IsNot Nothing AndAlso tabs.SelectedTab Is Me AndAlso tabs.SelectedIndex > 0 Then tabs.SelectedIndex -= 1
                 Parent.Controls.Remove(Me)
             End If
         End Sub
