@@ -494,76 +494,350 @@ Module GlobalCode
 
 #Region "AutoTools"
 
+    Private m_rewriteRandom As New Random
+
+    ''' <summary>
+    ''' Replaces each word or phrase that auto-select would spin (with the last auto-select options)
+    ''' by one of its synonyms, picked at random: in the selection when there is one, otherwise in
+    ''' the whole article.
+    ''' </summary>
     Public Sub AutoRewrite(ByVal osd As OpenSpinDocument)
-        Throw New NotImplementedException()
+        Dim doc As SpinDocument = osd.spinTab.spinDoc
+        Dim selected As Boolean = doc.artf.SelectionLength > 0
+        Dim txt As String = markProtectedTerms(If(selected, doc.artf.SelectedText, doc.artf.Text))
+        txt = doc.ReplaceAllFast(SynonymsToSelect(txt, g_last_options_autoSelectSynonyms, True), txt, True, "All", "All", g_last_options_autoSelectSynonyms.InSpin)
+        doc.AddCodedTextFast(WithoutProtectedMarks(txt), selected, False, True)
     End Sub
 
+    ''' <summary>
+    ''' Spins the words and phrases of the article that have synonyms, as the options say (see
+    ''' SynonymsToSelect). b is True when the options are the last ones kept; options from a
+    ''' dialog (b False) are kept in g_last_options_autoSelectSynonyms for the button.
+    ''' </summary>
     Public Sub DoAutoSelectSynonyms(ByVal osd As OpenSpinDocument, ByVal options As AutoSelectSynonyms.AutoSelectOptions, ByVal b As Boolean)
-        Throw New NotImplementedException()
+        If Not b Then
+            g_last_options_autoSelectSynonyms = options
+            SaveSettings()
+        End If
+        ' The sentences are rewritten first; their words are spun only with InSpin.
+        If options.RewriteSentences Then DoRewriteSentences(osd)
+        Dim doc As SpinDocument = osd.spinTab.spinDoc
+        Dim txt As String = markProtectedTerms(doc.artf.Text)
+        txt = doc.ReplaceAllFast(SynonymsToSelect(txt, options, False), txt, False, "All", "All", options.InSpin)
+        doc.AddCodedTextFast(WithoutProtectedMarks(txt), False, False, True)
     End Sub
 
+    ''' <summary>
+    ''' The words and phrases of txt found in g_synonyms, as the table ReplaceAllFast takes:
+    ''' lower-case term -> "term|syn1|syn2", with the thesaurus' first MaxSyns synonyms. Phrases
+    ''' only when ReplaceType is "Phrases Only"; where phrases overlap the longest wins. Text in
+    ''' spins counts only with InSpin, merge fields and protected terms never. Of the terms in the
+    ''' order they first appear every (Frequency + 1)th is taken: 0 every one, 1 every other one.
+    ''' With rewrite a term gets one of those synonyms instead, picked at random.
+    ''' </summary>
+    Private Function SynonymsToSelect(ByVal txt As String, ByVal options As AutoSelectSynonyms.AutoSelectOptions, ByVal rewrite As Boolean) As Hashtable
+        Dim favs As New Hashtable
+        Dim seen As New Hashtable
+        Dim scan As String = ""
+        For Each part As String In SpinFunctions.ParseSpins(txt)
+            If options.InSpin OrElse Not part.StartsWith("{") Then scan &= part Else scan &= " . "
+        Next
+        scan = System.Text.RegularExpressions.Regex.Replace(scan, "\[[^\]]*\]|" & Chr(3) & "[^" & Chr(4) & "]*" & Chr(4), " . ")
+        ' Runs of words with single spaces between them; a phrase never crosses anything else.
+        For Each run As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(scan, "[\w'-]+( [\w'-]+)*")
+            Dim words As String() = run.Value.Split(" "c)
+            Dim i As Integer = 0
+            While i < words.Length
+                Dim n As Integer = Math.Min(5, words.Length - i)
+                Dim term As String = ""
+                While n > 0 AndAlso term = ""
+                    Dim phrase As String = String.Join(" ", words, i, n).ToLower
+                    If g_synonyms.ContainsKey(phrase) AndAlso (n > 1 OrElse options.ReplaceType <> "Phrases Only") Then
+                        term = phrase
+                    Else
+                        n -= 1
+                    End If
+                End While
+                If term = "" Then
+                    i += 1
+                Else
+                    If Not seen.ContainsKey(term) Then
+                        If seen.Count Mod (options.Frequency + 1) = 0 Then
+                            Dim entry As String() = CStr(g_synonyms(term)).Split("|"c)
+                            Dim syns As String() = entry.Skip(1).Take(options.MaxSyns).ToArray
+                            If syns.Length > 0 Then
+                                If rewrite Then
+                                    favs(term) = syns(m_rewriteRandom.Next(syns.Length))
+                                Else
+                                    favs(term) = entry(0) & "|" & String.Join("|", syns)
+                                End If
+                            End If
+                        End If
+                        seen(term) = True
+                    End If
+                    i += n
+                End If
+            End While
+        Next
+        Return favs
+    End Function
+
+    ''' <summary>
+    ''' markProtectedTerms' marks, taken out again before the text is coded (which marks it itself).
+    ''' </summary>
+    Private Function WithoutProtectedMarks(ByVal txt As String) As String
+        Return txt.Replace(Chr(3), "").Replace(Chr(4), "")
+    End Function
+
+    ''' <summary>
+    ''' Takes the first option, the original word, out of every spin: "{big|large|huge}" becomes
+    ''' "{large|huge}", and a spin left with one option becomes that option, "{big|large}" "large".
+    ''' </summary>
     Public Sub RemoveOriginalWord(ByVal doc As SpinDocument)
-        Throw New NotImplementedException()
+        Dim txt As String = ""
+        For Each part As String In SpinFunctions.ParseSpins(doc.artf.Text)
+            If part.StartsWith("{") AndAlso TopLevelBar(part) > -1 Then
+                part = "{" & part.Substring(TopLevelBar(part) + 1)
+                If TopLevelBar(part) = -1 Then part = part.Substring(1, part.Length - 2)
+            End If
+            txt &= part
+        Next
+        doc.AddCodedTextFast(txt, False, False, True)
     End Sub
 
+    ''' <summary>
+    ''' The index of the first "|" between the spin's own options (not those of a spin inside it);
+    ''' -1 when it has one option.
+    ''' </summary>
+    Private Function TopLevelBar(ByVal spin As String) As Integer
+        Dim depth As Integer = 0
+        For i As Integer = 0 To spin.Length - 1
+            If spin(i) = "{"c Then
+                depth += 1
+            ElseIf spin(i) = "}"c Then
+                depth -= 1
+            ElseIf spin(i) = "|"c AndAlso depth = 1 Then
+                Return i
+            End If
+        Next
+        Return -1
+    End Function
+
+    ''' <summary>
+    ''' Opens RewriteSentences on the selection, or on the whole article, split into paragraphs
+    ''' and their sentences (a blank entry between paragraphs), and puts the spin it saves in
+    ''' MainForm.m_rewrittenSentences in their place.
+    ''' </summary>
     Public Sub DoRewriteSentences(ByVal osd As OpenSpinDocument)
-        Throw New NotImplementedException()
+        Dim doc As SpinDocument = osd.spinTab.spinDoc
+        Dim selected As Boolean = doc.artf.SelectionLength > 0
+        Dim txt As String = If(selected, doc.artf.SelectedText, doc.artf.Text)
+        Dim sentences As New ArrayList
+        Dim paragraphs As New ArrayList
+        For Each paragraph As String In txt.Split(vbLf)
+            If paragraph.Trim.Length = 0 Then Continue For
+            If paragraphs.Count > 0 Then
+                sentences.Add("")
+                paragraphs.Add("")
+            End If
+            paragraphs.Add(paragraph.Trim)
+            sentences.AddRange(System.Text.RegularExpressions.Regex.Split(paragraph.Trim, "(?<=[.!?])\s+"))
+        Next
+        ' The dialog needs at least one sentence.
+        If paragraphs.Count = 0 Then Exit Sub
+
+        Dim rewrite As New RewriteSentences
+        rewrite.m_parent = MainForm
+        rewrite.LoadFont(doc.artf.Font)
+        rewrite.LoadSentences(sentences)
+        rewrite.LoadParagraphs(paragraphs)
+        If rewrite.ShowDialog(MainForm) = DialogResult.OK Then
+            doc.AddCodedTextFast(MainForm.m_rewrittenSentences, selected, False, True)
+        End If
     End Sub
 
+    ''' <summary>
+    ''' Spins the words of the article that are favourites of the options' category. b is True for
+    ''' the button's last category, which is asked for when there is none yet; a category chosen
+    ''' in a dialog (b False) is kept in g_last_options_replaceFavorites for the button.
+    ''' </summary>
     Public Sub DoReplaceFavorites(ByVal osd As OpenSpinDocument, ByVal options As FavoritesCategory.FavoritesOptions, ByVal b As Boolean)
-        Throw New NotImplementedException()
+        If b AndAlso Not g_favorites.ContainsKey(If(options.Category, "")) Then
+            Dim fc As New FavoritesCategory
+            fc.LoadFavorites(g_favorites)
+            If fc.ShowDialog(MainForm) <> DialogResult.OK Then Exit Sub
+            options = fc.Options
+            b = False
+        End If
+        If Not b Then
+            g_last_options_replaceFavorites = options
+            SaveSettings()
+        End If
+        Dim doc As SpinDocument = osd.spinTab.spinDoc
+        Dim favs As Hashtable = g_favorites(options.Category)
+        Dim txt As String = markProtectedTerms(doc.artf.Text)
+        txt = doc.ReplaceAllFast(favs, txt)
+        doc.AddCodedTextFast(WithoutProtectedMarks(txt), False, False, True)
     End Sub
 
+    ''' <summary>
+    ''' Spins the words of the article with the favourites the server holds from all users
+    ''' (action app_everyonesfavorites: "term|syn1|syn2" lines, the synonyms that at least quality
+    ''' users saved, the most saved first). Best->Better->Good (4) replaces with the best first,
+    ''' then the words left with the lesser ones. b as in DoAutoSelectSynonyms.
+    ''' </summary>
     Public Sub DoReplaceAllFavorites(ByVal osd As OpenSpinDocument, ByVal options As ReplaceEveryonesFavorites.EveryonesFavoritesOptions, ByVal b As Boolean)
-        Throw New NotImplementedException()
+        If Not b Then
+            g_last_options_replaceEveryonesFavorites = options
+            SaveSettings()
+        End If
+        Dim doc As SpinDocument = osd.spinTab.spinDoc
+        Dim txt As String = markProtectedTerms(doc.artf.Text)
+        Dim qualities As Integer() = If(options.QualityLevel = 4, New Integer() {3, 2, 1}, New Integer() {Math.Max(options.QualityLevel, 1)})
+        For Each quality As Integer In qualities
+            Dim reply As String = EasyHttp.Send("http://favsync.example/?uniq=" & g_uniq & "&action=app_everyonesfavorites&language=&quality=" & quality, "", EasyHttp.HTTPMethod.HTTP_GET, "")
+            Dim favs As New Hashtable
+            For Each line As String In reply.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+                Dim opts As String() = line.Split("|"c)
+                Dim syns As String() = opts.Skip(1).Take(If(options.OnlyTheBestWord, 1, options.MaxSyns)).ToArray
+                If options.LeaveOriginalWord Then syns = New String() {opts(0)}.Concat(syns).ToArray
+                If syns.Length > 0 Then favs(opts(0).ToLower) = String.Join("|", syns)
+            Next
+            txt = doc.ReplaceAllFast(favs, txt, False, options.StartLevel, options.EndLevel, options.InSpin)
+        Next
+        doc.AddCodedTextFast(WithoutProtectedMarks(txt), False, False, True)
+    End Sub
+
+    ''' <summary>
+    ''' The articles under these project nodes, those of sub-folders too, in tree order: folder
+    ''' nodes have a String Tag, article nodes an OpenSpinDocument.
+    ''' </summary>
+    Private Function ProjectArticles(ByVal nodes As Syncfusion.Windows.Forms.Tools.TreeNodeAdvCollection) As List(Of OpenSpinDocument)
+        Dim articles As New List(Of OpenSpinDocument)
+        For Each node As Syncfusion.Windows.Forms.Tools.TreeNodeAdv In nodes
+            If TypeOf node.Tag Is OpenSpinDocument Then
+                articles.Add(node.Tag)
+            Else
+                articles.AddRange(ProjectArticles(node.Nodes))
+            End If
+        Next
+        Return articles
+    End Function
+
+    ''' <summary>
+    ''' Makes a project article the current document before it is worked on, showing its tab when
+    ''' it has one; the whole article is worked on, so its selection is collapsed.
+    ''' </summary>
+    Private Sub ShowProjectArticle(ByVal osd As OpenSpinDocument)
+        If FindOSDGuid(osd.guid) > -1 Then
+            MainForm.tabArticles.SelectedTab = osd.tabPage
+            Application.DoEvents()
+        End If
+        g_currentSpinDocument = osd.spinTab.spinDoc
+        osd.spinTab.spinDoc.artf.Select(osd.spinTab.spinDoc.artf.SelectionStart, 0)
     End Sub
 
     Public Sub ProjectAutoRewrite(ByVal nodes As Syncfusion.Windows.Forms.Tools.TreeNodeAdvCollection)
-        Throw New NotImplementedException()
+        For Each osd As OpenSpinDocument In ProjectArticles(nodes)
+            ShowProjectArticle(osd)
+            AutoRewrite(osd)
+        Next
     End Sub
 
     Public Sub ProjectIdentifySynonyms(ByVal nodes As Syncfusion.Windows.Forms.Tools.TreeNodeAdvCollection)
-        Throw New NotImplementedException()
+        For Each osd As OpenSpinDocument In ProjectArticles(nodes)
+            ShowProjectArticle(osd)
+            osd.spinTab.spinDoc.IdentifySynonyms()
+        Next
     End Sub
 
     Public Sub ProjectRemoveOriginalWord(ByVal nodes As Syncfusion.Windows.Forms.Tools.TreeNodeAdvCollection)
-        Throw New NotImplementedException()
+        For Each osd As OpenSpinDocument In ProjectArticles(nodes)
+            ShowProjectArticle(osd)
+            RemoveOriginalWord(osd.spinTab.spinDoc)
+        Next
     End Sub
 
+    ''' <summary>
+    ''' Checks each article in turn as the check of all open articles does; the finished box
+    ''' appears after the last one only.
+    ''' </summary>
     Public Sub ProjectCheckSpelling(ByVal nodes As Syncfusion.Windows.Forms.Tools.TreeNodeAdvCollection)
-        Throw New NotImplementedException()
+        Dim articles As List(Of OpenSpinDocument) = ProjectArticles(nodes)
+        For i As Integer = 0 To articles.Count - 1
+            ShowProjectArticle(articles(i))
+            MainForm.rapidSpellDialogBox.ShowFinishedBoxAtEnd = (i = articles.Count - 1)
+            MainForm.rapidSpellDialogBox.TextBoxBaseToCheck = articles(i).spinTab.spinDoc.artf
+            MainForm.rapidSpellDialogBox.Check()
+            articles(i).spinTab.spinDoc.MarkAsUnsaved(False)
+        Next
     End Sub
 
     Public Sub ProjectAutoSelectSynonyms(ByVal nodes As Syncfusion.Windows.Forms.Tools.TreeNodeAdvCollection, ByVal options As AutoSelectSynonyms.AutoSelectOptions)
-        Throw New NotImplementedException()
+        For Each osd As OpenSpinDocument In ProjectArticles(nodes)
+            ShowProjectArticle(osd)
+            DoAutoSelectSynonyms(osd, options, False)
+        Next
     End Sub
 
     Public Sub ProjectReplaceFavorites(ByVal nodes As Syncfusion.Windows.Forms.Tools.TreeNodeAdvCollection, ByVal options As FavoritesCategory.FavoritesOptions)
-        Throw New NotImplementedException()
+        For Each osd As OpenSpinDocument In ProjectArticles(nodes)
+            ShowProjectArticle(osd)
+            DoReplaceFavorites(osd, options, False)
+        Next
     End Sub
 
     Public Sub ProjectReplaceEveryonesFavorites(ByVal nodes As Syncfusion.Windows.Forms.Tools.TreeNodeAdvCollection, ByVal options As ReplaceEveryonesFavorites.EveryonesFavoritesOptions)
-        Throw New NotImplementedException()
+        For Each osd As OpenSpinDocument In ProjectArticles(nodes)
+            ShowProjectArticle(osd)
+            DoReplaceAllFavorites(osd, options, False)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Loads each .txt file of the folder into a document of its own (no tab), spins it and
+    ''' writes its text back to the file.
+    ''' </summary>
+    Private Sub BulkSpin(ByVal folder As String, ByVal spin As Action(Of OpenSpinDocument))
+        For Each file As IO.FileInfo In New IO.DirectoryInfo(folder).GetFiles("*.txt")
+            Dim osd As OpenSpinDocument = CreateNewOpenSpinDocument(file.FullName, False, False, False)
+            spin(osd)
+            Dim sw As New IO.StreamWriter(file.FullName, False)
+            sw.Write(osd.spinTab.spinDoc.artf.Text)
+            sw.Close()
+            osd.tabPage.Dispose()
+        Next
     End Sub
 
     Public Sub BulkAutoSelectSynonyms(ByVal folder As String, ByVal options As AutoSelectSynonyms.AutoSelectOptions)
-        Throw New NotImplementedException()
+        BulkSpin(folder, Sub(osd) DoAutoSelectSynonyms(osd, options, False))
     End Sub
 
     Public Sub BulkReplaceFavorites(ByVal folder As String, ByVal options As FavoritesCategory.FavoritesOptions)
-        Throw New NotImplementedException()
+        BulkSpin(folder, Sub(osd) DoReplaceFavorites(osd, options, False))
     End Sub
 
     Public Sub BulkReplaceEveryonesFavorites(ByVal folder As String, ByVal options As ReplaceEveryonesFavorites.EveryonesFavoritesOptions)
-        Throw New NotImplementedException()
+        BulkSpin(folder, Sub(osd) DoReplaceAllFavorites(osd, options, False))
     End Sub
 
     Public Sub BulkAutoRewrite(ByVal folder As String)
-        Throw New NotImplementedException()
+        BulkSpin(folder, AddressOf AutoRewrite)
     End Sub
 
+    ''' <summary>
+    ''' Writes copies random spins of each .txt file of the folder into its sub-folder Spun, as
+    ''' name-1.txt, name-2.txt...
+    ''' </summary>
     Public Sub GenerateSpunArticles(ByVal folder As String, ByVal copies As Integer)
-        Throw New NotImplementedException()
+        Dim spun As String = IO.Path.Combine(folder, "Spun")
+        IO.Directory.CreateDirectory(spun)
+        For Each file As IO.FileInfo In New IO.DirectoryInfo(folder).GetFiles("*.txt")
+            Dim txt As String = IO.File.ReadAllText(file.FullName, System.Text.Encoding.UTF8)
+            For i As Integer = 1 To copies
+                IO.File.WriteAllText(IO.Path.Combine(spun, IO.Path.GetFileNameWithoutExtension(file.Name) & "-" & i & ".txt"), SpinFunctions.randomSpin(txt))
+            Next
+        Next
     End Sub
 
 #End Region

@@ -364,7 +364,7 @@ Partial Public Class SpinDocument
                     strSpin.Append(g_lvlChars(6))
                 ElseIf Not insideSpin Then
                     Dim matchStr As Boolean = False
-                    For Each fav In favs.Keys
+                    For Each fav In sortedKeys
                         If fav.Trim.Length > 0 AndAlso txt.Length > i + fav.Length AndAlso txt.Substring(i, fav.Length).ToLower = fav.ToLower Then
 
                             If txt.Length > i + fav.Length AndAlso chars.Contains(txt.Substring(i + fav.Length, 1)) OrElse txt.Length = i + fav.Length + 1 Then
