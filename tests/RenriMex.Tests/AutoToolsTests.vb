@@ -404,4 +404,237 @@ Public Class AutoToolsTests
 
 #End Region
 
+#Region "Project folder"
+
+    ''' <summary>
+    ''' A project as the project functions build it (on the UI thread): the root (Tag "ROOT") in
+    ''' the project tree, a folder holding an article and a sub-folder with another; folder nodes
+    ''' have a String Tag, article nodes their document, which has no tab. Returns the folder.
+    ''' </summary>
+    Private Function MakeProject(ByVal first As String, ByVal second As String) As Syncfusion.Windows.Forms.Tools.TreeNodeAdv
+        Dim root As New Syncfusion.Windows.Forms.Tools.TreeNodeAdv With {.Text = "Project", .Tag = "ROOT"}
+        Dim folder As New Syncfusion.Windows.Forms.Tools.TreeNodeAdv With {.Text = "Folder", .Tag = "Folder"}
+        Dim subFolder As New Syncfusion.Windows.Forms.Tools.TreeNodeAdv With {.Text = "Sub-folder", .Tag = "Sub-folder"}
+        MainWindow.tvwProject.Nodes.Add(root)
+        root.Nodes.Add(folder)
+        folder.Nodes.Add(ArticleNode(first))
+        folder.Nodes.Add(subFolder)
+        subFolder.Nodes.Add(ArticleNode(second))
+        RenriMex.GlobalCode.g_projectRoot = root
+        MainWindow.tvwProject.SelectedNode = folder
+        Return folder
+    End Function
+
+    Private Function ArticleNode(ByVal text As String) As Syncfusion.Windows.Forms.Tools.TreeNodeAdv
+        Dim osd As RenriMex.OpenSpinDocument = RenriMex.GlobalCode.CreateNewOpenSpinDocument("", True, False, False)
+        osd.spinTab.spinDoc.AddCodedTextFast(text, False, False, True)
+        osd.projectNode = New Syncfusion.Windows.Forms.Tools.TreeNodeAdv With {.Text = "Article", .Tag = osd}
+        Return osd.projectNode
+    End Function
+
+    ''' <summary>The texts of the folder's article and of its sub-folder's article.</summary>
+    Private Function ProjectTexts(ByVal folder As Syncfusion.Windows.Forms.Tools.TreeNodeAdv) As String()
+        Return {TextOf(folder.Nodes(0).Tag), TextOf(folder.Nodes(1).Nodes(0).Tag)}
+    End Function
+
+    Private Sub CloseProject()
+        MainWindow.tvwProject.Nodes.Remove(RenriMex.GlobalCode.g_projectRoot)
+        RenriMex.GlobalCode.g_projectRoot = Nothing
+    End Sub
+
+    Private Sub ProjectMenu(ByVal caption As String)
+        MainWindow.tvwProject.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).First(Function(m) m.Text = caption).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub ProjectAutoRewriteRewritesTheArticlesOfTheFolderAndItsSubFolders()
+        OnUI(Sub()
+                 Dim kept As RenriMex.AutoSelectSynonyms.AutoSelectOptions = RenriMex.GlobalCode.g_last_options_autoSelectSynonyms
+                 RenriMex.GlobalCode.g_last_options_autoSelectSynonyms = AutoOptions("Words And Phrases", 2, 0, False)
+                 Dim folder As Syncfusion.Windows.Forms.Tools.TreeNodeAdv = MakeProject("The big car.", "The big house.")
+                 ProjectMenu("Auto Rewrite")
+                 Assert.All(ProjectTexts(folder), Sub(text) Assert.DoesNotContain("big", text))
+                 CloseProject()
+                 RenriMex.GlobalCode.g_last_options_autoSelectSynonyms = kept
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectAutoSelectSynonymsSpinsTheFoldersArticles()
+        OnUI(Sub()
+                 Dim kept As RenriMex.AutoSelectSynonyms.AutoSelectOptions = RenriMex.GlobalCode.g_last_options_autoSelectSynonyms
+                 RenriMex.GlobalCode.g_last_options_autoSelectSynonyms = AutoOptions("Words And Phrases", 3, 0, False)
+                 Dim folder As Syncfusion.Windows.Forms.Tools.TreeNodeAdv = MakeProject("The big car.", "The old house.")
+                 AutoSelectDialog("1")
+                 ProjectMenu("Auto-Select Synonyms")
+                 Assert.True(AllAnswered())
+                 Assert.Equal({"The " & SpinOf("big", 1) & " " & SpinOf("car", 1) & ".", "The " & SpinOf("old", 1) & " " & SpinOf("house", 1) & "."}, ProjectTexts(folder))
+                 CloseProject()
+                 RenriMex.GlobalCode.g_last_options_autoSelectSynonyms = kept
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectReplaceMyFavoritesSpinsTheFoldersArticles()
+        OnUI(Sub()
+                 RenriMex.GlobalCode.g_favorites("Cars") = New Hashtable From {{"car", "car|auto"}}
+                 Dim folder As Syncfusion.Windows.Forms.Tools.TreeNodeAdv = MakeProject("The car stopped.", "My car.")
+                 ChooseCategory("Cars")
+                 ProjectMenu("Replace My Favorites")
+                 Assert.True(AllAnswered())
+                 Assert.Equal({"The {car|auto} stopped.", "My {car|auto}."}, ProjectTexts(folder))
+                 CloseProject()
+                 RenriMex.GlobalCode.g_favorites.Remove("Cars")
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectReplaceEveryonesFavoritesSpinsTheFoldersArticles()
+        OtherUsersFavorites({New String() {"alice", "Cars|sedan|saloon"}})
+        OnUI(Sub()
+                 Dim kept As RenriMex.ReplaceEveryonesFavorites.EveryonesFavoritesOptions = RenriMex.GlobalCode.g_last_options_replaceEveryonesFavorites
+                 RenriMex.GlobalCode.g_last_options_replaceEveryonesFavorites = EveryonesOptions(1, True, False)
+                 Dim folder As Syncfusion.Windows.Forms.Tools.TreeNodeAdv = MakeProject("The sedan stopped.", "My sedan.")
+                 Answer("Replace Everyone's Favorites", "Replace")
+                 ProjectMenu("Replace Everyone's Favorites")
+                 Assert.True(AllAnswered())
+                 Assert.Equal({"The {sedan|saloon} stopped.", "My {sedan|saloon}."}, ProjectTexts(folder))
+                 CloseProject()
+                 RenriMex.GlobalCode.g_last_options_replaceEveryonesFavorites = kept
+             End Sub)
+        OtherUsersFavorites({New String() {"alice"}})
+    End Sub
+
+    ' The ribbon's Selected Project Folder commands below start from CurrentProjectFolderNode
+    ' (Project area), so these call the project functions with the folder's nodes as they do.
+
+    <Fact>
+    Public Sub ProjectRemoveOriginalWordReachesTheSubFolders()
+        OnUI(Sub()
+                 Dim folder As Syncfusion.Windows.Forms.Tools.TreeNodeAdv = MakeProject("A {big|large} car.", "An {old|aged|former} house.")
+                 RenriMex.GlobalCode.ProjectRemoveOriginalWord(folder.Nodes)
+                 Assert.Equal({"A large car.", "An {aged|former} house."}, ProjectTexts(folder))
+                 CloseProject()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectIdentifySynonymsCodesTheFoldersArticles()
+        OnUI(Sub()
+                 Dim folder As Syncfusion.Windows.Forms.Tools.TreeNodeAdv = MakeProject("", "")
+                 Dim articles As RenriMex.OpenSpinDocument() = {folder.Nodes(0).Tag, folder.Nodes(1).Nodes(0).Tag}
+                 For Each osd As RenriMex.OpenSpinDocument In articles
+                     osd.spinTab.spinDoc.artf.Text = "A {big|large} car."
+                 Next
+                 RenriMex.GlobalCode.ProjectIdentifySynonyms(folder.Nodes)
+                 Assert.All(articles, Sub(osd) Assert.Contains("\colortbl", osd.spinTab.spinDoc.artf.Rtf))
+                 Assert.Equal({"A {big|large} car.", "A {big|large} car."}, ProjectTexts(folder))
+                 CloseProject()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectCheckSpellingChecksEachArticleAndTellsTheEndOnce()
+        OnUI(Sub()
+                 Dim folder As Syncfusion.Windows.Forms.Tools.TreeNodeAdv = MakeProject("Teh car.", "Teh house.")
+                 For i As Integer = 1 To 2
+                     Expect(Function(f) TypeOf f Is Keyoti.RapidSpell.RapidSpellDialog, Sub(f)
+                                                                                          FindControls(Of TextBox)(f)(0).Text = "The"
+                                                                                          Click(f, "Change")
+                                                                                      End Sub)
+                 Next
+                 Answer("Spelling", "OK")
+                 RenriMex.GlobalCode.ProjectCheckSpelling(folder.Nodes)
+                 Assert.True(AllAnswered())
+                 Assert.Equal({"The car.", "The house."}, ProjectTexts(folder))
+                 CloseProject()
+             End Sub)
+    End Sub
+
+#End Region
+
+#Region "Bulk spin"
+
+    ''' <summary>
+    ''' Runs toolBulkSpin on a new folder holding one.txt with the text, choosing the spin type
+    ''' (BulkSpinType's values); dialogs expects the dialogs the type opens. Returns the folder.
+    ''' </summary>
+    Private Function BulkSpin(ByVal spinType As String, ByVal text As String, ByVal dialogs As Action) As String
+        Dim folder As String = Path.Combine(ServerData, "bulk-" & spinType)
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(Path.Combine(folder, "one.txt"), text)
+        OnUI(Sub()
+                 Dim openFolder As FolderBrowserDialog = GetType(RenriMex.MainForm).GetField("_openFolder", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(MainWindow)
+                 openFolder.SelectedPath = folder
+                 Answer("Browse For Folder", "OK")
+                 Expect(Function(f) TypeOf f Is RenriMex.BulkSpinType, Sub(f)
+                                                                         FindControls(Of RadioButton)(f).First(Function(r) CStr(r.Tag) = spinType).Checked = True
+                                                                         Click(f, "OK")
+                                                                     End Sub)
+                 dialogs()
+                 MainWindow.toolBulkSpin.PerformClick()
+                 Assert.True(AllAnswered())
+             End Sub)
+        Return folder
+    End Function
+
+    Private Function FileText(ByVal folder As String, ByVal name As String) As String
+        Return File.ReadAllText(Path.Combine(folder, name)).TrimEnd(ChrW(10))
+    End Function
+
+    <Fact>
+    Public Sub BulkAutoSelectSynonymsSpinsTheFilesInPlace()
+        Dim kept As RenriMex.AutoSelectSynonyms.AutoSelectOptions = RenriMex.GlobalCode.g_last_options_autoSelectSynonyms
+        RenriMex.GlobalCode.g_last_options_autoSelectSynonyms = AutoOptions("Words And Phrases", 3, 0, False)
+        Dim folder As String = BulkSpin("AutoSelectSynonyms", "The big car.", Sub() AutoSelectDialog("1"))
+        Assert.Equal("The " & SpinOf("big", 1) & " " & SpinOf("car", 1) & ".", FileText(folder, "one.txt"))
+        RenriMex.GlobalCode.g_last_options_autoSelectSynonyms = kept
+    End Sub
+
+    <Fact>
+    Public Sub BulkReplaceMyFavoritesSpinsTheFilesInPlace()
+        RenriMex.GlobalCode.g_favorites("Cars") = New Hashtable From {{"car", "car|auto"}}
+        Dim folder As String = BulkSpin("MyFavorites", "The car stopped.", Sub() ChooseCategory("Cars"))
+        Assert.Equal("The {car|auto} stopped.", FileText(folder, "one.txt"))
+        RenriMex.GlobalCode.g_favorites.Remove("Cars")
+    End Sub
+
+    <Fact>
+    Public Sub BulkReplaceEveryonesFavoritesSpinsTheFilesInPlace()
+        OtherUsersFavorites({New String() {"alice", "Cars|sedan|saloon"}})
+        Dim kept As RenriMex.ReplaceEveryonesFavorites.EveryonesFavoritesOptions = RenriMex.GlobalCode.g_last_options_replaceEveryonesFavorites
+        RenriMex.GlobalCode.g_last_options_replaceEveryonesFavorites = EveryonesOptions(1, True, False)
+        Dim folder As String = BulkSpin("AllFavorites", "The sedan stopped.", Sub() Answer("Replace Everyone's Favorites", "Replace"))
+        Assert.Equal("The {sedan|saloon} stopped.", FileText(folder, "one.txt"))
+        RenriMex.GlobalCode.g_last_options_replaceEveryonesFavorites = kept
+        OtherUsersFavorites({New String() {"alice"}})
+    End Sub
+
+    <Fact>
+    Public Sub BulkAutoRewriteRewritesTheFilesInPlace()
+        Dim kept As RenriMex.AutoSelectSynonyms.AutoSelectOptions = RenriMex.GlobalCode.g_last_options_autoSelectSynonyms
+        RenriMex.GlobalCode.g_last_options_autoSelectSynonyms = AutoOptions("Words And Phrases", 2, 0, False)
+        Dim folder As String = BulkSpin("AutoRewrite", "The big car.", Sub()
+                                                                       End Sub)
+        Assert.Matches("^The \w+ \w+\.$", FileText(folder, "one.txt"))
+        Assert.DoesNotContain("big", FileText(folder, "one.txt"))
+        RenriMex.GlobalCode.g_last_options_autoSelectSynonyms = kept
+    End Sub
+
+    <Fact>
+    Public Sub GenerateSpunArticlesWritesTheAskedCopiesIntoSpun()
+        Dim folder As String = BulkSpin("GenerateSpunArticles", "The {big|large} {car|auto}.",
+                                        Sub() Expect(Function(f) f.Text = "Generate Spun Articles", Sub(f)
+                                                                                                      FindControls(Of TextBox)(f)(0).Text = "2"
+                                                                                                      Click(f, "OK")
+                                                                                                  End Sub))
+        Assert.Equal({"one-1.txt", "one-2.txt"}, Directory.GetFiles(Path.Combine(folder, "Spun")).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+        For Each name As String In {"one-1.txt", "one-2.txt"}
+            Assert.Matches("^The (big|large) (car|auto)\.$", FileText(Path.Combine(folder, "Spun"), name))
+        Next
+        Assert.Equal("The {big|large} {car|auto}.", FileText(folder, "one.txt"))
+    End Sub
+
+#End Region
+
 End Class
