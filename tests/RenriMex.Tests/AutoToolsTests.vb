@@ -332,12 +332,12 @@ Public Class AutoToolsTests
     End Sub
 
     <Fact>
-    Public Sub FavoritesLeaveSpinsAndMergeFieldsAlone()
+    Public Sub FavoritesTakeTheLongestMatchAndLeaveSpinsAndMergeFieldsAlone()
         OnUI(Sub()
-                 RenriMex.GlobalCode.g_favorites("Cars") = New Hashtable From {{"car", "car|auto"}}
-                 Dim osd As RenriMex.OpenSpinDocument = OpenArticle("The car, {car|van} and [car] car.")
+                 RenriMex.GlobalCode.g_favorites("Cars") = New Hashtable From {{"car", "car|auto"}, {"car park", "car park|parking lot"}}
+                 Dim osd As RenriMex.OpenSpinDocument = OpenArticle("The car park, car, {car|van} and [car] car.")
                  RenriMex.GlobalCode.DoReplaceFavorites(osd, New RenriMex.FavoritesCategory.FavoritesOptions With {.Category = "Cars"}, True)
-                 Assert.Equal("The {car|auto}, {car|van} and [car] {car|auto}.", TextOf(osd))
+                 Assert.Equal("The {car park|parking lot}, {car|auto}, {car|van} and [car] {car|auto}.", TextOf(osd))
                  CloseArticle(osd)
                  RenriMex.GlobalCode.g_favorites.Remove("Cars")
              End Sub)
