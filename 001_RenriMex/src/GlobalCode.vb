@@ -341,40 +341,300 @@ Module GlobalCode
         Next
     End Sub
 
+    ' The synonyms table whose longest term was counted last, and that count in words.
+    Private m_phraseTable As Hashtable
+    Private m_phraseTableCount As Integer
+    Private m_phraseWords As Integer
+
+    ''' <summary>
+    ''' The number of words of the longest term in g_synonyms, counted again when the table changes.
+    ''' </summary>
+    Private Function SynonymPhraseWords() As Integer
+        If m_phraseTable IsNot g_synonyms OrElse m_phraseTableCount <> g_synonyms.Count Then
+            m_phraseWords = 1
+            For Each key As String In g_synonyms.Keys
+                Dim words As Integer = key.Split(" "c).Length
+                If words > m_phraseWords Then m_phraseWords = words
+            Next
+            m_phraseTable = g_synonyms
+            m_phraseTableCount = g_synonyms.Count
+        End If
+        Return m_phraseWords
+    End Function
+
+    ''' <summary>
+    ''' Letters, digits, apostrophes and hyphens make up the words that are looked up.
+    ''' </summary>
+    Private Function IsTermChar(ByVal c As Char) As Boolean
+        Return Char.IsLetterOrDigit(c) OrElse c = "'"c OrElse c = "-"c
+    End Function
+
+    ''' <summary>
+    ''' Wraps each term or phrase of the text that g_synonyms holds in Chr(1) and Chr(2), the longest
+    ''' first ("new york" before "new"). Phrase words are joined by single spaces, so no term runs
+    ''' over a brace, "|", "\", a line break or other punctuation; protected terms (Chr(3) to Chr(4))
+    ''' and tags ("&lt;" to "&gt;") are copied as they are.
+    ''' </summary>
     Public Function IdentifySynonymsLocal(ByVal txt As String) As String
-        Return txt
+        If txt Is Nothing OrElse txt.Length = 0 OrElse g_synonyms.Count = 0 Then Return txt
+        Dim maxWords As Integer = SynonymPhraseWords()
+        Dim coded As New System.Text.StringBuilder(txt.Length + 256)
+        Dim wordEnds As New List(Of Integer)
+        Dim i As Integer = 0
+        Dim endAt As Integer
+        While i < txt.Length
+            Dim c As Char = txt(i)
+            If c = Chr(3) OrElse (c = "<"c AndAlso txt.IndexOf(">"c, i) > -1) Then
+                endAt = txt.IndexOf(If(c = "<"c, ">"c, Chr(4)), i)
+                If endAt = -1 Then endAt = txt.Length - 1
+                coded.Append(txt, i, endAt - i + 1)
+                i = endAt + 1
+            ElseIf IsTermChar(c) AndAlso (i = 0 OrElse Not IsTermChar(txt(i - 1))) Then
+                ' The ends of this word and of the words that follow it after one space each.
+                wordEnds.Clear()
+                endAt = i
+                Do
+                    While endAt < txt.Length AndAlso IsTermChar(txt(endAt))
+                        endAt += 1
+                    End While
+                    wordEnds.Add(endAt)
+                    If wordEnds.Count = maxWords OrElse endAt + 1 >= txt.Length OrElse txt(endAt) <> " "c OrElse Not IsTermChar(txt(endAt + 1)) Then Exit Do
+                    endAt += 1
+                Loop
+                Dim found As Integer = -1
+                For k As Integer = wordEnds.Count - 1 To 0 Step -1
+                    If g_synonyms.ContainsKey(txt.Substring(i, wordEnds(k) - i).ToLower) Then
+                        found = wordEnds(k)
+                        Exit For
+                    End If
+                Next
+                If found > -1 Then
+                    coded.Append(Chr(1)).Append(txt, i, found - i).Append(Chr(2))
+                    i = found
+                Else
+                    coded.Append(txt, i, wordEnds(0) - i)
+                    i = wordEnds(0)
+                End If
+            Else
+                coded.Append(c)
+                i += 1
+            End If
+        End While
+        Return coded.ToString
     End Function
 
-    Public Function Proper(ByVal txt As String, ByVal b As Boolean) As String
-        Throw New NotImplementedException()
+    ''' <summary>
+    ''' Title case: the first letter or digit of each word goes to upper case; with lowerRest the
+    ''' rest of each word goes to lower case, otherwise it stays as written. Braces and "|" part
+    ''' words like spaces do ("{quick|fast}" gives "{Quick|Fast}"); an apostrophe does not.
+    ''' </summary>
+    Public Function Proper(ByVal txt As String, ByVal lowerRest As Boolean) As String
+        Dim chars As Char() = txt.ToCharArray
+        Dim wordStart As Boolean = True
+        For i As Integer = 0 To chars.Length - 1
+            If Char.IsLetterOrDigit(chars(i)) Then
+                If wordStart Then
+                    chars(i) = Char.ToUpper(chars(i))
+                ElseIf lowerRest Then
+                    chars(i) = Char.ToLower(chars(i))
+                End If
+                wordStart = False
+            ElseIf chars(i) <> "'"c Then
+                wordStart = True
+            End If
+        Next
+        Return New String(chars)
     End Function
 
+    ''' <summary>
+    ''' True when a spin holds another spin, as in "{ran|{sprinted|dashed}}".
+    ''' </summary>
     Public Function IsNestedSpin(ByVal txt As String) As Boolean
-        Throw New NotImplementedException()
+        Dim depth As Integer = 0
+        For Each c As Char In txt
+            If c = "{"c Then
+                depth += 1
+                If depth > 1 Then Return True
+            ElseIf c = "}"c AndAlso depth > 0 Then
+                depth -= 1
+            End If
+        Next
+        Return False
     End Function
 
+    ''' <summary>
+    ''' True when the text is one spin: its first "{" closes at its last character.
+    ''' </summary>
+    Private Function IsWholeSpin(ByVal txt As String) As Boolean
+        If txt.Length < 2 OrElse Not txt.StartsWith("{") OrElse Not txt.EndsWith("}") Then Return False
+        Dim depth As Integer = 0
+        For i As Integer = 0 To txt.Length - 1
+            If txt(i) = "{"c Then
+                depth += 1
+            ElseIf txt(i) = "}"c Then
+                depth -= 1
+                If depth = 0 AndAlso i < txt.Length - 1 Then Return False
+            End If
+        Next
+        Return depth = 0
+    End Function
+
+    ''' <summary>
+    ''' Fills a spin-tool list for the selected text: "(blank)" first, then the text itself, or each
+    ''' option when the selection is one spin, all of them selected (BuildSynonymsList makes the
+    ''' spin from the selected items). Returns the text or first option ("" for no selection).
+    ''' </summary>
+    Private Function FillSpinList(ByVal lst As ListBox, ByVal sel As String) As String
+        lst.Items.Clear()
+        If sel.Length = 0 Then Return ""
+        lst.Items.Add("(blank)")
+        Dim options As ArrayList
+        If IsWholeSpin(sel) Then
+            options = SpinFunctions.ParseSpin(sel)
+        Else
+            options = New ArrayList
+            options.Add(sel)
+        End If
+        For Each opt As String In options
+            If opt.Length = 0 OrElse opt = "(blank)" Then
+                lst.SetSelected(0, True)
+            ElseIf lst.FindStringExact(opt) = -1 Then
+                lst.SetSelected(lst.Items.Add(opt), True)
+            End If
+        Next
+        If options.Count = 0 Then Return ""
+        Return CStr(options(0))
+    End Function
+
+    ''' <summary>
+    ''' A synonym in the case of the term it stands for: every word capitalised for a phrase in
+    ''' proper case, the first letter for a capitalised term.
+    ''' </summary>
+    Private Function CasedLike(ByVal term As String, ByVal synonym As String) As String
+        If synonym.Length = 0 OrElse term.Length = 0 Then Return synonym
+        If term.IndexOf(" ") > -1 AndAlso Proper(term, False) = term Then Return Proper(synonym, False)
+        If Char.IsUpper(term(0)) Then Return Char.ToUpper(synonym(0)) & synonym.Substring(1)
+        Return synonym
+    End Function
+
+    ''' <summary>
+    ''' Fills lstSyns for the selected word or phrase: "(blank)", the term (index 1, the key that
+    ''' btnAddSyn and mnuSynonymsRemove read), the other options of a selected spin, its spin group
+    ''' ("a | b | c") while chkSpinGroups is on, then its synonyms from g_synonyms, alphabetical
+    ''' with chkSynsAlpha. The fixed first entries keep their places, so the list itself is not
+    ''' sorted.
+    ''' </summary>
     Public Sub ShowSynonyms(ByVal doc As SpinDocument)
+        Dim lst As ListBox = MainForm.lstSyns
+        lst.BeginUpdate()
+        lst.Sorted = False
+        Dim root As String = FillSpinList(lst, doc.artf.SelectedText.Trim)
+        If root.Length > 0 Then
+            Dim key As String = root.ToLower
+            Dim groups As Hashtable = doc.m_spinGroups
+            If MainForm.chkSpinGroups.Checked AndAlso groups.ContainsKey(key) Then
+                Dim group As New List(Of String)
+                For Each term As String In CType(groups(key), ArrayList)
+                    group.Add(CasedLike(root, term))
+                Next
+                If group.Count > 1 Then lst.Items.Add(String.Join(" | ", group))
+            End If
+            If g_synonyms.ContainsKey(key) Then
+                Dim syns As New List(Of String)
+                For Each syn As String In CStr(g_synonyms(key)).Split("|"c).Skip(1)
+                    syn = CasedLike(root, syn)
+                    If syn.Length > 0 AndAlso lst.FindStringExact(syn) = -1 AndAlso Not syns.Contains(syn) Then syns.Add(syn)
+                Next
+                If MainForm.chkSynsAlpha.Checked Then syns.Sort(StringComparer.CurrentCultureIgnoreCase)
+                lst.Items.AddRange(syns.ToArray)
+            End If
+        End If
+        lst.TopIndex = 0
+        lst.EndUpdate()
     End Sub
 
+    ''' <summary>
+    ''' Fills lstSentences with the selected sentence, or the options of a selected sentence spin,
+    ''' selected; rewrites added with btnAddSentence join them in the spin.
+    ''' </summary>
     Public Sub ShowSentences(ByVal doc As SpinDocument)
+        FillSpinList(MainForm.lstSentences, doc.artf.SelectedText.Trim)
     End Sub
 
+    ''' <summary>
+    ''' Fills lstParagraphs as ShowSentences fills lstSentences.
+    ''' </summary>
     Public Sub ShowParagraphs(ByVal doc As SpinDocument)
+        FillSpinList(MainForm.lstParagraphs, doc.artf.SelectedText.Trim)
     End Sub
 
+    ''' <summary>
+    ''' Loads the selected text into the lower EasySpin panel (an empty panel without a selection).
+    ''' </summary>
     Public Sub ShowEasySpin(ByVal doc As SpinDocument)
+        MainForm.spinToolsEasySpin.LoadEasySpin(doc.artf.SelectedText, 0, Nothing)
     End Sub
 
+    ''' <summary>
+    ''' Loads the selected text into the lower NestedSpin panel, or leaves it one empty column.
+    ''' </summary>
     Public Sub ShowNestedSpin(ByVal doc As SpinDocument)
+        If doc.artf.SelectedText.Length > 0 Then
+            MainForm.spinToolsNestedSpin.LoadText(doc.artf.SelectedText)
+        Else
+            MainForm.spinToolsNestedSpin.ClearItems()
+        End If
     End Sub
 
+    ''' <summary>
+    ''' Shows the sentence at the caret under the articles (it ends at ".", "!", "?" or a line
+    ''' break), with the selected text in bold.
+    ''' </summary>
     Public Sub ShowCurrentSentence(ByVal doc As SpinDocument)
+        Dim enders As Char() = {"."c, "!"c, "?"c, ControlChars.Cr, ControlChars.Lf}
+        Dim txt As String = doc.artf.Text
+        Dim caret As Integer = Math.Min(doc.artf.SelectionStart, txt.Length)
+        Dim first As Integer = 0
+        If caret > 0 Then first = txt.LastIndexOfAny(enders, caret - 1) + 1
+        Dim last As Integer = txt.IndexOfAny(enders, caret)
+        If last = -1 Then
+            last = txt.Length
+        ElseIf txt(last) <> ControlChars.Cr AndAlso txt(last) <> ControlChars.Lf Then
+            last += 1
+        End If
+        Dim sentence As String = txt.Substring(first, last - first)
+        Dim box As RichTextBox = MainForm.rtfCurrentSentence
+        box.Text = sentence.Trim
+        Dim selStart As Integer = caret - first - (sentence.Length - sentence.TrimStart.Length)
+        Dim selLength As Integer = Math.Min(doc.artf.SelectionLength, box.TextLength - selStart)
+        If selStart >= 0 AndAlso selLength > 0 Then
+            box.Select(selStart, selLength)
+            box.SelectionFont = New Font(box.Font, FontStyle.Bold)
+            box.Select(0, 0)
+        End If
+        SetCurrentSentenceHeight()
     End Sub
 
+    ''' <summary>
+    ''' Shows the selected sentence or paragraph under the articles.
+    ''' </summary>
     Public Sub ShowCurrentSelection(ByVal doc As SpinDocument)
+        MainForm.rtfCurrentSentence.Text = doc.artf.SelectedText.Trim
+        SetCurrentSentenceHeight()
     End Sub
 
+    ''' <summary>
+    ''' Sizes the current sentence box to its lines, at most half the height it shares with the
+    ''' articles. The main window resizes while it is being made, before its start (g_app_started).
+    ''' </summary>
     Public Sub SetCurrentSentenceHeight()
+        If Not g_app_started Then Exit Sub
+        Dim box As RichTextBox = MainForm.rtfCurrentSentence
+        Dim split As SplitContainer = MainForm.splitArticlesCurrentSentence
+        Dim lines As Integer = box.GetLineFromCharIndex(box.TextLength) + 1
+        Dim wanted As Integer = Math.Min(lines * box.Font.Height + 8, split.Height \ 2)
+        Dim distance As Integer = split.Height - split.SplitterWidth - wanted
+        If distance >= split.Panel1MinSize AndAlso distance <= split.Height - split.SplitterWidth - split.Panel2MinSize Then split.SplitterDistance = distance
     End Sub
 
 #End Region
@@ -486,8 +746,21 @@ Module GlobalCode
 
 #Region "Spinning"
 
+    ''' <summary>
+    ''' Shows in the status bar what the thesaurus holds for the entry of lstSyns at this index (the
+    ''' item under the mouse, or one just added): the number of its own synonyms, or of the terms
+    ''' of a spin group. Nothing for -1 or "(blank)".
+    ''' </summary>
     Public Sub SynonymMetrics(ByVal index As Integer)
-        Throw New NotImplementedException()
+        If index < 1 OrElse index >= MainForm.lstSyns.Items.Count Then Exit Sub
+        Dim item As String = MainForm.lstSyns.Items(index).ToString
+        If item.IndexOf(" | ") > -1 Then
+            MainForm.status.Text = "Spin group of " & item.Split("|"c).Length & " terms."
+        ElseIf g_synonyms.ContainsKey(item.ToLower) Then
+            MainForm.status.Text = """" & item & """ has " & (CStr(g_synonyms(item.ToLower)).Split("|"c).Length - 1) & " synonyms in the thesaurus."
+        Else
+            MainForm.status.Text = """" & item & """ has no synonyms in the thesaurus."
+        End If
     End Sub
 
 #End Region

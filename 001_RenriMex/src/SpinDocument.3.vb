@@ -170,14 +170,15 @@ Partial Public Class SpinDocument
             Dim insertIdx As Integer
             If selectedText Then
                 insertIdx = Me.artf.SelectionStart
-                ' The fragment ends with "\par", CRLF, "}", CRLF, which is 9 characters. Cutting
-                ' them and closing with "}" keeps the insert from adding a paragraph break after
-                ' the selection.
-                If rtfWorking.Rtf.EndsWith("\par" & vbCrLf & "}" & vbCrLf) Then
+                ' The fragment ends with "\par", a line end, "}", a line end: 7 characters once the
+                ' line ends (CRLF on Windows, LF under Mono) are LF. Cutting them and closing with "}"
+                ' keeps the insert from adding a paragraph break after the selection.
+                Dim workingRtf As String = rtfWorking.Rtf.Replace(vbCrLf, vbLf)
+                If workingRtf.EndsWith("\par" & vbLf & "}" & vbLf) Then
                     If trimSpace Then
-                        artf.SelectedRtf = rtfWorking.Rtf.Substring(0, rtfWorking.Rtf.Length - 9).Trim & "}"
+                        artf.SelectedRtf = workingRtf.Substring(0, workingRtf.Length - 7).Trim & "}"
                     Else
-                        artf.SelectedRtf = rtfWorking.Rtf.Substring(0, rtfWorking.Rtf.Length - 9) & "}"
+                        artf.SelectedRtf = workingRtf.Substring(0, workingRtf.Length - 7) & "}"
 
                     End If
                 Else
@@ -188,6 +189,12 @@ Partial Public Class SpinDocument
                 artf.SelectionLength = Me.rtfWorking.Text.Length
             Else
                 artf.Rtf = rtfWorking.Rtf
+                ' Mono's RichTextBox reads the closing "\par" it writes as one more line break; it
+                ' is taken off again so the text stays as coded.
+                If artf.TextLength > rtfWorking.TextLength Then
+                    artf.Select(rtfWorking.TextLength, artf.TextLength - rtfWorking.TextLength)
+                    artf.SelectedText = ""
+                End If
                 artf.RTBScrollPos = existingScrollPos
             End If
 
@@ -387,9 +394,10 @@ Partial Public Class SpinDocument
         End If
         codedTxt.Append("\cf1 ")
 
-        ' The emptied rtfWorking holds a single "\par" plus CRLF in its RTF. Replacing it splices
-        ' the colour table and coded text into a valid document.
-        tmptxt = rtfWorking.Rtf.Replace("\par" & ControlChars.CrLf, codedTxt.ToString)
+        ' The emptied rtfWorking holds a single "\par" plus a line end in its RTF (CRLF on
+        ' Windows, LF under Mono). Replacing it splices the colour table and coded text into a
+        ' valid document.
+        tmptxt = rtfWorking.Rtf.Replace(ControlChars.CrLf, ControlChars.Lf).Replace("\par" & ControlChars.Lf, codedTxt.ToString)
         rtfWorking.Rtf = tmptxt
     End Sub
 

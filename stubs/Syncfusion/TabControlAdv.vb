@@ -78,6 +78,10 @@ Namespace Syncfusion.Windows.Forms.Tools
             RaiseEvent Closing(Me, args)
             If args.Cancel Then Return
             If Parent IsNot Nothing Then
+                ' Mono's tab control keeps the index of a removed selected page and fails on it when
+                ' the focus moves; a neighbour is selected first, as a closing tab hands on.
+                Dim tabs As TabControl = TryCast(Parent, TabControl)
+                If tabs IsNot Nothing AndAlso tabs.SelectedTab Is Me AndAlso tabs.TabCount > 1 Then tabs.SelectedIndex = If(tabs.SelectedIndex > 0, tabs.SelectedIndex - 1, 1)
                 Parent.Controls.Remove(Me)
             End If
         End Sub

@@ -16,4 +16,117 @@ Public Class StartTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub LoginIsRefusedAndSavedInfoIsFilledBack()
+        Dim keys As String() = {"SaveInfo", "Username", "Password"}
+        Dim before As String() = keys.Select(Function(k) GetSetting("RenriMex", "Settings", k, "<none>")).ToArray
+        Try
+            Answer("Login Failed", "OK")
+            OnUI(Sub()
+                     SaveSetting("RenriMex", "Settings", "SaveInfo", "1")
+                     SaveSetting("RenriMex", "Settings", "Username", "writer@example.invalid")
+                     SaveSetting("RenriMex", "Settings", "Password", "secret")
+                     Dim login As New RenriMex.Login
+                     login.Show()
+                     Assert.True(FindControls(Of CheckBox)(login).Single.Checked)
+                     Assert.Contains(FindControls(Of TextBox)(login), Function(t) t.Text = "writer@example.invalid")
+                     Click(login, "Login")
+                     ' The account service refuses: the dialog says so and stays, and nothing is let in.
+                     Assert.True(login.Visible)
+                     Assert.Equal("test-token", RenriMex.GlobalCode.g_uniq)
+                     login.Close()
+
+                     SaveSetting("RenriMex", "Settings", "SaveInfo", "0")
+                     login = New RenriMex.Login
+                     login.Show()
+                     Assert.False(FindControls(Of CheckBox)(login).Single.Checked)
+                     Assert.Equal("", GetSetting("RenriMex", "Settings", "Username"))
+                     Assert.Equal("", GetSetting("RenriMex", "Settings", "Password"))
+                     login.Close()
+                 End Sub)
+            Assert.True(AllAnswered())
+        Finally
+            For i As Integer = 0 To keys.Length - 1
+                If before(i) = "<none>" Then
+                    DeleteSetting("RenriMex", "Settings", keys(i))
+                Else
+                    SaveSetting("RenriMex", "Settings", keys(i), before(i))
+                End If
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MainWindowStartsWithFontsCategoriesDefaultLayoutAndTheChangeLog()
+        OnUI(Sub()
+                 Assert.True(MainWindow.cboFontList.Items.Count > 0)
+                 Assert.Equal(MainWindow.cboFontList.Items.Cast(Of String), MainWindow.cboArticleFont.Items.Cast(Of String))
+                 Assert.Equal(RenriMex.GlobalCode.g_protected.Keys.Cast(Of String).First, MainWindow.cboProtectedCategory.Items(0))
+                 Assert.Equal(0, MainWindow.cboProtectedCategory.SelectedIndex)
+                 ' No saved layout on a first start: the ribbon shows its first tab, the panels stay hidden.
+                 Assert.False(File.Exists(Application.LocalUserAppDataPath & "/tbscustomdata"))
+                 Assert.Same(MainWindow.toolTabSpinTools, MainWindow.ribbonControl.SelectedTab)
+             End Sub)
+        Dim shown As String = Nothing
+        Expect(Function(f) TypeOf f Is RenriMex.ChangeLog, Sub(f)
+                                                              shown = CType(f, RenriMex.ChangeLog).txtChanges.Text
+                                                              Assert.True(CType(f, RenriMex.ChangeLog).txtChanges.ReadOnly)
+                                                              Click(f, "Close")
+                                                          End Sub)
+        Try
+            OnUI(Sub() MainWindow.toolChangeLog.PerformClick())
+        Finally
+            Assert.True(AllAnswered())
+        End Try
+        Assert.StartsWith("RenriMex " & RenriMex.GlobalCode.g_version, shown)
+        Assert.Contains(File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "changelog.txt"))(0), shown)
+    End Sub
+
+    <Fact>
+    Public Sub TypingColoursLevelsMarksSynonymsAndTheCaretFillsThePanels()
+        OnUI(Sub()
+                 RenriMex.GlobalCode.OpenFileInNewTab("", False, False)
+                 Dim doc As RenriMex.SpinDocument = RenriMex.GlobalCode.CurrentOpenSpinDocument().spinTab.spinDoc
+                 Try
+                     Dim text As String = "The {quick|fast} dog {ran|{sprinted|dashed}} past Zorblax. It was late."
+                     doc.AddCodedTextFast(text, False, False, True)
+                     Assert.Equal(text, doc.artf.Text)
+                     Dim colourAt = Function(word As String)
+                                        doc.artf.Select(text.IndexOf(word), 1)
+                                        Return doc.artf.SelectionColor.ToArgb
+                                    End Function
+                     Dim levels As Color() = RenriMex.GlobalCode.g_lvlColors
+                     Assert.Equal(levels(0).ToArgb, colourAt("dog"))
+                     Assert.Equal(levels(1).ToArgb, colourAt("quick"))
+                     Assert.Equal(levels(2).ToArgb, colourAt("sprinted"))
+                     ' Terms of the thesaurus stand upright, other words are slanted.
+                     doc.artf.Select(text.IndexOf("quick"), 1)
+                     Assert.False(doc.artf.SelectionFont.Italic)
+                     doc.artf.Select(text.IndexOf("Zorblax"), 1)
+                     Assert.True(doc.artf.SelectionFont.Italic)
+
+                     ' Tab in the editor moves to the next word: the synonyms and the current sentence follow.
+                     doc.artf.Select(text.IndexOf("It was"), 0)
+                     doc.MoveToNextWord()
+                     Assert.Equal("was", doc.artf.SelectedText)
+                     Assert.Equal("(blank)", MainWindow.lstSyns.Items(0))
+                     Assert.Equal("was", MainWindow.lstSyns.Items(1))
+                     Assert.Equal("It was late.", MainWindow.rtfCurrentSentence.Text)
+                     MainWindow.rtfCurrentSentence.Select(3, 1)
+                     Assert.True(MainWindow.rtfCurrentSentence.SelectionFont.Bold)
+
+                     ' Switching articles refreshes the list for the article shown.
+                     Dim first As RenriMex.OpenSpinDocument = RenriMex.GlobalCode.g_spinDocuments(0)
+                     first.spinTab.spinDoc.artf.Select(0, 0)
+                     MainWindow.tabArticles.SelectedTab = first.tabPage
+                     Assert.Equal(0, MainWindow.lstSyns.Items.Count)
+                     MainWindow.tabArticles.SelectedTab = doc.OpenSpinDocument.tabPage
+                     Assert.Equal("was", MainWindow.lstSyns.Items(1))
+                 Finally
+                     doc.HasChanges = False
+                     doc.OpenSpinDocument.tabPage.Close()
+                 End Try
+             End Sub)
+    End Sub
+
 End Class
