@@ -54,6 +54,12 @@ Module Server
                 reply = Updates.AnswerUpdater(fields)
             Case "updates.example"
                 reply = Updates.AnswerSynonyms(fields)
+            Case "www.spinservice.example"
+                reply = Checks.AnswerCopyscape(fields)
+            Case "dupcheck.service.example"
+                reply = Checks.AnswerDuplicates(fields)
+            Case "service.afterthedeadline.com"
+                reply = Checks.AnswerGrammar(context.Request.Url.AbsolutePath, fields)
         End Select
 
         Dim data As Byte()
