@@ -97,6 +97,8 @@ Public Class SpinDocumentTab
         MainForm.status.Text = "Highlighting duplicates..."
         Dim i As Integer, en As Integer
         For Each dup As String In dups
+            ' No duplicates leaves one empty phrase, which matches nowhere (Mono's Find throws on it).
+            If dup = "" Then Continue For
             i = 0
             en = -1
             Do While i > -1
@@ -136,13 +138,15 @@ Public Class SpinDocumentTab
         Dim parts() As String
         Dim text As String = ""
 
+        ' A browser without an engine (Mono's) stays Uninitialized and never completes, so there
+        ' is nothing to wait for and no document to fill below.
         osd.spinTab.webSpun.Navigate("about:blank")
-        While osd.spinTab.webSpun.ReadyState <> WebBrowserReadyState.Complete
+        While osd.spinTab.webSpun.ReadyState <> WebBrowserReadyState.Complete AndAlso osd.spinTab.webSpun.ReadyState <> WebBrowserReadyState.Uninitialized
             Application.DoEvents()
         End While
 
         osd.spinTab.webPreview.Navigate("about:blank")
-        While osd.spinTab.webPreview.ReadyState <> WebBrowserReadyState.Complete
+        While osd.spinTab.webPreview.ReadyState <> WebBrowserReadyState.Complete AndAlso osd.spinTab.webPreview.ReadyState <> WebBrowserReadyState.Uninitialized
             Application.DoEvents()
         End While
 
@@ -179,13 +183,13 @@ Public Class SpinDocumentTab
             End If
         Next
         spun &= "</div>"
-        osd.spinTab.webSpun.Document.Body.InnerHtml = spun
+        If osd.spinTab.webSpun.Document IsNot Nothing Then osd.spinTab.webSpun.Document.Body.InnerHtml = spun
         osd.spinTab.txtSpun.Text = text
         ' Assigning the WithEvents field rewires MouseDown to the document just built. The old
         ' document was replaced by the navigation above.
         m_spunDocument = webSpun.Document
 
-        osd.spinTab.webPreview.Document.Body.InnerHtml = text
+        If osd.spinTab.webPreview.Document IsNot Nothing Then osd.spinTab.webPreview.Document.Body.InnerHtml = text
     End Sub
 
     Private WithEvents m_spunDocument As HtmlDocument

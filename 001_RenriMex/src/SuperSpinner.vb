@@ -34,7 +34,8 @@ Public Class SuperSpinner
 
         Me.webHotKeys.Navigate("about:blank")
         Application.DoEvents()
-        Me.webHotKeys.Document.Body.InnerHtml = sb.ToString
+        ' A browser without an engine (Mono's) has no document to show the keys in.
+        If Me.webHotKeys.Document IsNot Nothing Then Me.webHotKeys.Document.Body.InnerHtml = sb.ToString
 
     End Sub
 
@@ -202,6 +203,9 @@ Public Class SuperSpinner
         Dim al As New ArrayList
         Dim dt As New Date
 
+        ' Edits in the rewrite boxes reach m_rewrites only here and on a change of paragraph or tab.
+        Me.SaveParagraphChanges()
+
         If Me.m_fileName = "" Then
             If Me.SaveFile.ShowDialog <> Windows.Forms.DialogResult.OK Then
                 Exit Sub
@@ -215,6 +219,7 @@ Public Class SuperSpinner
         objStream = New System.IO.FileStream(Me.m_fileName, IO.FileMode.Create)
         bf.Serialize(objStream, al)
         objStream.Close()
+        Me.m_saved = True
 
         Me.status.Text = "Document Saved (" & System.DateTime.Now.ToLongTimeString & ")"
 
@@ -273,7 +278,12 @@ Public Class SuperSpinner
                 Me.m_original = Me.rtfOriginal.Text
                 Me.m_rewrites = CType(al(1), ArrayList)
                 If Not Me.m_rewrites Is Nothing Then
+                    ' ParseOriginal lists the paragraphs afresh and adds an entry for each to
+                    ' m_rewrites, so it fills a list of its own, which the loaded rewrites replace.
+                    Me.cboParagraph.Items.Clear()
+                    Me.m_rewrites = New ArrayList
                     ParseOriginal()
+                    Me.m_rewrites = CType(al(1), ArrayList)
                     Me.cboParagraph.SelectedIndex = 0
                     Me.rtfOriginal.ReadOnly = True
                     Me.rtfOriginal.Enabled = False

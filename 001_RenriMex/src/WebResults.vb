@@ -191,11 +191,13 @@ Public Class WebResults
 
     ''' <summary>
     ''' The browser advances its ready state only while messages are pumped, so this polls with
-    ''' DoEvents. A timeout of 0, which every caller here uses, waits with no limit.
+    ''' DoEvents. A timeout of 0, which every caller here uses, waits with no limit. A browser
+    ''' without an engine (Mono's) stays Uninitialized and never loads, so there is nothing to
+    ''' wait for.
     ''' </summary>
     Private Sub WaitForWeb(Optional ByVal timeout As Integer = 0)
         Dim st As Date = Now
-        Do While m_webBrowser.ReadyState <> WebBrowserReadyState.Complete
+        Do While m_webBrowser.ReadyState <> WebBrowserReadyState.Complete AndAlso m_webBrowser.ReadyState <> WebBrowserReadyState.Uninitialized
             Application.DoEvents()
             If timeout > 0 Then
                 If Date.Now.Subtract(st).TotalSeconds >= timeout Then
@@ -261,8 +263,9 @@ Public Class WebResults
             WaitForWeb()
 
             ' The markers below are matched against the HTML the browser serialises, with case
-            ' mattering, including upper-case tag names and unquoted class values.
-            html = m_webBrowser.Document.Body.InnerHtml
+            ' mattering, including upper-case tag names and unquoted class values. A browser that
+            ' loaded nothing has no document, so its page reads as empty.
+            If m_webBrowser.Document Is Nothing Then html = "" Else html = m_webBrowser.Document.Body.InnerHtml
             done = True
 
         Loop Until done
@@ -2001,7 +2004,8 @@ Public Class WebResults
     End Function
 
     ''' <summary>
-    ''' This reads the embedded resource named after the entry assembly with ".abbrs.txt" appended.
+    ''' This reads the embedded resource named after this assembly with ".abbrs.txt" appended (the
+    ''' program's own assembly, which is also the entry assembly when the program runs by itself).
     ''' From each non-blank line, the text before the first space is kept if it ends with '.'. A
     ''' non-blank line without a space makes Substring throw. A missing resource leaves the list
     ''' empty.
@@ -2009,7 +2013,7 @@ Public Class WebResults
     Private Sub GetAbbrvs()
 
         Dim abbrs As New ArrayList
-        Dim a As System.Reflection.Assembly = System.Reflection.Assembly.GetEntryAssembly()
+        Dim a As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
         Dim dllname As String = a.GetName().Name.ToString()
 
         Dim stream As Stream = a.GetManifestResourceStream(dllname & ".abbrs.txt")
