@@ -56,6 +56,12 @@ Module Server
                 reply = Updates.AnswerSynonyms(fields)
             Case "spinservice.example"
                 reply = SpinGroups.Answer(fields)
+            Case "www.spinservice.example"
+                reply = Checks.AnswerCopyscape(fields)
+            Case "dupcheck.service.example"
+                reply = Checks.AnswerDuplicates(fields)
+            Case "service.afterthedeadline.com"
+                reply = Checks.AnswerGrammar(context.Request.Url.AbsolutePath, fields)
         End Select
 
         Dim data As Byte()
