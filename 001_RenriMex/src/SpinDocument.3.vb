@@ -170,31 +170,16 @@ Partial Public Class SpinDocument
             Dim insertIdx As Integer
             If selectedText Then
                 insertIdx = Me.artf.SelectionStart
-                ' The fragment ends with "\par", a line end, "}", a line end: 7 characters once the
-                ' line ends (CRLF on Windows, LF under Mono) are LF. Cutting them and closing with "}"
-                ' keeps the insert from adding a paragraph break after the selection.
-                Dim workingRtf As String = rtfWorking.Rtf.Replace(vbCrLf, vbLf)
-                If workingRtf.EndsWith("\par" & vbLf & "}" & vbLf) Then
-                    If trimSpace Then
-                        artf.SelectedRtf = workingRtf.Substring(0, workingRtf.Length - 7).Trim & "}"
-                    Else
-                        artf.SelectedRtf = workingRtf.Substring(0, workingRtf.Length - 7) & "}"
-
-                    End If
-                Else
-                    artf.SelectedRtf = rtfWorking.Rtf
-                End If
+                ' The RTF coded by AddCodedText3 goes in as it is: it has no closing "\par", so the
+                ' insert adds no paragraph break after the selection. (The RTF that rtfWorking writes
+                ' back ends with one, which Mono reads as a line break, and under Mono it also leaves
+                ' a closing brace of the text unescaped.)
+                artf.SelectedRtf = m_codedRtf
                 artf.SelectionStart = insertIdx
                 ' Selects the inserted text by its plain-text length.
                 artf.SelectionLength = Me.rtfWorking.Text.Length
             Else
-                artf.Rtf = rtfWorking.Rtf
-                ' Mono's RichTextBox reads the closing "\par" it writes as one more line break; it
-                ' is taken off again so the text stays as coded.
-                If artf.TextLength > rtfWorking.TextLength Then
-                    artf.Select(rtfWorking.TextLength, artf.TextLength - rtfWorking.TextLength)
-                    artf.SelectedText = ""
-                End If
+                artf.Rtf = m_codedRtf
                 artf.RTBScrollPos = existingScrollPos
             End If
 
@@ -399,7 +384,13 @@ Partial Public Class SpinDocument
         ' valid document.
         tmptxt = rtfWorking.Rtf.Replace(ControlChars.CrLf, ControlChars.Lf).Replace("\par" & ControlChars.Lf, codedTxt.ToString)
         rtfWorking.Rtf = tmptxt
+        m_codedRtf = tmptxt
     End Sub
+
+    ''' <summary>
+    ''' The RTF that AddCodedText3 last coded, as AddCodedTextFast puts it into the editor.
+    ''' </summary>
+    Private m_codedRtf As String
 
     Private Function BuildRTFColorTable() As String
         Dim pad As String = ""

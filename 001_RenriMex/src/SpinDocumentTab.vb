@@ -18,10 +18,11 @@ Public Class SpinDocumentTab
         ' This records the tab being entered, so the next change can tell which tab was left.
         m_lastTabName = SpinDocumentTabPage.SelectedTab.Name
         If m_lastTabName = "tabEasySpin" Then
-            ' EasySpin is not loaded for nested text, so it keeps showing its previous contents
-            ' after the error.
+            ' EasySpin is not loaded for nested text. It is emptied after the error, so leaving the
+            ' tab writes no earlier contents back over the article.
             If GlobalCode.IsNestedSpin(spinDoc.artf.Text) Then
                 MessageBox.Show("The EasySpin tool does not currently support documents that have nested spinning.", "EasySpin", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                easySpinArticle.LoadEasySpin("", 0, Nothing)
             Else
                 easySpinArticle.LoadEasySpin(spinDoc.artf.Text, 0, Nothing)
             End If

@@ -17,6 +17,17 @@ Namespace Keyoti.RapidSpell
         Public Property UseAccurateBaselineOffsetMethod As Boolean
         Public Property UseUndoCompatibleTextAccess As Boolean
 
+        ' As under Windows, a selection of mixed styles has a font: Mono's RichTextBox gives none,
+        ' where Windows gives the face with the styles all of it shares; the box's font stands for it.
+        Public Shadows Property SelectionFont As Font
+            Get
+                Return If(MyBase.SelectionFont, Font)
+            End Get
+            Set(value As Font)
+                MyBase.SelectionFont = value
+            End Set
+        End Property
+
     End Class
 
 End Namespace
