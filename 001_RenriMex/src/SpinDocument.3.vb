@@ -168,16 +168,18 @@ Partial Public Class SpinDocument
             AddCodedText3(txt, trimSpace, selectedText)
 
             Dim insertIdx As Integer
+            ' The fragment ends with "\par", a line break, "}", a line break (the system's line
+            ' break: CRLF on Windows, LF under Mono). Cutting them and closing with "}" keeps the
+            ' insert from adding a paragraph break after the selection, and the whole text from
+            ' gaining a line break at its end where the reader (Mono's) keeps that last "\par".
+            Dim rtfEnd As String = "\par" & Environment.NewLine & "}" & Environment.NewLine
             If selectedText Then
                 insertIdx = Me.artf.SelectionStart
-                ' The fragment ends with "\par", CRLF, "}", CRLF, which is 9 characters. Cutting
-                ' them and closing with "}" keeps the insert from adding a paragraph break after
-                ' the selection.
-                If rtfWorking.Rtf.EndsWith("\par" & vbCrLf & "}" & vbCrLf) Then
+                If rtfWorking.Rtf.EndsWith(rtfEnd) Then
                     If trimSpace Then
-                        artf.SelectedRtf = rtfWorking.Rtf.Substring(0, rtfWorking.Rtf.Length - 9).Trim & "}"
+                        artf.SelectedRtf = rtfWorking.Rtf.Substring(0, rtfWorking.Rtf.Length - rtfEnd.Length).Trim & "}"
                     Else
-                        artf.SelectedRtf = rtfWorking.Rtf.Substring(0, rtfWorking.Rtf.Length - 9) & "}"
+                        artf.SelectedRtf = rtfWorking.Rtf.Substring(0, rtfWorking.Rtf.Length - rtfEnd.Length) & "}"
 
                     End If
                 Else
@@ -187,7 +189,11 @@ Partial Public Class SpinDocument
                 ' Selects the inserted text by its plain-text length.
                 artf.SelectionLength = Me.rtfWorking.Text.Length
             Else
-                artf.Rtf = rtfWorking.Rtf
+                If rtfWorking.Rtf.EndsWith(rtfEnd) Then
+                    artf.Rtf = rtfWorking.Rtf.Substring(0, rtfWorking.Rtf.Length - rtfEnd.Length) & "}"
+                Else
+                    artf.Rtf = rtfWorking.Rtf
+                End If
                 artf.RTBScrollPos = existingScrollPos
             End If
 
@@ -387,9 +393,9 @@ Partial Public Class SpinDocument
         End If
         codedTxt.Append("\cf1 ")
 
-        ' The emptied rtfWorking holds a single "\par" plus CRLF in its RTF. Replacing it splices
-        ' the colour table and coded text into a valid document.
-        tmptxt = rtfWorking.Rtf.Replace("\par" & ControlChars.CrLf, codedTxt.ToString)
+        ' The emptied rtfWorking holds a single "\par" plus the system's line break in its RTF.
+        ' Replacing it splices the colour table and coded text into a valid document.
+        tmptxt = rtfWorking.Rtf.Replace("\par" & Environment.NewLine, codedTxt.ToString)
         rtfWorking.Rtf = tmptxt
     End Sub
 
