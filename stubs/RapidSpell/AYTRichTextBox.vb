@@ -17,6 +17,21 @@ Namespace Keyoti.RapidSpell
         Public Property UseAccurateBaselineOffsetMethod As Boolean
         Public Property UseUndoCompatibleTextAccess As Boolean
 
+        ' Finds str from start as the Windows rich text box does: the match is selected, and with
+        ' WholeWord no letter or digit touches it on either side. (Mono's Find selects nothing and
+        ' takes only spaces as word edges.) A start past the end throws, as there.
+        Public Overloads Function Find(str As String, start As Integer, options As RichTextBoxFinds) As Integer
+            Dim txt As String = Text
+            Dim comparison As StringComparison = If((options And RichTextBoxFinds.MatchCase) = 0, StringComparison.OrdinalIgnoreCase, StringComparison.Ordinal)
+            Dim at As Integer = txt.IndexOf(str, start, comparison)
+            Do While at > -1 AndAlso (options And RichTextBoxFinds.WholeWord) <> 0 AndAlso
+                ((at > 0 AndAlso Char.IsLetterOrDigit(txt(at - 1))) OrElse (at + str.Length < txt.Length AndAlso Char.IsLetterOrDigit(txt(at + str.Length))))
+                at = txt.IndexOf(str, at + 1, comparison)
+            Loop
+            If at > -1 Then [Select](at, str.Length)
+            Return at
+        End Function
+
     End Class
 
 End Namespace
