@@ -570,8 +570,72 @@ Module GlobalCode
 
 #Region "Protect"
 
+    ''' <summary>
+    ''' Wraps the protected terms of the current category (g_projectedCategory) in Chr(3) and Chr(4),
+    ''' which AddCodedText3 shows bold and the spin tools leave alone. Terms match whole words or
+    ''' phrases ignoring case, longer terms first. The marked text goes into the RTF as it is, so a
+    ''' term holding "{", "}", "|", "\", "<", ">", a line break or a marker is never marked, nor is a
+    ''' match inside a tag or inside text already marked.
+    ''' </summary>
     Public Function markProtectedTerms(ByVal txt As String) As String
-        Return txt
+        Dim lst As ArrayList = g_protected(g_projectedCategory)
+        If lst Is Nothing OrElse txt Is Nothing OrElse txt.Length = 0 Then Return txt
+
+        ' Characters inside a tag or an already marked term are taken.
+        Dim taken(txt.Length - 1) As Boolean
+        Dim closeAt As Integer
+        For i As Integer = 0 To txt.Length - 1
+            If txt(i) = "<"c Or txt(i) = Chr(3) Then
+                closeAt = txt.IndexOf(If(txt(i) = "<"c, ">"c, Chr(4)), i)
+                If closeAt > -1 Then
+                    For j As Integer = i To closeAt
+                        taken(j) = True
+                    Next
+                    i = closeAt
+                End If
+            End If
+        Next
+
+        Dim terms As New List(Of String)
+        For Each item As String In lst
+            Dim term As String = item.Trim
+            If term.Length > 0 AndAlso term.IndexOfAny(("{}|\<>" & vbCr & vbLf & Chr(1) & Chr(2) & Chr(3) & Chr(4)).ToCharArray) = -1 Then terms.Add(term)
+        Next
+        terms.Sort(Function(a, b) b.Length.CompareTo(a.Length))
+
+        ' start index -> length of each marked match
+        Dim marks As New SortedList(Of Integer, Integer)
+        For Each term As String In terms
+            Dim at As Integer = txt.IndexOf(term, StringComparison.OrdinalIgnoreCase)
+            Do While at > -1
+                If IsTermEdge(txt, at - 1) AndAlso IsTermEdge(txt, at + term.Length) AndAlso Array.IndexOf(taken, True, at, term.Length) = -1 Then
+                    For j As Integer = at To at + term.Length - 1
+                        taken(j) = True
+                    Next
+                    marks.Add(at, term.Length)
+                    at += term.Length - 1
+                End If
+                at = txt.IndexOf(term, at + 1, StringComparison.OrdinalIgnoreCase)
+            Loop
+        Next
+
+        Dim builder As New System.Text.StringBuilder
+        Dim last As Integer = 0
+        For Each mark As KeyValuePair(Of Integer, Integer) In marks
+            builder.Append(txt, last, mark.Key - last)
+            builder.Append(Chr(3)).Append(txt, mark.Key, mark.Value).Append(Chr(4))
+            last = mark.Key + mark.Value
+        Next
+        builder.Append(txt, last, txt.Length - last)
+        Return builder.ToString
+    End Function
+
+    ''' <summary>
+    ''' True when the character at index is no letter or digit, or lies outside the text: a term may
+    ''' start after it or end before it.
+    ''' </summary>
+    Private Function IsTermEdge(ByVal txt As String, ByVal index As Integer) As Boolean
+        Return index < 0 OrElse index >= txt.Length OrElse Not Char.IsLetterOrDigit(txt(index))
     End Function
 
 #End Region

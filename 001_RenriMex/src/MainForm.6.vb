@@ -425,8 +425,8 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' The selected category is remembered by name because the list is rebuilt from
-    ''' g_protected.Keys after editing. It is reselected only if it still exists. Documents are then
-    ''' re-coded so edited terms show at once.
+    ''' g_protected.Keys after editing. It is reselected if it still exists, else the first category
+    ''' is chosen. Documents are then re-coded so edited terms show at once.
     ''' </summary>
     Private Sub toolProtectedTerms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles toolProtectedTerms.Click
         Dim protect As New ProtectedTerms
@@ -438,6 +438,8 @@ Partial Public Class MainForm
         Next
         If cboProtectedCategory.Items.Contains(s) Then
             cboProtectedCategory.SelectedIndex = cboProtectedCategory.FindStringExact(s)
+        Else
+            cboProtectedCategory.SelectedIndex = 0
         End If
         SaveSettings()
         ReCodeAllDocuments()

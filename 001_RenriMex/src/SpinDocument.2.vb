@@ -390,7 +390,7 @@ Partial Public Class SpinDocument
     End Sub
 
     Private Sub cboProtectedCategory_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboProtectedCategory.SelectedIndexChanged
-        MainForm.cboProtectedCategory.SelectedIndex = cboProtectedCategory.SelectedIndex
+        MainForm.cboProtectedCategory.SelectedItem = cboProtectedCategory.SelectedItem
     End Sub
 
     Sub RtfArticleMouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles artf.MouseWheel

@@ -427,17 +427,20 @@ Partial Public Class SpinDocument
                     lngStart = rtfClean.Find(l_link.keywords, lngStart, RichTextBoxFinds.WholeWord)
                     Dim previousFind As Integer = -1
                     Do While lngStart > -1
+                        Dim skipLength As Integer = l_link.keywords.Length
                         ' Matches inside a spin are left as they are.
                         If Not InSpin(rtfClean) Then
                             rtfClean.SelectedText = replaceHyperlink
+                            skipLength = replaceHyperlink.Length
                             lngCount += 1
                             ' max counts replacements per keyword. A max of zero or less is never
                             ' reached, so every match outside spins is replaced.
                             If lngCount = max Then Exit Do
                         End If
-                        ' Searching resumes after the inserted anchor. If the next match is not
-                        ' past the previous one the loop ends, so it cannot cycle.
-                        lngStart = rtfClean.Find(l_link.keywords, lngStart + replaceHyperlink.Length, RichTextBoxFinds.WholeWord)
+                        ' Searching resumes after the inserted anchor, or after a match left in a
+                        ' spin. If the next match is not past the previous one the loop ends, so
+                        ' it cannot cycle.
+                        lngStart = rtfClean.Find(l_link.keywords, lngStart + skipLength, RichTextBoxFinds.WholeWord)
 
                         If lngStart <= previousFind Then Exit Do
                         previousFind = lngStart
