@@ -579,31 +579,115 @@ Module GlobalCode
 #Region "Thesaurus"
 
     ''' <summary>
-    ''' Fills g_thesauri: the default thesaurus first.
+    ''' Fills g_thesauri: the default thesaurus first, then the shared thesauri and the user's own
+    ''' ones that the thesaurus service lists.
     ''' </summary>
     Public Sub LoadThesauri()
         g_thesauri = New ArrayList
         g_thesauri.Add("tbsdefault|TBS Standard English (default)|1|0|0|" & g_settings("syns_db_date"))
+        Dim reply As String = EasyHttp.Send("http://thesaurus-service.example/", "action=app_thesauri_list&uniq=" & g_uniq, EasyHttp.HTTPMethod.HTTP_POST, "")
+        For Each entry As String In reply.Split(Chr(10))
+            If entry.Trim.Length > 0 Then g_thesauri.Add(entry.TrimEnd(Chr(13)))
+        Next
     End Sub
 
-    Public Sub LoadThesaurus(ByVal description As String)
-        Throw New NotImplementedException()
-    End Sub
-
-    Public Sub UpdateThesaurus(ByVal info As String(), ByVal progress As ToolStripProgressBar)
-        Throw New NotImplementedException()
-    End Sub
-
-    Public Function ParseCustomThesaurus(ByVal text As String) As Hashtable
-        Throw New NotImplementedException()
+    ''' <summary>
+    ''' The file that holds a thesaurus's synonyms: the user's own file, or the local copy of a shared
+    ''' thesaurus in LocalUserAppDataPath.
+    ''' </summary>
+    Private Function ThesaurusFile(ByVal info As String()) As String
+        If info(2) = "0" Then Return Application.LocalUserAppDataPath & "\" & info(0)
+        Return info(0)
     End Function
 
-    Public Sub RebuildCustomThesaurus(ByVal info As String())
-        Throw New NotImplementedException()
+    ''' <summary>
+    ''' Loads the listed thesaurus with this description from its file into g_synonyms.
+    ''' </summary>
+    Public Sub LoadThesaurus(ByVal description As String)
+        Dim info As String() = GetThesaurusInfo(description)
+        ' A thesaurus added in the Thesaurus window is listed once the window closes; until then
+        ' g_synonyms already holds what it added.
+        If info(1) <> description Then Exit Sub
+        If IO.File.Exists(ThesaurusFile(info)) Then
+            g_synonyms = ParseCustomThesaurus(IO.File.ReadAllText(ThesaurusFile(info), System.Text.Encoding.Default))
+        Else
+            g_synonyms = New Hashtable
+        End If
     End Sub
 
+    ''' <summary>
+    ''' Downloads a shared thesaurus, showing the progress, and loads it. The entries of the local
+    ''' copy, which keeps the user's changes, stand over the downloaded ones; the merged thesaurus
+    ''' becomes the new local copy.
+    ''' </summary>
+    Public Sub UpdateThesaurus(ByVal info As String(), ByVal progress As ToolStripProgressBar)
+        Dim request As System.Net.WebRequest = System.Net.WebRequest.Create("http://thesaurus-service.example/?action=app_thesauri_download&uniq=" & g_uniq & "&file=" & System.Web.HttpUtility.UrlEncode(info(0)))
+        Dim data As New IO.MemoryStream
+        Using response As System.Net.WebResponse = request.GetResponse(), source As IO.Stream = response.GetResponseStream()
+            Dim buffer(65535) As Byte
+            Dim read As Integer
+            Do
+                read = source.Read(buffer, 0, buffer.Length)
+                data.Write(buffer, 0, read)
+                If response.ContentLength > 0 Then progress.Value = CInt(Math.Min(100, data.Length * 100 \ response.ContentLength))
+                Application.DoEvents()
+            Loop While read > 0
+        End Using
+
+        Dim synonyms As Hashtable = ParseCustomThesaurus(System.Text.Encoding.UTF8.GetString(data.ToArray))
+        Dim localFile As String = ThesaurusFile(info)
+        If IO.File.Exists(localFile) Then
+            For Each entry As DictionaryEntry In ParseCustomThesaurus(IO.File.ReadAllText(localFile, System.Text.Encoding.Default))
+                synonyms(entry.Key) = entry.Value
+            Next
+            ' Written anew, the local copy's creation date is the update's (MainForm_Load compares it).
+            IO.File.Delete(localFile)
+        End If
+        g_synonyms = synonyms
+        RebuildCustomThesaurus(info)
+        progress.Value = 0
+    End Sub
+
+    ''' <summary>
+    ''' Reads a thesaurus file, one "term|syn1|syn2" line a term, where a synonym may be a spin group
+    ''' "spingroup_syn1~syn2~synX", into lower-case term -> "term|syn1|syn2". Lines with no synonym
+    ''' are left out, so a file that is no thesaurus gives an empty table.
+    ''' </summary>
+    Public Function ParseCustomThesaurus(ByVal text As String) As Hashtable
+        Dim synonyms As New Hashtable
+        For Each line As String In text.Split(New Char() {Chr(13), Chr(10)}, StringSplitOptions.RemoveEmptyEntries)
+            Dim terms As String() = line.Split("|"c)
+            If terms(0).Trim = "" Then Continue For
+            Dim kept As New List(Of String)
+            For Each term As String In terms
+                If term.Trim.Length > 0 Then kept.Add(term.Trim)
+            Next
+            If kept.Count > 1 Then synonyms(kept(0).ToLower) = String.Join("|", kept)
+        Next
+        Return synonyms
+    End Function
+
+    ''' <summary>
+    ''' Writes g_synonyms back to the file of the user's own thesaurus or to the local copy of a shared
+    ''' one, in the format ParseCustomThesaurus reads. The default thesaurus is never written.
+    ''' </summary>
+    Public Sub RebuildCustomThesaurus(ByVal info As String())
+        g_lastThesSave = Now
+        If info(2) <> "-1" AndAlso info(2) <> "0" Then Exit Sub
+        Dim lines As List(Of String) = g_synonyms.Values.Cast(Of String).OrderBy(Function(x) x.ToLower).ToList
+        IO.File.WriteAllLines(ThesaurusFile(info), lines, System.Text.Encoding.Default)
+    End Sub
+
+    ''' <summary>
+    ''' Sends the synonyms removed from the default thesaurus, one "root|syn1|syn2" line a root.
+    ''' </summary>
     Public Sub PostRemovedSynsToServer()
-        Throw New NotImplementedException()
+        If g_removedSynonyms.Count = 0 Then Exit Sub
+        Dim removed As String = ""
+        For Each root As String In g_removedSynonyms.Keys
+            removed = removed & root & "|" & g_removedSynonyms(root) & Chr(10)
+        Next
+        EasyHttp.Send("http://thesaurus-service.example/", "action=app_syns_removed&uniq=" & g_uniq & "&removed=" & System.Web.HttpUtility.UrlEncode(removed), EasyHttp.HTTPMethod.HTTP_POST, "")
     End Sub
 
 #End Region

@@ -56,17 +56,16 @@ Partial Public Class MainForm
         ' built-in default.
         If thesDat(2) = "0" AndAlso thesDat(1) <> "TBS Standard English (default)" Then
             Dim date1 As String
-            ' The creation date comes from ToShortDateString, so its field order follows the
-            ' current culture. The comparison below assumes month-day-year.
-            date1 = File.GetCreationTime(Application.LocalUserAppDataPath & "\" & thesDat(0)).ToShortDateString.Replace("/", "-")
+            ' The creation date is written month-day-year with two-digit month and day, whatever
+            ' the culture, so the parts compare as strings with the listed yyyy-MM-dd date.
+            date1 = File.GetCreationTime(Application.LocalUserAppDataPath & "\" & thesDat(0)).ToString("MM-dd-yyyy", Globalization.CultureInfo.InvariantCulture)
             Dim d1() As String = date1.Split("-"c)
             Dim thesDate() As String
             thesDate = thesDat(5).Split("-"c)
 
             ' The parts are compared as strings in year, month, day order: thesDat(5) is split
-            ' as year-month-day, while the file date is taken as month-day-year after "/" is
-            ' replaced with "-". A true result means the listed thesaurus date is later than
-            ' the local file's creation date.
+            ' as year-month-day, while the file date is month-day-year. A true result means the
+            ' listed thesaurus date is later than the local file's creation date.
             If thesDate(0) > d1(2) Or (thesDate(0) = d1(2) And thesDate(1) > d1(0)) Or (thesDate(0) = d1(2) And thesDate(1) = d1(0) And thesDate(2) > d1(1)) Then
                 If MessageBox.Show("A newer version of the current thesaurus (" & thesDat(1) & ") is available. Would you like to download it now? The changes and additions you've made to your local copy of this thesaurus will be preserved.", "Update Thesaurus", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                     ' The form is not yet visible during Load. Showing it and pumping messages
