@@ -62,6 +62,8 @@ Module Server
                 reply = Checks.AnswerDuplicates(fields)
             Case "service.afterthedeadline.com"
                 reply = Checks.AnswerGrammar(context.Request.Url.AbsolutePath, fields)
+            Case "thesaurus-service.example"
+                reply = Thesauri.Answer(fields)
         End Select
 
         Dim data As Byte()
