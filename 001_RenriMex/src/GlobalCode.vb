@@ -161,7 +161,7 @@ Module GlobalCode
         status.Text = "Loading thesaurus..."
         Application.DoEvents()
         LoadThesauri()
-        If CurrentThesaurusInfo()(2) = "-1" Then
+        If CurrentThesaurusInfo()(2) <> "1" Then
             LoadThesaurus(g_currentThesaurus)
         Else
             g_currentThesaurus = CurrentThesaurusInfo()(1)
@@ -341,40 +341,300 @@ Module GlobalCode
         Next
     End Sub
 
+    ' The synonyms table whose longest term was counted last, and that count in words.
+    Private m_phraseTable As Hashtable
+    Private m_phraseTableCount As Integer
+    Private m_phraseWords As Integer
+
+    ''' <summary>
+    ''' The number of words of the longest term in g_synonyms, counted again when the table changes.
+    ''' </summary>
+    Private Function SynonymPhraseWords() As Integer
+        If m_phraseTable IsNot g_synonyms OrElse m_phraseTableCount <> g_synonyms.Count Then
+            m_phraseWords = 1
+            For Each key As String In g_synonyms.Keys
+                Dim words As Integer = key.Split(" "c).Length
+                If words > m_phraseWords Then m_phraseWords = words
+            Next
+            m_phraseTable = g_synonyms
+            m_phraseTableCount = g_synonyms.Count
+        End If
+        Return m_phraseWords
+    End Function
+
+    ''' <summary>
+    ''' Letters, digits, apostrophes and hyphens make up the words that are looked up.
+    ''' </summary>
+    Private Function IsTermChar(ByVal c As Char) As Boolean
+        Return Char.IsLetterOrDigit(c) OrElse c = "'"c OrElse c = "-"c
+    End Function
+
+    ''' <summary>
+    ''' Wraps each term or phrase of the text that g_synonyms holds in Chr(1) and Chr(2), the longest
+    ''' first ("new york" before "new"). Phrase words are joined by single spaces, so no term runs
+    ''' over a brace, "|", "\", a line break or other punctuation; protected terms (Chr(3) to Chr(4))
+    ''' and tags ("&lt;" to "&gt;") are copied as they are.
+    ''' </summary>
     Public Function IdentifySynonymsLocal(ByVal txt As String) As String
-        Return txt
+        If txt Is Nothing OrElse txt.Length = 0 OrElse g_synonyms.Count = 0 Then Return txt
+        Dim maxWords As Integer = SynonymPhraseWords()
+        Dim coded As New System.Text.StringBuilder(txt.Length + 256)
+        Dim wordEnds As New List(Of Integer)
+        Dim i As Integer = 0
+        Dim endAt As Integer
+        While i < txt.Length
+            Dim c As Char = txt(i)
+            If c = Chr(3) OrElse (c = "<"c AndAlso txt.IndexOf(">"c, i) > -1) Then
+                endAt = txt.IndexOf(If(c = "<"c, ">"c, Chr(4)), i)
+                If endAt = -1 Then endAt = txt.Length - 1
+                coded.Append(txt, i, endAt - i + 1)
+                i = endAt + 1
+            ElseIf IsTermChar(c) AndAlso (i = 0 OrElse Not IsTermChar(txt(i - 1))) Then
+                ' The ends of this word and of the words that follow it after one space each.
+                wordEnds.Clear()
+                endAt = i
+                Do
+                    While endAt < txt.Length AndAlso IsTermChar(txt(endAt))
+                        endAt += 1
+                    End While
+                    wordEnds.Add(endAt)
+                    If wordEnds.Count = maxWords OrElse endAt + 1 >= txt.Length OrElse txt(endAt) <> " "c OrElse Not IsTermChar(txt(endAt + 1)) Then Exit Do
+                    endAt += 1
+                Loop
+                Dim found As Integer = -1
+                For k As Integer = wordEnds.Count - 1 To 0 Step -1
+                    If g_synonyms.ContainsKey(txt.Substring(i, wordEnds(k) - i).ToLower) Then
+                        found = wordEnds(k)
+                        Exit For
+                    End If
+                Next
+                If found > -1 Then
+                    coded.Append(Chr(1)).Append(txt, i, found - i).Append(Chr(2))
+                    i = found
+                Else
+                    coded.Append(txt, i, wordEnds(0) - i)
+                    i = wordEnds(0)
+                End If
+            Else
+                coded.Append(c)
+                i += 1
+            End If
+        End While
+        Return coded.ToString
     End Function
 
-    Public Function Proper(ByVal txt As String, ByVal b As Boolean) As String
-        Throw New NotImplementedException()
+    ''' <summary>
+    ''' Title case: the first letter or digit of each word goes to upper case; with lowerRest the
+    ''' rest of each word goes to lower case, otherwise it stays as written. Braces and "|" part
+    ''' words like spaces do ("{quick|fast}" gives "{Quick|Fast}"); an apostrophe does not.
+    ''' </summary>
+    Public Function Proper(ByVal txt As String, ByVal lowerRest As Boolean) As String
+        Dim chars As Char() = txt.ToCharArray
+        Dim wordStart As Boolean = True
+        For i As Integer = 0 To chars.Length - 1
+            If Char.IsLetterOrDigit(chars(i)) Then
+                If wordStart Then
+                    chars(i) = Char.ToUpper(chars(i))
+                ElseIf lowerRest Then
+                    chars(i) = Char.ToLower(chars(i))
+                End If
+                wordStart = False
+            ElseIf chars(i) <> "'"c Then
+                wordStart = True
+            End If
+        Next
+        Return New String(chars)
     End Function
 
+    ''' <summary>
+    ''' True when a spin holds another spin, as in "{ran|{sprinted|dashed}}".
+    ''' </summary>
     Public Function IsNestedSpin(ByVal txt As String) As Boolean
-        Throw New NotImplementedException()
+        Dim depth As Integer = 0
+        For Each c As Char In txt
+            If c = "{"c Then
+                depth += 1
+                If depth > 1 Then Return True
+            ElseIf c = "}"c AndAlso depth > 0 Then
+                depth -= 1
+            End If
+        Next
+        Return False
     End Function
 
+    ''' <summary>
+    ''' True when the text is one spin: its first "{" closes at its last character.
+    ''' </summary>
+    Private Function IsWholeSpin(ByVal txt As String) As Boolean
+        If txt.Length < 2 OrElse Not txt.StartsWith("{") OrElse Not txt.EndsWith("}") Then Return False
+        Dim depth As Integer = 0
+        For i As Integer = 0 To txt.Length - 1
+            If txt(i) = "{"c Then
+                depth += 1
+            ElseIf txt(i) = "}"c Then
+                depth -= 1
+                If depth = 0 AndAlso i < txt.Length - 1 Then Return False
+            End If
+        Next
+        Return depth = 0
+    End Function
+
+    ''' <summary>
+    ''' Fills a spin-tool list for the selected text: "(blank)" first, then the text itself, or each
+    ''' option when the selection is one spin, all of them selected (BuildSynonymsList makes the
+    ''' spin from the selected items). Returns the text or first option ("" for no selection).
+    ''' </summary>
+    Private Function FillSpinList(ByVal lst As ListBox, ByVal sel As String) As String
+        lst.Items.Clear()
+        If sel.Length = 0 Then Return ""
+        lst.Items.Add("(blank)")
+        Dim options As ArrayList
+        If IsWholeSpin(sel) Then
+            options = SpinFunctions.ParseSpin(sel)
+        Else
+            options = New ArrayList
+            options.Add(sel)
+        End If
+        For Each opt As String In options
+            If opt.Length = 0 OrElse opt = "(blank)" Then
+                lst.SetSelected(0, True)
+            ElseIf lst.FindStringExact(opt) = -1 Then
+                lst.SetSelected(lst.Items.Add(opt), True)
+            End If
+        Next
+        If options.Count = 0 Then Return ""
+        Return CStr(options(0))
+    End Function
+
+    ''' <summary>
+    ''' A synonym in the case of the term it stands for: every word capitalised for a phrase in
+    ''' proper case, the first letter for a capitalised term.
+    ''' </summary>
+    Private Function CasedLike(ByVal term As String, ByVal synonym As String) As String
+        If synonym.Length = 0 OrElse term.Length = 0 Then Return synonym
+        If term.IndexOf(" ") > -1 AndAlso Proper(term, False) = term Then Return Proper(synonym, False)
+        If Char.IsUpper(term(0)) Then Return Char.ToUpper(synonym(0)) & synonym.Substring(1)
+        Return synonym
+    End Function
+
+    ''' <summary>
+    ''' Fills lstSyns for the selected word or phrase: "(blank)", the term (index 1, the key that
+    ''' btnAddSyn and mnuSynonymsRemove read), the other options of a selected spin, its spin group
+    ''' ("a | b | c") while chkSpinGroups is on, then its synonyms from g_synonyms, alphabetical
+    ''' with chkSynsAlpha. The fixed first entries keep their places, so the list itself is not
+    ''' sorted.
+    ''' </summary>
     Public Sub ShowSynonyms(ByVal doc As SpinDocument)
+        Dim lst As ListBox = MainForm.lstSyns
+        lst.BeginUpdate()
+        lst.Sorted = False
+        Dim root As String = FillSpinList(lst, doc.artf.SelectedText.Trim)
+        If root.Length > 0 Then
+            Dim key As String = root.ToLower
+            Dim groups As Hashtable = doc.m_spinGroups
+            If MainForm.chkSpinGroups.Checked AndAlso groups.ContainsKey(key) Then
+                Dim group As New List(Of String)
+                For Each term As String In CType(groups(key), ArrayList)
+                    group.Add(CasedLike(root, term))
+                Next
+                If group.Count > 1 Then lst.Items.Add(String.Join(" | ", group))
+            End If
+            If g_synonyms.ContainsKey(key) Then
+                Dim syns As New List(Of String)
+                For Each syn As String In CStr(g_synonyms(key)).Split("|"c).Skip(1)
+                    syn = CasedLike(root, syn)
+                    If syn.Length > 0 AndAlso lst.FindStringExact(syn) = -1 AndAlso Not syns.Contains(syn) Then syns.Add(syn)
+                Next
+                If MainForm.chkSynsAlpha.Checked Then syns.Sort(StringComparer.CurrentCultureIgnoreCase)
+                lst.Items.AddRange(syns.ToArray)
+            End If
+        End If
+        lst.TopIndex = 0
+        lst.EndUpdate()
     End Sub
 
+    ''' <summary>
+    ''' Fills lstSentences with the selected sentence, or the options of a selected sentence spin,
+    ''' selected; rewrites added with btnAddSentence join them in the spin.
+    ''' </summary>
     Public Sub ShowSentences(ByVal doc As SpinDocument)
+        FillSpinList(MainForm.lstSentences, doc.artf.SelectedText.Trim)
     End Sub
 
+    ''' <summary>
+    ''' Fills lstParagraphs as ShowSentences fills lstSentences.
+    ''' </summary>
     Public Sub ShowParagraphs(ByVal doc As SpinDocument)
+        FillSpinList(MainForm.lstParagraphs, doc.artf.SelectedText.Trim)
     End Sub
 
+    ''' <summary>
+    ''' Loads the selected text into the lower EasySpin panel (an empty panel without a selection).
+    ''' </summary>
     Public Sub ShowEasySpin(ByVal doc As SpinDocument)
+        MainForm.spinToolsEasySpin.LoadEasySpin(doc.artf.SelectedText, 0, Nothing)
     End Sub
 
+    ''' <summary>
+    ''' Loads the selected text into the lower NestedSpin panel, or leaves it one empty column.
+    ''' </summary>
     Public Sub ShowNestedSpin(ByVal doc As SpinDocument)
+        If doc.artf.SelectedText.Length > 0 Then
+            MainForm.spinToolsNestedSpin.LoadText(doc.artf.SelectedText)
+        Else
+            MainForm.spinToolsNestedSpin.ClearItems()
+        End If
     End Sub
 
+    ''' <summary>
+    ''' Shows the sentence at the caret under the articles (it ends at ".", "!", "?" or a line
+    ''' break), with the selected text in bold.
+    ''' </summary>
     Public Sub ShowCurrentSentence(ByVal doc As SpinDocument)
+        Dim enders As Char() = {"."c, "!"c, "?"c, ControlChars.Cr, ControlChars.Lf}
+        Dim txt As String = doc.artf.Text
+        Dim caret As Integer = Math.Min(doc.artf.SelectionStart, txt.Length)
+        Dim first As Integer = 0
+        If caret > 0 Then first = txt.LastIndexOfAny(enders, caret - 1) + 1
+        Dim last As Integer = txt.IndexOfAny(enders, caret)
+        If last = -1 Then
+            last = txt.Length
+        ElseIf txt(last) <> ControlChars.Cr AndAlso txt(last) <> ControlChars.Lf Then
+            last += 1
+        End If
+        Dim sentence As String = txt.Substring(first, last - first)
+        Dim box As RichTextBox = MainForm.rtfCurrentSentence
+        box.Text = sentence.Trim
+        Dim selStart As Integer = caret - first - (sentence.Length - sentence.TrimStart.Length)
+        Dim selLength As Integer = Math.Min(doc.artf.SelectionLength, box.TextLength - selStart)
+        If selStart >= 0 AndAlso selLength > 0 Then
+            box.Select(selStart, selLength)
+            box.SelectionFont = New Font(box.Font, FontStyle.Bold)
+            box.Select(0, 0)
+        End If
+        SetCurrentSentenceHeight()
     End Sub
 
+    ''' <summary>
+    ''' Shows the selected sentence or paragraph under the articles.
+    ''' </summary>
     Public Sub ShowCurrentSelection(ByVal doc As SpinDocument)
+        MainForm.rtfCurrentSentence.Text = doc.artf.SelectedText.Trim
+        SetCurrentSentenceHeight()
     End Sub
 
+    ''' <summary>
+    ''' Sizes the current sentence box to its lines, at most half the height it shares with the
+    ''' articles. The main window resizes while it is being made, before its start (g_app_started).
+    ''' </summary>
     Public Sub SetCurrentSentenceHeight()
+        If Not g_app_started Then Exit Sub
+        Dim box As RichTextBox = MainForm.rtfCurrentSentence
+        Dim split As SplitContainer = MainForm.splitArticlesCurrentSentence
+        Dim lines As Integer = box.GetLineFromCharIndex(box.TextLength) + 1
+        Dim wanted As Integer = Math.Min(lines * box.Font.Height + 8, split.Height \ 2)
+        Dim distance As Integer = split.Height - split.SplitterWidth - wanted
+        If distance >= split.Panel1MinSize AndAlso distance <= split.Height - split.SplitterWidth - split.Panel2MinSize Then split.SplitterDistance = distance
     End Sub
 
 #End Region
@@ -486,8 +746,21 @@ Module GlobalCode
 
 #Region "Spinning"
 
+    ''' <summary>
+    ''' Shows in the status bar what the thesaurus holds for the entry of lstSyns at this index (the
+    ''' item under the mouse, or one just added): the number of its own synonyms, or of the terms
+    ''' of a spin group. Nothing for -1 or "(blank)".
+    ''' </summary>
     Public Sub SynonymMetrics(ByVal index As Integer)
-        Throw New NotImplementedException()
+        If index < 1 OrElse index >= MainForm.lstSyns.Items.Count Then Exit Sub
+        Dim item As String = MainForm.lstSyns.Items(index).ToString
+        If item.IndexOf(" | ") > -1 Then
+            MainForm.status.Text = "Spin group of " & item.Split("|"c).Length & " terms."
+        ElseIf g_synonyms.ContainsKey(item.ToLower) Then
+            MainForm.status.Text = """" & item & """ has " & (CStr(g_synonyms(item.ToLower)).Split("|"c).Length - 1) & " synonyms in the thesaurus."
+        Else
+            MainForm.status.Text = """" & item & """ has no synonyms in the thesaurus."
+        End If
     End Sub
 
 #End Region
@@ -844,8 +1117,72 @@ Module GlobalCode
 
 #Region "Protect"
 
+    ''' <summary>
+    ''' Wraps the protected terms of the current category (g_projectedCategory) in Chr(3) and Chr(4),
+    ''' which AddCodedText3 shows bold and the spin tools leave alone. Terms match whole words or
+    ''' phrases ignoring case, longer terms first. The marked text goes into the RTF as it is, so a
+    ''' term holding "{", "}", "|", "\", "<", ">", a line break or a marker is never marked, nor is a
+    ''' match inside a tag or inside text already marked.
+    ''' </summary>
     Public Function markProtectedTerms(ByVal txt As String) As String
-        Return txt
+        Dim lst As ArrayList = g_protected(g_projectedCategory)
+        If lst Is Nothing OrElse txt Is Nothing OrElse txt.Length = 0 Then Return txt
+
+        ' Characters inside a tag or an already marked term are taken.
+        Dim taken(txt.Length - 1) As Boolean
+        Dim closeAt As Integer
+        For i As Integer = 0 To txt.Length - 1
+            If txt(i) = "<"c Or txt(i) = Chr(3) Then
+                closeAt = txt.IndexOf(If(txt(i) = "<"c, ">"c, Chr(4)), i)
+                If closeAt > -1 Then
+                    For j As Integer = i To closeAt
+                        taken(j) = True
+                    Next
+                    i = closeAt
+                End If
+            End If
+        Next
+
+        Dim terms As New List(Of String)
+        For Each item As String In lst
+            Dim term As String = item.Trim
+            If term.Length > 0 AndAlso term.IndexOfAny(("{}|\<>" & vbCr & vbLf & Chr(1) & Chr(2) & Chr(3) & Chr(4)).ToCharArray) = -1 Then terms.Add(term)
+        Next
+        terms.Sort(Function(a, b) b.Length.CompareTo(a.Length))
+
+        ' start index -> length of each marked match
+        Dim marks As New SortedList(Of Integer, Integer)
+        For Each term As String In terms
+            Dim at As Integer = txt.IndexOf(term, StringComparison.OrdinalIgnoreCase)
+            Do While at > -1
+                If IsTermEdge(txt, at - 1) AndAlso IsTermEdge(txt, at + term.Length) AndAlso Array.IndexOf(taken, True, at, term.Length) = -1 Then
+                    For j As Integer = at To at + term.Length - 1
+                        taken(j) = True
+                    Next
+                    marks.Add(at, term.Length)
+                    at += term.Length - 1
+                End If
+                at = txt.IndexOf(term, at + 1, StringComparison.OrdinalIgnoreCase)
+            Loop
+        Next
+
+        Dim builder As New System.Text.StringBuilder
+        Dim last As Integer = 0
+        For Each mark As KeyValuePair(Of Integer, Integer) In marks
+            builder.Append(txt, last, mark.Key - last)
+            builder.Append(Chr(3)).Append(txt, mark.Key, mark.Value).Append(Chr(4))
+            last = mark.Key + mark.Value
+        Next
+        builder.Append(txt, last, txt.Length - last)
+        Return builder.ToString
+    End Function
+
+    ''' <summary>
+    ''' True when the character at index is no letter or digit, or lies outside the text: a term may
+    ''' start after it or end before it.
+    ''' </summary>
+    Private Function IsTermEdge(ByVal txt As String, ByVal index As Integer) As Boolean
+        Return index < 0 OrElse index >= txt.Length OrElse Not Char.IsLetterOrDigit(txt(index))
     End Function
 
 #End Region
@@ -853,31 +1190,115 @@ Module GlobalCode
 #Region "Thesaurus"
 
     ''' <summary>
-    ''' Fills g_thesauri: the default thesaurus first.
+    ''' Fills g_thesauri: the default thesaurus first, then the shared thesauri and the user's own
+    ''' ones that the thesaurus service lists.
     ''' </summary>
     Public Sub LoadThesauri()
         g_thesauri = New ArrayList
         g_thesauri.Add("tbsdefault|TBS Standard English (default)|1|0|0|" & g_settings("syns_db_date"))
+        Dim reply As String = EasyHttp.Send("http://thesaurus-service.example/", "action=app_thesauri_list&uniq=" & g_uniq, EasyHttp.HTTPMethod.HTTP_POST, "")
+        For Each entry As String In reply.Split(Chr(10))
+            If entry.Trim.Length > 0 Then g_thesauri.Add(entry.TrimEnd(Chr(13)))
+        Next
     End Sub
 
-    Public Sub LoadThesaurus(ByVal description As String)
-        Throw New NotImplementedException()
-    End Sub
-
-    Public Sub UpdateThesaurus(ByVal info As String(), ByVal progress As ToolStripProgressBar)
-        Throw New NotImplementedException()
-    End Sub
-
-    Public Function ParseCustomThesaurus(ByVal text As String) As Hashtable
-        Throw New NotImplementedException()
+    ''' <summary>
+    ''' The file that holds a thesaurus's synonyms: the user's own file, or the local copy of a shared
+    ''' thesaurus in LocalUserAppDataPath.
+    ''' </summary>
+    Private Function ThesaurusFile(ByVal info As String()) As String
+        If info(2) = "0" Then Return Application.LocalUserAppDataPath & "\" & info(0)
+        Return info(0)
     End Function
 
-    Public Sub RebuildCustomThesaurus(ByVal info As String())
-        Throw New NotImplementedException()
+    ''' <summary>
+    ''' Loads the listed thesaurus with this description from its file into g_synonyms.
+    ''' </summary>
+    Public Sub LoadThesaurus(ByVal description As String)
+        Dim info As String() = GetThesaurusInfo(description)
+        ' A thesaurus added in the Thesaurus window is listed once the window closes; until then
+        ' g_synonyms already holds what it added.
+        If info(1) <> description Then Exit Sub
+        If IO.File.Exists(ThesaurusFile(info)) Then
+            g_synonyms = ParseCustomThesaurus(IO.File.ReadAllText(ThesaurusFile(info), System.Text.Encoding.Default))
+        Else
+            g_synonyms = New Hashtable
+        End If
     End Sub
 
+    ''' <summary>
+    ''' Downloads a shared thesaurus, showing the progress, and loads it. The entries of the local
+    ''' copy, which keeps the user's changes, stand over the downloaded ones; the merged thesaurus
+    ''' becomes the new local copy.
+    ''' </summary>
+    Public Sub UpdateThesaurus(ByVal info As String(), ByVal progress As ToolStripProgressBar)
+        Dim request As System.Net.WebRequest = System.Net.WebRequest.Create("http://thesaurus-service.example/?action=app_thesauri_download&uniq=" & g_uniq & "&file=" & System.Web.HttpUtility.UrlEncode(info(0)))
+        Dim data As New IO.MemoryStream
+        Using response As System.Net.WebResponse = request.GetResponse(), source As IO.Stream = response.GetResponseStream()
+            Dim buffer(65535) As Byte
+            Dim read As Integer
+            Do
+                read = source.Read(buffer, 0, buffer.Length)
+                data.Write(buffer, 0, read)
+                If response.ContentLength > 0 Then progress.Value = CInt(Math.Min(100, data.Length * 100 \ response.ContentLength))
+                Application.DoEvents()
+            Loop While read > 0
+        End Using
+
+        Dim synonyms As Hashtable = ParseCustomThesaurus(System.Text.Encoding.UTF8.GetString(data.ToArray))
+        Dim localFile As String = ThesaurusFile(info)
+        If IO.File.Exists(localFile) Then
+            For Each entry As DictionaryEntry In ParseCustomThesaurus(IO.File.ReadAllText(localFile, System.Text.Encoding.Default))
+                synonyms(entry.Key) = entry.Value
+            Next
+            ' Written anew, the local copy's creation date is the update's (MainForm_Load compares it).
+            IO.File.Delete(localFile)
+        End If
+        g_synonyms = synonyms
+        RebuildCustomThesaurus(info)
+        progress.Value = 0
+    End Sub
+
+    ''' <summary>
+    ''' Reads a thesaurus file, one "term|syn1|syn2" line a term, where a synonym may be a spin group
+    ''' "spingroup_syn1~syn2~synX", into lower-case term -> "term|syn1|syn2". Lines with no synonym
+    ''' are left out, so a file that is no thesaurus gives an empty table.
+    ''' </summary>
+    Public Function ParseCustomThesaurus(ByVal text As String) As Hashtable
+        Dim synonyms As New Hashtable
+        For Each line As String In text.Split(New Char() {Chr(13), Chr(10)}, StringSplitOptions.RemoveEmptyEntries)
+            Dim terms As String() = line.Split("|"c)
+            If terms(0).Trim = "" Then Continue For
+            Dim kept As New List(Of String)
+            For Each term As String In terms
+                If term.Trim.Length > 0 Then kept.Add(term.Trim)
+            Next
+            If kept.Count > 1 Then synonyms(kept(0).ToLower) = String.Join("|", kept)
+        Next
+        Return synonyms
+    End Function
+
+    ''' <summary>
+    ''' Writes g_synonyms back to the file of the user's own thesaurus or to the local copy of a shared
+    ''' one, in the format ParseCustomThesaurus reads. The default thesaurus is never written.
+    ''' </summary>
+    Public Sub RebuildCustomThesaurus(ByVal info As String())
+        g_lastThesSave = Now
+        If info(2) <> "-1" AndAlso info(2) <> "0" Then Exit Sub
+        Dim lines As List(Of String) = g_synonyms.Values.Cast(Of String).OrderBy(Function(x) x.ToLower).ToList
+        IO.File.WriteAllLines(ThesaurusFile(info), lines, System.Text.Encoding.Default)
+    End Sub
+
+    ''' <summary>
+    ''' Sends the synonyms removed from the default thesaurus, one "root|syn1|syn2" line a root.
+    ''' </summary>
     Public Sub PostRemovedSynsToServer()
-        Throw New NotImplementedException()
+        If g_removedSynonyms.Count = 0 Then Exit Sub
+        Dim removed As String = ""
+        For Each root As String In g_removedSynonyms.Keys
+            removed = removed & root & "|" & g_removedSynonyms(root) & Chr(10)
+        Next
+        EasyHttp.Send("http://thesaurus-service.example/", "action=app_syns_removed&uniq=" & g_uniq & "&removed=" & System.Web.HttpUtility.UrlEncode(removed), EasyHttp.HTTPMethod.HTTP_POST, "")
     End Sub
 
 #End Region

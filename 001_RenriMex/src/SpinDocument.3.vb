@@ -170,24 +170,16 @@ Partial Public Class SpinDocument
             Dim insertIdx As Integer
             If selectedText Then
                 insertIdx = Me.artf.SelectionStart
-                ' The fragment ends with "\par", CRLF, "}", CRLF, which is 9 characters. Cutting
-                ' them and closing with "}" keeps the insert from adding a paragraph break after
-                ' the selection.
-                If rtfWorking.Rtf.EndsWith("\par" & vbCrLf & "}" & vbCrLf) Then
-                    If trimSpace Then
-                        artf.SelectedRtf = rtfWorking.Rtf.Substring(0, rtfWorking.Rtf.Length - 9).Trim & "}"
-                    Else
-                        artf.SelectedRtf = rtfWorking.Rtf.Substring(0, rtfWorking.Rtf.Length - 9) & "}"
-
-                    End If
-                Else
-                    artf.SelectedRtf = rtfWorking.Rtf
-                End If
+                ' The RTF coded by AddCodedText3 goes in as it is: it has no closing "\par", so the
+                ' insert adds no paragraph break after the selection. (The RTF that rtfWorking writes
+                ' back ends with one, which Mono reads as a line break, and under Mono it also leaves
+                ' a closing brace of the text unescaped.)
+                artf.SelectedRtf = m_codedRtf
                 artf.SelectionStart = insertIdx
                 ' Selects the inserted text by its plain-text length.
                 artf.SelectionLength = Me.rtfWorking.Text.Length
             Else
-                artf.Rtf = rtfWorking.Rtf
+                artf.Rtf = m_codedRtf
                 artf.RTBScrollPos = existingScrollPos
             End If
 
@@ -387,12 +379,18 @@ Partial Public Class SpinDocument
         End If
         codedTxt.Append("\cf1 ")
 
-        ' The emptied rtfWorking holds a single "\par" plus a line break (CRLF, or LF where the
-        ' control writes LF) in its RTF. Replacing it splices the colour table and coded text into
-        ' a valid document.
+        ' The emptied rtfWorking holds a single "\par" plus a line end in its RTF (CRLF on
+        ' Windows, LF under Mono). Replacing it splices the colour table and coded text into a
+        ' valid document.
         tmptxt = rtfWorking.Rtf.Replace(ControlChars.CrLf, ControlChars.Lf).Replace("\par" & ControlChars.Lf, codedTxt.ToString)
         rtfWorking.Rtf = tmptxt
+        m_codedRtf = tmptxt
     End Sub
+
+    ''' <summary>
+    ''' The RTF that AddCodedText3 last coded, as AddCodedTextFast puts it into the editor.
+    ''' </summary>
+    Private m_codedRtf As String
 
     Private Function BuildRTFColorTable() As String
         Dim pad As String = ""

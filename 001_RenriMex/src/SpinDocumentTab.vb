@@ -18,10 +18,11 @@ Public Class SpinDocumentTab
         ' This records the tab being entered, so the next change can tell which tab was left.
         m_lastTabName = SpinDocumentTabPage.SelectedTab.Name
         If m_lastTabName = "tabEasySpin" Then
-            ' EasySpin is not loaded for nested text, so it keeps showing its previous contents
-            ' after the error.
+            ' EasySpin is not loaded for nested text. It is emptied after the error, so leaving the
+            ' tab writes no earlier contents back over the article.
             If GlobalCode.IsNestedSpin(spinDoc.artf.Text) Then
                 MessageBox.Show("The EasySpin tool does not currently support documents that have nested spinning.", "EasySpin", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                easySpinArticle.LoadEasySpin("", 0, Nothing)
             Else
                 easySpinArticle.LoadEasySpin(spinDoc.artf.Text, 0, Nothing)
             End If
@@ -97,6 +98,8 @@ Public Class SpinDocumentTab
         MainForm.status.Text = "Highlighting duplicates..."
         Dim i As Integer, en As Integer
         For Each dup As String In dups
+            ' No duplicates leaves one empty phrase, which matches nowhere (Mono's Find throws on it).
+            If dup = "" Then Continue For
             i = 0
             en = -1
             Do While i > -1
@@ -136,13 +139,15 @@ Public Class SpinDocumentTab
         Dim parts() As String
         Dim text As String = ""
 
+        ' A browser without an engine (Mono's) stays Uninitialized and never completes, so there
+        ' is nothing to wait for and no document to fill below.
         osd.spinTab.webSpun.Navigate("about:blank")
-        While osd.spinTab.webSpun.ReadyState <> WebBrowserReadyState.Complete
+        While osd.spinTab.webSpun.ReadyState <> WebBrowserReadyState.Complete AndAlso osd.spinTab.webSpun.ReadyState <> WebBrowserReadyState.Uninitialized
             Application.DoEvents()
         End While
 
         osd.spinTab.webPreview.Navigate("about:blank")
-        While osd.spinTab.webPreview.ReadyState <> WebBrowserReadyState.Complete
+        While osd.spinTab.webPreview.ReadyState <> WebBrowserReadyState.Complete AndAlso osd.spinTab.webPreview.ReadyState <> WebBrowserReadyState.Uninitialized
             Application.DoEvents()
         End While
 
@@ -179,13 +184,13 @@ Public Class SpinDocumentTab
             End If
         Next
         spun &= "</div>"
-        osd.spinTab.webSpun.Document.Body.InnerHtml = spun
+        If osd.spinTab.webSpun.Document IsNot Nothing Then osd.spinTab.webSpun.Document.Body.InnerHtml = spun
         osd.spinTab.txtSpun.Text = text
         ' Assigning the WithEvents field rewires MouseDown to the document just built. The old
         ' document was replaced by the navigation above.
         m_spunDocument = webSpun.Document
 
-        osd.spinTab.webPreview.Document.Body.InnerHtml = text
+        If osd.spinTab.webPreview.Document IsNot Nothing Then osd.spinTab.webPreview.Document.Body.InnerHtml = text
     End Sub
 
     Private WithEvents m_spunDocument As HtmlDocument

@@ -54,6 +54,16 @@ Module Server
                 reply = Updates.AnswerUpdater(fields)
             Case "updates.example"
                 reply = Updates.AnswerSynonyms(fields)
+            Case "spinservice.example"
+                reply = SpinGroups.Answer(fields)
+            Case "www.spinservice.example"
+                reply = Checks.AnswerCopyscape(fields)
+            Case "dupcheck.service.example"
+                reply = Checks.AnswerDuplicates(fields)
+            Case "service.afterthedeadline.com"
+                reply = Checks.AnswerGrammar(context.Request.Url.AbsolutePath, fields)
+            Case "thesaurus-service.example"
+                reply = Thesauri.Answer(fields)
             Case "favsync.example", "favorites-api.example"
                 reply = Favorites.Answer(fields)
         End Select

@@ -332,13 +332,16 @@ Public Class AutoToolsTests
     End Sub
 
     <Fact>
-    Public Sub FavoritesTakeTheLongestMatchAndLeaveSpinsAndMergeFieldsAlone()
+    Public Sub FavoritesTakeTheLongestMatchAndLeaveSpinsMergeFieldsAndProtectedTermsAlone()
         OnUI(Sub()
+                 Dim protectedTerms As ArrayList = RenriMex.GlobalCode.g_protected(RenriMex.GlobalCode.g_projectedCategory)
+                 protectedTerms.Add("my car")
                  RenriMex.GlobalCode.g_favorites("Cars") = New Hashtable From {{"car", "car|auto"}, {"car park", "car park|parking lot"}}
-                 Dim osd As RenriMex.OpenSpinDocument = OpenArticle("The car park, car, {car|van} and [car] car.")
+                 Dim osd As RenriMex.OpenSpinDocument = OpenArticle("The car park, car, {car|van}, [car], my car and car.")
                  RenriMex.GlobalCode.DoReplaceFavorites(osd, New RenriMex.FavoritesCategory.FavoritesOptions With {.Category = "Cars"}, True)
-                 Assert.Equal("The {car park|parking lot}, {car|auto}, {car|van} and [car] {car|auto}.", TextOf(osd))
+                 Assert.Equal("The {car park|parking lot}, {car|auto}, {car|van}, [car], my car and {car|auto}.", TextOf(osd))
                  CloseArticle(osd)
+                 protectedTerms.Remove("my car")
                  RenriMex.GlobalCode.g_favorites.Remove("Cars")
              End Sub)
     End Sub
