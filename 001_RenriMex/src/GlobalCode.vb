@@ -958,6 +958,7 @@ Module GlobalCode
     ''' becomes the new local copy.
     ''' </summary>
     Public Sub UpdateThesaurus(ByVal info As String(), ByVal progress As ToolStripProgressBar)
+        progress.Maximum = 100
         Dim request As System.Net.WebRequest = System.Net.WebRequest.Create("http://thesaurus-service.example/?action=app_thesauri_download&uniq=" & g_uniq & "&file=" & System.Web.HttpUtility.UrlEncode(info(0)))
         Dim data As New IO.MemoryStream
         Using response As System.Net.WebResponse = request.GetResponse(), source As IO.Stream = response.GetResponseStream()

@@ -44,7 +44,10 @@ Public Class ProtectTests
         End Get
     End Property
 
-    ''' <summary>The runs of bold text in the editor, in order.</summary>
+    ''' <summary>
+    ''' The runs of bold text in the editor, in order, without the space Mono's RTF reader may keep
+    ''' bold after a run.
+    ''' </summary>
     Private Function BoldRuns() As String()
         Dim runs As New List(Of String)
         Dim run As String = ""
@@ -53,11 +56,11 @@ Public Class ProtectTests
             If Doc.artf.SelectionFont.Bold Then
                 run &= Doc.artf.SelectedText
             ElseIf run <> "" Then
-                runs.Add(run)
+                runs.Add(run.TrimEnd)
                 run = ""
             End If
         Next
-        If run <> "" Then runs.Add(run)
+        If run <> "" Then runs.Add(run.TrimEnd)
         Return runs.ToArray
     End Function
 

@@ -43,9 +43,9 @@ Public Class SpinningTests
                      Assert.Contains("fast", lst.Items.Cast(Of String))
 
                      ' The synonym under the mouse: its own synonyms in the status bar.
-                     Dim rect As Rectangle = lst.GetItemRectangle(2)
+                     Dim rect As Rectangle = lst.GetItemRectangle(lst.Items.IndexOf("fast"))
                      Raise(lst, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, rect.X + 2, rect.Y + 2, 0))
-                     Dim item As String = lst.Items(2)
+                     Dim item As String = "fast"
                      Assert.Equal("""" & item & """ has " & (CStr(RenriMex.GlobalCode.g_synonyms(item)).Split("|"c).Length - 1) & " synonyms in the thesaurus.", MainWindow.status.Text)
 
                      lst.SetSelected(lst.Items.IndexOf("fast"), True)

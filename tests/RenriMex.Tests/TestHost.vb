@@ -51,6 +51,8 @@ Public Module TestHost
         Directory.CreateDirectory(ServerData)
         ' Each run keeps the program's data folder (LocalUserAppDataPath) in a folder of its own.
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(ServerData, "appdata"))
+        ' Mono's file dialogs open on the desktop folder, which a clean machine may lack.
+        Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", Directory.CreateDirectory(Path.Combine(ServerData, "desktop")).FullName)
         Dim here As String = AppDomain.CurrentDomain.BaseDirectory
         Server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(here, "StandInServer.exe") & """ " & ServerPort & " ""exe=" & Path.Combine(here, "RenriMex.exe") & """ ""data=" & ServerData & """") With {.UseShellExecute = False})
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & ServerPort)
