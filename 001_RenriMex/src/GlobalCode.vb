@@ -610,12 +610,43 @@ Module GlobalCode
 
 #Region "Publish"
 
+    ''' <summary>
+    ''' POSTs the form-urlencoded data to the url and returns the reply's bytes, or Nothing when the
+    ''' request fails. The credentials are sent only when a user name is given; a1 is not used (its
+    ''' callers pass Nothing).
+    ''' </summary>
     Public Function GetURLDataBin(ByVal a1 As Object, ByVal url As String, ByVal postData As String, Optional ByVal userName As String = "", Optional ByVal password As String = "") As Byte()
-        Throw New NotImplementedException()
+        Dim resp As Net.HttpWebResponse = Nothing
+        Try
+            Dim req As Net.HttpWebRequest = CType(Net.WebRequest.Create(url), Net.HttpWebRequest)
+            Dim data As Byte() = New Text.UTF8Encoding(False).GetBytes(postData)
+            req.Method = "POST"
+            req.ContentType = "application/x-www-form-urlencoded"
+            req.ContentLength = data.Length
+            If userName.Length > 0 Then
+                req.Credentials = New Net.NetworkCredential(userName, password)
+            End If
+            Using s As IO.Stream = req.GetRequestStream()
+                s.Write(data, 0, data.Length)
+            End Using
+
+            resp = CType(req.GetResponse(), Net.HttpWebResponse)
+            Using s As IO.Stream = resp.GetResponseStream(), ms As New IO.MemoryStream()
+                s.CopyTo(ms)
+                Return ms.ToArray()
+            End Using
+        Catch ex As Exception
+            Return Nothing
+        Finally
+            If resp IsNot Nothing Then resp.Close()
+        End Try
     End Function
 
+    ''' <summary>
+    ''' Tells the user that the service no longer takes the login (it answered -1).
+    ''' </summary>
     Public Sub PleaseLogin()
-        Throw New NotImplementedException()
+        MessageBox.Show("Your login is no longer valid.  Please close RenriMex and start it again to log in.", "Please Login", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Sub
 
 #End Region

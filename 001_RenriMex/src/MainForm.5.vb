@@ -919,6 +919,8 @@ Partial Public Class MainForm
                 "&indexspin=" & optionsStruct.NthSynonym.ToString, _
                 "", "")
         End If
+        ' The service answers -1 in place of the articles when the login is not valid.
+        error_response = System.Text.Encoding.UTF8.GetString(response)
 
         If error_response = "-1" Then
             PleaseLogin()

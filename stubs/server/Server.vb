@@ -54,6 +54,14 @@ Module Server
                 reply = Updates.AnswerUpdater(fields)
             Case "updates.example"
                 reply = Updates.AnswerSynonyms(fields)
+            Case "articletool.example"
+                reply = ArticleTool.Answer(fields)
+            Case "spinserver.example"
+                reply = Articles.Answer(fields)
+            Case "blogservice.example"
+                reply = Blogs.Answer(fields)
+            Case "service.example"
+                reply = Content.Answer(fields)
         End Select
 
         Dim data As Byte()
