@@ -66,6 +66,14 @@ Module Server
                 reply = Thesauri.Answer(fields)
             Case "favsync.example", "favorites-api.example"
                 reply = Favorites.Answer(fields)
+            Case "articletool.example"
+                reply = ArticleTool.Answer(fields)
+            Case "spinserver.example"
+                reply = Articles.Answer(fields)
+            Case "blogservice.example"
+                reply = Blogs.Answer(fields)
+            Case "service.example"
+                reply = Content.Answer(fields)
         End Select
 
         Dim data As Byte()
