@@ -281,6 +281,7 @@ Module GlobalCode
         MainForm.tabArticles.SelectedTab = osd.tabPage
         osd.spinTab.spinDoc.UpdateSpinStats(True)
         MainForm.ActiveControl = osd.spinTab.spinDoc.artf
+        If fileName <> "" Then AddRecentFile(fileName)
     End Sub
 
     Public Function CurrentThesaurusInfo() As String()
@@ -381,20 +382,68 @@ Module GlobalCode
 
 #Region "Documents"
 
+    ''' <summary>
+    ''' Restores what the auto-save left from the last run: autosave-project.tbs as the project, then
+    ''' each autosave-&lt;guid&gt;.txt as an unsaved document in a tab of its own (it keeps its guid,
+    ''' so its file goes when it is saved or discarded). True when anything was restored.
+    ''' </summary>
     Public Function AutoSaveCheck() As Boolean
-        Return False
+        Dim restored As Boolean = False
+        Dim folder As String = Application.LocalUserAppDataPath
+        If IO.File.Exists(folder & "\autosave-project.tbs") Then
+            ProjectLoad(folder & "\autosave-project.tbs", True)
+            restored = True
+        End If
+        For Each autoSaved As String In IO.Directory.GetFiles(folder, "autosave-*.txt")
+            Dim osd As OpenSpinDocument = CreateNewOpenSpinDocument(autoSaved, False, False, False)
+            osd.guid = IO.Path.GetFileNameWithoutExtension(autoSaved).Substring("autosave-".Length)
+            osd.tabPage.Name = osd.guid
+            osd.fileName = ""
+            osd.tabPage.Text = "New Document"
+            g_spinDocuments.Add(osd)
+            MainForm.tabArticles.TabPages.Add(osd.tabPage)
+            MainForm.tabArticles.SelectedTab = osd.tabPage
+            osd.spinTab.spinDoc.MarkAsUnsaved(True)
+            restored = True
+        Next
+        Return restored
     End Function
 
+    ''' <summary>
+    ''' Writes the document's spin text to its file (UTF-8), marks it saved, drops its auto-saved
+    ''' copy and puts the file first in the recent files.
+    ''' </summary>
     Public Sub SaveArticleToFile(ByVal osd As OpenSpinDocument)
-        Throw New NotImplementedException()
+        IO.File.WriteAllText(osd.fileName, osd.spinTab.spinDoc.artf.Text)
+        osd.spinTab.spinDoc.LastSavedRTF = osd.spinTab.spinDoc.artf.Rtf
+        If Not osd.projectNode Is Nothing Then osd.projectNode.TextColor = Color.Black
+        If IO.File.Exists(Application.LocalUserAppDataPath & "\autosave-" & osd.guid & ".txt") Then
+            IO.File.Delete(Application.LocalUserAppDataPath & "\autosave-" & osd.guid & ".txt")
+        End If
+        AddRecentFile(osd.fileName)
     End Sub
 
+    ''' <summary>
+    ''' Puts the path first in g_recent_documents (once), keeps as many as the six recent-file
+    ''' buttons show, saves the list and shows it.
+    ''' </summary>
     Public Sub AddRecentFile(ByVal path As String)
-        Throw New NotImplementedException()
+        g_recent_documents.Remove(path)
+        g_recent_documents.Insert(0, path)
+        While g_recent_documents.Count > 6
+            g_recent_documents.RemoveAt(g_recent_documents.Count - 1)
+        End While
+        MainForm.SetRecentDocuments()
+        SaveSettings()
     End Sub
 
+    ''' <summary>
+    ''' Deletes every auto-saved document and project.
+    ''' </summary>
     Public Sub ClearAutoSaveFiles()
-        Throw New NotImplementedException()
+        For Each autoSaved As String In IO.Directory.GetFiles(Application.LocalUserAppDataPath, "autosave-*")
+            IO.File.Delete(autoSaved)
+        Next
     End Sub
 
     Public Function CurrentOpenSpinDocumentIndex() As Integer
@@ -404,68 +453,266 @@ Module GlobalCode
         Return -1
     End Function
 
+    ''' <summary>
+    ''' Copies the selection of the current article, or the whole article when nothing is
+    ''' selected, as the article's own menu does.
+    ''' </summary>
     Public Sub DoClipboardCopy()
-        Throw New NotImplementedException()
+        Dim osd As OpenSpinDocument = CurrentOpenSpinDocument()
+        If osd.isNull OrElse osd.spinTab.spinDoc.artf.Text.Length = 0 Then Exit Sub
+        If osd.spinTab.spinDoc.artf.SelectionLength = 0 Then
+            Clipboard.SetText(osd.spinTab.spinDoc.artf.Text)
+        Else
+            Clipboard.SetText(osd.spinTab.spinDoc.artf.SelectedText)
+        End If
     End Sub
 
+    ''' <summary>
+    ''' Moves the selected word, sentence or paragraph of the current article to the clipboard.
+    ''' </summary>
     Public Sub DoClipboardCut()
-        Throw New NotImplementedException()
+        Dim osd As OpenSpinDocument = CurrentOpenSpinDocument()
+        If osd.isNull OrElse osd.spinTab.spinDoc.artf.SelectionLength = 0 Then Exit Sub
+        Clipboard.SetText(osd.spinTab.spinDoc.artf.SelectedText)
+        osd.spinTab.spinDoc.artf.SelectedText = ""
     End Sub
 
+    ''' <summary>
+    ''' Pastes into the current article as Ctrl+V does.
+    ''' </summary>
     Public Sub DoClipboardPaste()
-        Throw New NotImplementedException()
+        Dim osd As OpenSpinDocument = CurrentOpenSpinDocument()
+        If osd.isNull OrElse Not Clipboard.ContainsText Then Exit Sub
+        osd.spinTab.spinDoc.ClipboardPaste()
+        ShowCurrentSentence(osd.spinTab.spinDoc)
     End Sub
 
+    ''' <summary>
+    ''' Sends the document's spin text to the feedback service (action app_post_article).
+    ''' </summary>
     Public Sub PostToServer(ByVal osd As OpenSpinDocument)
-        Throw New NotImplementedException()
+        EasyHttp.Send("http://feedback.example/", "uniq=" & g_uniq & "&action=app_post_article&article=" & System.Web.HttpUtility.UrlEncode(osd.spinTab.spinDoc.artf.Text), EasyHttp.HTTPMethod.HTTP_POST, "")
     End Sub
 
+    ''' <summary>
+    ''' Sends the spin options the user removed from the document (action app_negative_votes), one
+    ''' "first term|removed|removed" line each; nothing when none were removed.
+    ''' </summary>
     Public Sub PostNegativeVotesToServer(ByVal osd As OpenSpinDocument)
-        Throw New NotImplementedException()
+        Dim votes As Hashtable = osd.spinTab.spinDoc.NegativeVotes
+        If votes.Count = 0 Then Exit Sub
+        Dim lines As New List(Of String)
+        For Each term As String In votes.Keys
+            lines.Add(term & CStr(votes(term)).TrimEnd("|"c))
+        Next
+        EasyHttp.Send("http://feedback.example/", "uniq=" & g_uniq & "&action=app_negative_votes&votes=" & System.Web.HttpUtility.UrlEncode(String.Join(vbLf, lines)), EasyHttp.HTTPMethod.HTTP_POST, "")
     End Sub
 
 #End Region
 
 #Region "Project"
 
+    ''' <summary>
+    ''' The plain-text (*.txt) files of the folder, by name.
+    ''' </summary>
     Public Function GetTextFiles(ByVal folder As String) As IO.FileInfo()
-        Throw New NotImplementedException()
+        Dim files As IO.FileInfo() = New IO.DirectoryInfo(folder).GetFiles("*.txt")
+        Array.Sort(files, Function(a, b) String.Compare(a.Name, b.Name))
+        Return files
     End Function
 
+    ''' <summary>
+    ''' The selected folder of the project tree, the folder of the selected article, or the root
+    ''' when nothing is selected; Nothing when no project is open.
+    ''' </summary>
     Public Function CurrentProjectFolderNode() As Syncfusion.Windows.Forms.Tools.TreeNodeAdv
-        Throw New NotImplementedException()
+        If g_projectRoot Is Nothing Then Return Nothing
+        Dim node As Syncfusion.Windows.Forms.Tools.TreeNodeAdv = MainForm.tvwProject.SelectedNode
+        If node Is Nothing Then Return g_projectRoot
+        If TypeOf node.Tag Is OpenSpinDocument Then Return node.Parent
+        Return node
     End Function
 
+    ''' <summary>
+    ''' Adds a node for the document to the folder, titled from its first line unspun, as the
+    ''' import commands do.
+    ''' </summary>
     Public Function ProjectAddOpenSpinDocument(ByVal osd As OpenSpinDocument, ByVal folder As Syncfusion.Windows.Forms.Tools.TreeNodeAdv) As Syncfusion.Windows.Forms.Tools.TreeNodeAdv
-        Throw New NotImplementedException()
+        Dim node As New Syncfusion.Windows.Forms.Tools.TreeNodeAdv
+        node.LeftImageIndices = {1}
+        If osd.spinTab.spinDoc.artf.Text.Length > 0 Then
+            node.Text = Unspin(osd.spinTab.spinDoc.artf.Lines(0), 0)
+        Else
+            node.Text = "New Document"
+        End If
+        osd.projectNode = node
+        node.Tag = osd
+        folder.Nodes.Add(node)
+        ProjectMarkUnsaved()
+        Return node
     End Function
 
+    ''' <summary>
+    ''' Opens a .tbs project: an XML file whose root element "project" and its "folder" elements
+    ''' (attribute name) hold "article" elements (attributes file and title, the spin text as
+    ''' content). The articles open in tabs only when clicked. An auto-saved project is opened as
+    ''' an unsaved project with no file.
+    ''' </summary>
     Public Sub ProjectLoad(ByVal path As String, ByVal isAutoSave As Boolean)
-        Throw New NotImplementedException()
+        Dim doc As XElement = XElement.Load(path)
+        CreateProject()
+        g_projectRoot.Text = doc.@name
+        ProjectLoadFolder(doc, g_projectRoot)
+        g_projectRoot.ExpandAll()
+        If isAutoSave Then
+            g_projectFilename = ""
+            g_projectSaved = False
+        Else
+            g_projectFilename = path
+            g_projectSaved = True
+        End If
     End Sub
 
+    Private Sub ProjectLoadFolder(ByVal folderElement As XElement, ByVal folder As Syncfusion.Windows.Forms.Tools.TreeNodeAdv)
+        For Each el As XElement In folderElement.Elements
+            If el.Name = "folder" Then
+                Dim node As New Syncfusion.Windows.Forms.Tools.TreeNodeAdv
+                node.Text = el.@name
+                node.Tag = node.Text
+                node.LeftImageIndices = {0}
+                folder.Nodes.Add(node)
+                ProjectLoadFolder(el, node)
+            Else
+                Dim osd As OpenSpinDocument = CreateNewOpenSpinDocument("", False, False, True)
+                osd.fileName = el.@file
+                If osd.fileName <> "" Then osd.tabPage.Text = osd.fileName.Substring(osd.fileName.LastIndexOf("\") + 1)
+                osd.title = el.@title
+                ' Put in uncoded, as an imported file is; tvwProject_Click codes it when opened.
+                osd.spinTab.spinDoc.IgnoreChanges = True
+                osd.spinTab.spinDoc.artf.Text = el.Value
+                osd.spinTab.spinDoc.IgnoreChanges = False
+                osd.spinTab.spinDoc.Unprocessed = True
+                ProjectAddOpenSpinDocument(osd, folder).Text = osd.title
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Makes a new, unsaved project (root Tag "ROOT") in tvwProject, holding the open documents.
+    ''' </summary>
     Public Sub CreateProject()
-        Throw New NotImplementedException()
+        g_projectRoot = New Syncfusion.Windows.Forms.Tools.TreeNodeAdv
+        g_projectRoot.Text = "New Project"
+        g_projectRoot.Tag = "ROOT"
+        g_projectRoot.LeftImageIndices = {0}
+        MainForm.tvwProject.Nodes.Add(g_projectRoot)
+        g_projectFilename = ""
+        For Each osd As OpenSpinDocument In g_spinDocuments
+            ProjectAddOpenSpinDocument(osd, g_projectRoot)
+        Next
+        MainForm.tvwProject.SelectedNode = g_projectRoot
+        g_projectSaved = False
     End Sub
 
+    ''' <summary>
+    ''' Writes the project tree to a .tbs file (format at ProjectLoad). A saved project is not
+    ''' auto-saved; a real save marks it saved, drops its auto-saved copy and puts it first in the
+    ''' recent files.
+    ''' </summary>
     Public Sub SaveProjectToFile(ByVal path As String, ByVal isAutoSave As Boolean)
-        Throw New NotImplementedException()
+        If g_projectRoot Is Nothing OrElse (isAutoSave AndAlso g_projectSaved) Then Exit Sub
+        Dim doc As XElement = ProjectFolderToXml(g_projectRoot)
+        doc.Name = "project"
+        doc.Save(path)
+        If Not isAutoSave Then
+            g_projectSaved = True
+            If IO.File.Exists(Application.LocalUserAppDataPath & "\autosave-project.tbs") Then
+                IO.File.Delete(Application.LocalUserAppDataPath & "\autosave-project.tbs")
+            End If
+            AddRecentFile(path)
+        End If
     End Sub
 
+    Private Function ProjectFolderToXml(ByVal folder As Syncfusion.Windows.Forms.Tools.TreeNodeAdv) As XElement
+        Dim el As New XElement("folder", New XAttribute("name", folder.Text))
+        For Each node As Syncfusion.Windows.Forms.Tools.TreeNodeAdv In folder.Nodes
+            If TypeOf node.Tag Is OpenSpinDocument Then
+                Dim osd As OpenSpinDocument = node.Tag
+                el.Add(New XElement("article", New XAttribute("file", If(osd.fileName, "")), New XAttribute("title", node.Text), osd.spinTab.spinDoc.artf.Text))
+            Else
+                el.Add(ProjectFolderToXml(node))
+            End If
+        Next
+        Return el
+    End Function
+
+    ''' <summary>
+    ''' Runs before the timer writes autosave-project.tbs; the status bar tells of it while the
+    ''' project holds unsaved changes (a saved project is not auto-saved).
+    ''' </summary>
     Public Sub AutoSaveProject(ByVal root As Syncfusion.Windows.Forms.Tools.TreeNodeAdv)
-        Throw New NotImplementedException()
+        If Not root Is Nothing AndAlso Not g_projectSaved Then MainForm.status.Text = "Auto-Saved."
     End Sub
 
     Public Sub ProjectMarkUnsaved()
-        Throw New NotImplementedException()
+        If Not g_projectRoot Is Nothing Then g_projectSaved = False
     End Sub
 
+    ''' <summary>
+    ''' Settles the open work before it is cleared, with the prompts of the exit: changed documents,
+    ''' then an unsaved project. False when the user cancels a prompt or a save dialog.
+    ''' </summary>
     Public Function SaveDocsAndProject() As Boolean
-        Throw New NotImplementedException()
+        Dim result As DialogResult
+        Dim hasChanges As Boolean = False
+        For Each osd As OpenSpinDocument In g_spinDocuments
+            If osd.spinTab.spinDoc.HasChanges Then
+                hasChanges = True
+                Exit For
+            End If
+        Next
+
+        If hasChanges Then
+            result = MessageBox.Show("There are open documents with unsaved changes.  Would you like to save these documents first?", "Unsaved Changes", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+            If result = DialogResult.Cancel Then Return False
+            If result = DialogResult.Yes Then
+                For Each osd As OpenSpinDocument In g_spinDocuments.ToArray
+                    If osd.spinTab.spinDoc.HasChanges Then
+                        MainForm.SaveDocument(osd)
+                        If osd.spinTab.spinDoc.HasChanges Then Return False
+                    End If
+                Next
+            Else
+                ClearAutoSaveFiles()
+            End If
+        End If
+
+        If Not g_projectRoot Is Nothing AndAlso Not g_projectSaved Then
+            result = MessageBox.Show("The current project has not been saved.  Would you like to save it first?", "Unsaved Changes", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+            If result = DialogResult.Cancel Then Return False
+            If result = DialogResult.Yes Then
+                MainForm.SaveCurrentProject()
+                If Not g_projectSaved Then Return False
+            Else
+                ClearAutoSaveFiles()
+            End If
+        End If
+        Return True
     End Function
 
+    ''' <summary>
+    ''' Closes every document tab without prompts and closes the project.
+    ''' </summary>
     Public Sub ClearDocsAndProject()
-        Throw New NotImplementedException()
+        For Each osd As OpenSpinDocument In g_spinDocuments.ToArray
+            g_spinDocuments.Remove(osd)
+            osd.tabPage.Close()
+        Next
+        g_currentSpinDocument = Nothing
+        If Not g_projectRoot Is Nothing Then MainForm.tvwProject.Nodes.Remove(g_projectRoot)
+        g_projectRoot = Nothing
+        g_projectFilename = ""
+        g_projectSaved = True
     End Sub
 
     ''' <summary>
@@ -478,8 +725,44 @@ Module GlobalCode
         Return -1
     End Function
 
+    ''' <summary>
+    ''' The text with every spin, nested ones too, replaced by its option idx (0 is the first; the
+    ''' last option when there are fewer): Unspin("{Big|Large} {dog|hound}", 0) is "Big dog". An
+    ''' unclosed spin is left as it is.
+    ''' </summary>
     Public Function Unspin(ByVal txt As String, ByVal idx As Integer) As String
-        Throw New NotImplementedException()
+        Dim result As New System.Text.StringBuilder
+        Dim i As Integer = 0
+        While i < txt.Length
+            If txt(i) <> "{"c Then
+                result.Append(txt(i))
+                i += 1
+                Continue While
+            End If
+            Dim options As New List(Of String)
+            Dim depth As Integer = 1
+            Dim start As Integer = i + 1
+            Dim j As Integer = i + 1
+            While j < txt.Length AndAlso depth > 0
+                If txt(j) = "{"c Then
+                    depth += 1
+                ElseIf txt(j) = "}"c Then
+                    depth -= 1
+                    If depth = 0 Then options.Add(txt.Substring(start, j - start))
+                ElseIf txt(j) = "|"c AndAlso depth = 1 Then
+                    options.Add(txt.Substring(start, j - start))
+                    start = j + 1
+                End If
+                j += 1
+            End While
+            If depth > 0 Then
+                result.Append(txt.Substring(i))
+                Exit While
+            End If
+            result.Append(Unspin(options(Math.Min(idx, options.Count - 1)), idx))
+            i = j
+        End While
+        Return result.ToString
     End Function
 
 #End Region

@@ -23,9 +23,9 @@ Partial Public Class MainForm
             Me.cboArticleFont.Items.Add(fontName)
         Next fontName
 
-        ' These defaults are set before any document tab is opened.
-        Me.cboArticleFont.Text = "Segoe UI"
-        Me.cboArticleFontSize.Text = "11"
+        ' The saved font and size are set before any document tab is opened.
+        Me.cboArticleFont.Text = g_settings("article_font")
+        Me.cboArticleFontSize.Text = g_settings("article_font_size")
 
         'Open a new document.
         Dim autoSaved As Boolean
@@ -147,6 +147,7 @@ Partial Public Class MainForm
                     Dim result As System.Windows.Forms.DialogResult
                     result = MessageBox.Show("This document has unsaved changes.  Would you like to save the document now?", "Unsaved Changes", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                     If result = Windows.Forms.DialogResult.Cancel Then
+                        args.Cancel = True
                         Exit Sub
                     ElseIf result = System.Windows.Forms.DialogResult.Yes Then
                         SaveDocument(doc)

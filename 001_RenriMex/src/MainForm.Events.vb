@@ -20,6 +20,7 @@ Partial Public Class MainForm
 
             tnNewFolder = New Syncfusion.Windows.Forms.Tools.TreeNodeAdv
             tnNewFolder.Text = openFolder.SelectedPath.Substring(openFolder.SelectedPath.LastIndexOf("\") + 1)
+            tnNewFolder.Tag = tnNewFolder.Text
             tnNewFolder.LeftImageIndices = {0}
             curNode.Nodes.Add(tnNewFolder)
 
@@ -91,9 +92,9 @@ Partial Public Class MainForm
             If MessageBox.Show("Are you sure you want to remove the selected article(s) from this project?  The file(s) will not be deleted, but this action cannot be undone!", "Remove Files", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question) = DialogResult.Yes Then
                 If TypeOf tvwProject.SelectedNode.Tag Is String Then
                     If tvwProject.SelectedNode.Tag <> "ROOT" Then
-                        For Each tnodeObj In projectFolder.Parent.Nodes
-                            If TypeOf projectFolder.Tag Is OpenSpinDocument Then
-                                osdObj = projectFolder.Tag
+                        For Each tnodeObj In projectFolder.Nodes
+                            If TypeOf tnodeObj.Tag Is OpenSpinDocument Then
+                                osdObj = tnodeObj.Tag
                                 If g_spinDocuments.Contains(osdObj) Then
                                     g_spinDocuments.Remove(osdObj)
                                     osdObj.tabPage.Close()
@@ -378,7 +379,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub SaveCurrentProject()
+    Friend Sub SaveCurrentProject()
         If g_projectFilename = "" Then
             If saveProject.ShowDialog = Windows.Forms.DialogResult.Cancel Then
                 Exit Sub

@@ -170,14 +170,14 @@ Partial Public Class SpinDocument
             Dim insertIdx As Integer
             If selectedText Then
                 insertIdx = Me.artf.SelectionStart
-                ' The fragment ends with "\par", CRLF, "}", CRLF, which is 9 characters. Cutting
-                ' them and closing with "}" keeps the insert from adding a paragraph break after
-                ' the selection.
-                If rtfWorking.Rtf.EndsWith("\par" & vbCrLf & "}" & vbCrLf) Then
+                ' The fragment ends with "\par", a line break, "}" and a line break (CRLF on Windows,
+                ' LF under Mono). Cutting them and closing with "}" keeps the insert from adding a
+                ' paragraph break after the selection.
+                If rtfWorking.Rtf.EndsWith("\par" & Environment.NewLine & "}" & Environment.NewLine) Then
                     If trimSpace Then
-                        artf.SelectedRtf = rtfWorking.Rtf.Substring(0, rtfWorking.Rtf.Length - 9).Trim & "}"
+                        artf.SelectedRtf = rtfWorking.Rtf.Substring(0, rtfWorking.Rtf.LastIndexOf("\par")).Trim & "}"
                     Else
-                        artf.SelectedRtf = rtfWorking.Rtf.Substring(0, rtfWorking.Rtf.Length - 9) & "}"
+                        artf.SelectedRtf = rtfWorking.Rtf.Substring(0, rtfWorking.Rtf.LastIndexOf("\par")) & "}"
 
                     End If
                 Else
@@ -387,9 +387,9 @@ Partial Public Class SpinDocument
         End If
         codedTxt.Append("\cf1 ")
 
-        ' The emptied rtfWorking holds a single "\par" plus CRLF in its RTF. Replacing it splices
-        ' the colour table and coded text into a valid document.
-        tmptxt = rtfWorking.Rtf.Replace("\par" & ControlChars.CrLf, codedTxt.ToString)
+        ' The emptied rtfWorking holds a single "\par" plus a line break (the platform's) in its
+        ' RTF. Replacing it splices the colour table and coded text into a valid document.
+        tmptxt = rtfWorking.Rtf.Replace("\par" & Environment.NewLine, codedTxt.ToString)
         rtfWorking.Rtf = tmptxt
     End Sub
 

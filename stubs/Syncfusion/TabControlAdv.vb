@@ -37,6 +37,13 @@ Namespace Syncfusion.Windows.Forms.Tools
         Public Property TabStyle As Type
         Public Property ThemesEnabled As Boolean
 
+        ' Mono's TabControl takes the focus while its last page is being removed, before it clears
+        ' its selection; there is then no page to enter.
+        Protected Overrides Sub OnEnter(e As EventArgs)
+            If TabCount = 0 Then Return
+            MyBase.OnEnter(e)
+        End Sub
+
         Private Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
 

@@ -54,6 +54,8 @@ Module Server
                 reply = Updates.AnswerUpdater(fields)
             Case "updates.example"
                 reply = Updates.AnswerSynonyms(fields)
+            Case "feedback.example"
+                reply = Feedback.Answer(fields)
         End Select
 
         Dim data As Byte()
