@@ -37,10 +37,10 @@ Namespace Syncfusion.Windows.Forms.Tools
         Public Property TabStyle As Type
         Public Property ThemesEnabled As Boolean
 
-        ' Mono's TabControl takes the focus while its last page is being removed, before it clears
-        ' its selection; there is then no page to enter.
+        ' Mono's TabControl takes the focus while a page is being removed, before it moves its
+        ' selection; when the selected page was the last one there is then no page to enter.
         Protected Overrides Sub OnEnter(e As EventArgs)
-            If TabCount = 0 Then Return
+            If SelectedIndex >= TabCount Then Return
             MyBase.OnEnter(e)
         End Sub
 
