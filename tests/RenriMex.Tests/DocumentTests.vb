@@ -178,6 +178,7 @@ Public Class DocumentTests
     Public Sub AutoSaveIsRestoredAtStartAndDiscardedWithNo()
         Dim autoSaved As String = Nothing
         OnUI(Sub()
+                 ClearAutoSaveFiles()
                  Assert.False(AutoSaveCheck())
                  MainWindow.toolNew_ButtonClick(Nothing, EventArgs.Empty)
                  Current.spinTab.spinDoc.AddCodedTextFast("Keep {this|that}", False, False, True)
