@@ -74,6 +74,8 @@ Module Server
                 reply = Blogs.Answer(fields)
             Case "service.example"
                 reply = Content.Answer(fields)
+            Case "feedback.example"
+                reply = Feedback.Answer(fields)
         End Select
 
         Dim data As Byte()
