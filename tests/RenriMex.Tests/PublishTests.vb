@@ -158,6 +158,14 @@ Public Class PublishTests
                  Assert.Equal("4 Words", compare.Window.lblWords2.Text)
                  Assert.Equal("The Two Articles Are 100% Unique", compare.Window.lblUnique.Text)
                  Assert.Equal("one two three four", compare.Window.rtf2.Text)
+                 ' A run shared up to the end keeps its last mark, and a last word is not written twice.
+                 For Each texts As String() In {New String() {"A fast brown fox jumps over the sleepy cat.", "The fast red dog jumps over the sleepy cat."},
+                                                New String() {"xx one two three four five six", "yy one two three four five six"}}
+                     compare.Window.rtf1.Text = texts(0)
+                     compare.Window.rtf2.Text = texts(1)
+                     Click(compare.Window, "Compare")
+                     Assert.Equal(texts, {compare.Window.rtf1.Text, compare.Window.rtf2.Text})
+                 Next
              End Sub)
         compare.Finish()
     End Sub

@@ -63,9 +63,19 @@ Public Class StartTests
                  Assert.Equal(MainWindow.cboFontList.Items.Cast(Of String), MainWindow.cboArticleFont.Items.Cast(Of String))
                  Assert.Equal(RenriMex.GlobalCode.g_protected.Keys.Cast(Of String).First, MainWindow.cboProtectedCategory.Items(0))
                  Assert.Equal(0, MainWindow.cboProtectedCategory.SelectedIndex)
-                 ' No saved layout on a first start: the ribbon shows its first tab, the panels stay hidden.
-                 Assert.False(File.Exists(Application.LocalUserAppDataPath & "/tbscustomdata"))
+                 ' The layout the window keeps (its m_app file) comes back as it was saved; with no file
+                 ' the ribbon keeps its first tab.
+                 Dim state As Object = GetType(RenriMex.MainForm).GetField("m_app", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(MainWindow)
+                 File.Delete(Application.LocalUserAppDataPath & "/tbscustomdata")
+                 MainWindow.ribbonControl.LoadState(state)
                  Assert.Same(MainWindow.toolTabSpinTools, MainWindow.ribbonControl.SelectedTab)
+                 MainWindow.ribbonControl.SelectedTab = MainWindow.toolTabPublish
+                 MainWindow.ribbonControl.SaveState(state)
+                 state.PersistNow()
+                 MainWindow.ribbonControl.SelectedTab = MainWindow.toolTabSpinTools
+                 MainWindow.ribbonControl.LoadState(state)
+                 Assert.Same(MainWindow.toolTabPublish, MainWindow.ribbonControl.SelectedTab)
+                 MainWindow.ribbonControl.SelectedTab = MainWindow.toolTabSpinTools
              End Sub)
         Dim shown As String = Nothing
         Expect(Function(f) TypeOf f Is RenriMex.ChangeLog, Sub(f)

@@ -36,6 +36,7 @@ Public Module TestHost
     Public MainWindow As RenriMex.MainForm
 
     Private m_ui As Control
+    Private m_uiFailure As Exception
     Private m_expected As New List(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
 
     ''' <summary>
@@ -66,10 +67,18 @@ Public Module TestHost
             End Try
         Next
 
+        ' Mono's engineless browser stops whenever a browser is disposed, as its list of bound browsers, which
+        ' nothing fills, is then empty; a browser made before that and not yet used then fails each navigation
+        ' and refresh (on Windows none does). One entry in that list keeps it going for the whole run.
+        Dim engine As Type = Type.GetType("Mono.NullBrowser.Base, Mono.WebBrowser, Version=4.0.0.0, Culture=neutral, PublicKeyToken=0738eb9f132ed756")
+        CType(engine.GetField("boundControls", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), Hashtable).Add(engine, engine)
+
         Dim ready As New Threading.ManualResetEvent(False)
         Dim ui As New Threading.Thread(
             Sub()
                 m_ui = New Control()
+                ' Unhandled there, Mono's Windows Forms closes every window; the test that caused it fails instead.
+                AddHandler Application.ThreadException, Sub(o, a) m_uiFailure = a.Exception
                 m_ui.CreateControl()
                 Dim watch As New Timer With {.Interval = 100}
                 AddHandler watch.Tick, AddressOf AnswerExpected
@@ -98,12 +107,14 @@ Public Module TestHost
                  Expect(Function(f) TypeOf f Is RenriMex.Login, Sub(f) f.Close())
                  Answer("Synonyms Db", "OK")
                  MainWindow.Show()
+                 ' The database comes on a thread of its own that shows a window of its own; two threads
+                 ' drawing at once can crash Mono's X11 client, so this thread waits without drawing.
+                 Dim waited As Integer = 0
+                 While CStr(RenriMex.GlobalCode.g_settings("syns_db_date")) = "" AndAlso waited < 600
+                     Threading.Thread.Sleep(100)
+                     waited += 1
+                 End While
              End Sub)
-        Dim waited As Integer = 0
-        While CStr(RenriMex.GlobalCode.g_settings("syns_db_date")) = "" AndAlso waited < 600
-            Threading.Thread.Sleep(100)
-            waited += 1
-        End While
         ' The database thread saves the settings on the UI thread last.
         OnUI(Sub() Application.DoEvents())
     End Sub
@@ -120,6 +131,7 @@ Public Module TestHost
                             failure = ex
                         End Try
                     End Sub)
+        If failure Is Nothing Then failure = Threading.Interlocked.Exchange(m_uiFailure, Nothing)
         If failure IsNot Nothing Then Throw New Exception(failure.ToString, failure)
     End Sub
 

@@ -4,13 +4,14 @@ Public Class UpdaterTests
     <Fact>
     Public Sub DownloadGivesTheServedProgram()
         Dim program As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RenriMex.exe")
-        Dim served As Byte() = New RenriMexUpdater.MainForm().GetURLDataBin("http://vendor.example/", "action=app_download_exe")
+        Dim served As Byte() = Nothing
+        OnUI(Sub() served = New RenriMexUpdater.MainForm().GetURLDataBin("http://vendor.example/", "action=app_download_exe"))
         Assert.Equal(File.ReadAllBytes(program), served)
     End Sub
 
     <Fact>
     Public Sub DownloadOfAFailedRequestIsNothing()
-        Assert.Null(New RenriMexUpdater.MainForm().GetURLDataBin("http://vendor.example/", "action=app_no_such_action"))
+        OnUI(Sub() Assert.Null(New RenriMexUpdater.MainForm().GetURLDataBin("http://vendor.example/", "action=app_no_such_action")))
     End Sub
 
     <Fact>
