@@ -23,7 +23,8 @@ Namespace Keyoti.RapidSpell
             Set(value As String)
                 Dim last As Integer = If(value Is Nothing, -1, value.LastIndexOf("\par"))
                 If last > -1 AndAlso value.Substring(last + 4).Trim() = "}" Then value = value.Substring(0, last) & "}"
-                MyBase.Rtf = EscapeUnicode(value)
+                MyBase.Rtf = WidenSingleRuns(EscapeUnicode(value))
+                RemoveWideners()
             End Set
         End Property
 
@@ -32,9 +33,121 @@ Namespace Keyoti.RapidSpell
                 Return MyBase.SelectedRtf
             End Get
             Set(value As String)
-                MyBase.SelectedRtf = EscapeUnicode(value)
+                DeleteSelection()
+                MyBase.SelectedRtf = WidenSingleRuns(EscapeUnicode(value))
+                RemoveWideners()
             End Set
         End Property
+
+        Public Overrides Property SelectedText As String
+            Get
+                Return MyBase.SelectedText
+            End Get
+            Set(value As String)
+                ' As in the Windows control, the new text takes the format of the first character it replaces.
+                Dim start As Integer = SelectionStart
+                Dim length As Integer = SelectionLength
+                Dim colour As Color
+                Dim face As Font = Nothing
+                m_deleting = True
+                If length > 0 Then
+                    [Select](start, 1)
+                    colour = SelectionColor
+                    face = SelectionFont
+                    [Select](start, length)
+                End If
+                DeleteSelection()
+                m_deleting = True
+                MyBase.SelectedText = value
+                If face IsNot Nothing AndAlso Not String.IsNullOrEmpty(value) Then
+                    [Select](start, value.Length)
+                    MyBase.SelectionColor = colour
+                    MyBase.SelectionFont = face
+                End If
+                [Select](start + If(value, "").Length, 0)
+                m_deleting = False
+                OnTextChanged(EventArgs.Empty)
+            End Set
+        End Property
+
+        ' Mono's document does not move the style run that follows a deletion which begins in one run
+        ' and ends just where a later run ends: that run then reaches past the end of the text, and
+        ' painting throws (LineTag.Width, LineTag.Draw). A deletion that ends inside a run is right, so
+        ' the selection's last run first gets one more character, which is then deleted on its own.
+        ' The program hears only of the replacement, as from the Windows control.
+        Private m_deleting As Boolean
+
+        Private Sub DeleteSelection()
+            Dim start As Integer = SelectionStart
+            Dim length As Integer = SelectionLength
+            If length = 0 Then Exit Sub
+            m_deleting = True
+            [Select](start + length, 0)
+            MyBase.SelectedText = Widener
+            [Select](start, length)
+            MyBase.SelectedText = ""
+            m_deleting = False
+            RemoveWideners()
+        End Sub
+
+        ' Mono's reader adds each run of text at the end of its line through the run before the last
+        ' one, so a run of one character takes the format of the run before it (a nested spin's brace
+        ' shows in its parent's colour). Each such run is read with a DEL after it, deleted once read.
+        Private Const Widener As Char = ChrW(127)
+        Private Shared ReadOnly m_singleRun As New System.Text.RegularExpressions.Regex("((?>\\[a-z]+-?\d* ?)|[{}])(\\[{}\\]|\\'[0-9a-f]{2}|[^\\{};\r\n])(?=\\[a-z]|[{}])")
+
+        Private Shared Function WidenSingleRuns(ByVal rtf As String) As String
+            Return If(rtf Is Nothing, Nothing, m_singleRun.Replace(rtf, "$1$2" & Widener))
+        End Function
+
+        Private Sub RemoveWideners()
+            Dim txt As String = Text
+            Dim start As Integer = SelectionStart
+            Dim finish As Integer = start + SelectionLength
+            Dim removed, before, within As Integer
+            m_deleting = True
+            For at As Integer = 0 To txt.Length - 1
+                If txt(at) = Widener Then
+                    [Select](at - removed, 1)
+                    MyBase.SelectedText = ""
+                    removed += 1
+                    If at < start Then
+                        before += 1
+                    ElseIf at < finish Then
+                        within += 1
+                    End If
+                End If
+            Next
+            ' Selecting again also sets Mono's remembered selection length, which a replacement leaves as it was.
+            [Select](start - before, finish - start - within)
+            m_deleting = False
+        End Sub
+
+        ' Keys that delete or type over a selection take the same way (Mono's Cut deletes as they do).
+        Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
+            MyBase.OnKeyDown(e)
+            If Not e.Handled AndAlso (e.KeyCode = Keys.Delete OrElse (e.Control AndAlso e.KeyCode = Keys.X)) AndAlso SelectionLength > 0 AndAlso Not [ReadOnly] Then
+                If e.Shift OrElse e.Control Then Copy()
+                SelectedText = ""
+                e.Handled = True
+            End If
+        End Sub
+
+        Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
+            MyBase.OnKeyPress(e)
+            If Not e.Handled AndAlso (e.KeyChar >= " "c OrElse e.KeyChar = vbBack OrElse e.KeyChar = vbCr) AndAlso SelectionLength > 0 AndAlso Not [ReadOnly] Then
+                SelectedText = ""
+                e.Handled = (e.KeyChar = vbBack OrElse AscW(e.KeyChar) = 127)
+            End If
+        End Sub
+
+        Protected Overrides Sub OnTextChanged(e As EventArgs)
+            If Not m_deleting Then MyBase.OnTextChanged(e)
+        End Sub
+
+        Protected Overrides Sub OnSelectionChanged(e As EventArgs)
+            If Not m_deleting Then MyBase.OnSelectionChanged(e)
+        End Sub
 
         Private Shared Function EscapeUnicode(ByVal value As String) As String
             If value Is Nothing Then Return Nothing

@@ -139,4 +139,54 @@ Public Class StartTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub SpinTextTypedKeyByKeyStaysWholeColouredAndPaints()
+        OnUI(Sub()
+                 RenriMex.GlobalCode.OpenFileInNewTab("", False, False)
+                 Dim doc As RenriMex.SpinDocument = RenriMex.GlobalCode.CurrentOpenSpinDocument().spinTab.spinDoc
+                 Try
+                     Dim text As String = "The {quick|fast} dog {ran|{sprinted|dashed}} home."
+                     doc.artf.Focus()
+                     For Each c As Char In text
+                         TypeKey(doc.artf, c)
+                         doc.artf.Refresh()
+                     Next
+                     Assert.Equal(text, doc.artf.Text)
+                     Dim levels As Color() = RenriMex.GlobalCode.g_lvlColors
+                     Dim colourAt = Function(at As Integer)
+                                        doc.artf.Select(at, 1)
+                                        Return doc.artf.SelectionColor.ToArgb
+                                    End Function
+                     Assert.Equal(levels(1).ToArgb, colourAt(text.IndexOf("{ran")))
+                     Assert.Equal(levels(2).ToArgb, colourAt(text.IndexOf("{sprinted")))
+                     Assert.Equal(levels(1).ToArgb, colourAt(text.IndexOf("} home")))
+                     Assert.Equal(levels(0).ToArgb, colourAt(text.IndexOf("home")))
+
+                     ' Lower Case of a spin run, then the whole text selected and deleted with the key.
+                     doc.artf.Select(text.IndexOf("{ran"), "{ran|{sprinted|dashed}} home".Length)
+                     doc.MnuLowerCaseClick(Nothing, EventArgs.Empty)
+                     doc.artf.Refresh()
+                     Assert.Equal(text, doc.artf.Text)
+                     doc.artf.SelectAll()
+                     TypeKey(doc.artf, ChrW(0), Keys.Delete)
+                     doc.artf.Refresh()
+                     Assert.Equal("", doc.artf.Text)
+                 Finally
+                     doc.HasChanges = False
+                     doc.OpenSpinDocument.tabPage.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Sends a key to the editor as the keyboard does: key down, its character, key up.
+    ''' </summary>
+    Private Sub TypeKey(ByVal box As Control, ByVal c As Char, Optional ByVal key As Keys = Keys.None)
+        If key = Keys.None Then key = If(c = "{"c, Keys.OemOpenBrackets, If(c = "}"c, Keys.OemCloseBrackets, If(c = "|"c, Keys.OemPipe, If(c = "."c, Keys.OemPeriod, CType(AscW(Char.ToUpper(c)), Keys)))))
+        Dim send As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        send.Invoke(box, New Object() {Message.Create(box.Handle, &H100, CType(key, IntPtr), IntPtr.Zero)})
+        If c <> ChrW(0) Then send.Invoke(box, New Object() {Message.Create(box.Handle, &H102, CType(AscW(c), IntPtr), IntPtr.Zero)})
+        send.Invoke(box, New Object() {Message.Create(box.Handle, &H101, CType(key, IntPtr), IntPtr.Zero)})
+    End Sub
+
 End Class
