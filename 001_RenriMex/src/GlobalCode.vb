@@ -1499,8 +1499,7 @@ Module GlobalCode
     ''' </summary>
     Public Sub LoadThesaurus(ByVal description As String)
         Dim info As String() = GetThesaurusInfo(description)
-        ' A thesaurus added in the Thesaurus window is listed once the window closes; until then
-        ' g_synonyms already holds what it added.
+        ' A description that is not listed leaves g_synonyms as it is.
         If info(1) <> description Then Exit Sub
         If IO.File.Exists(ThesaurusFile(info)) Then
             g_synonyms = ParseCustomThesaurus(IO.File.ReadAllText(ThesaurusFile(info), System.Text.Encoding.Default))

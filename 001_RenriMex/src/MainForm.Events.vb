@@ -237,7 +237,7 @@ Partial Public Class MainForm
                 'it's an imported thesaurus, so we can just rebuild the synonyms for the changed root
                 newList = root.ToLower
                 For Each str In lstSyns.Items
-                    If str <> "(blank)" AndAlso str.ToLower <> root.ToLower Then
+                    If str <> "(blank)" AndAlso str.ToLower <> root.ToLower AndAlso str.IndexOf(" | ") = -1 Then
                         newList = newList & "|" & str.ToLower
                     End If
                 Next
@@ -299,7 +299,7 @@ Partial Public Class MainForm
                 If osd.spinTab.spinDoc.artf.Text.Length = 0 Then
                     osd.spinTab.spinDoc.AddCodedTextFast(dlgGen.rtfContent.Text, False, False, True)
                 Else
-                    osd.spinTab.spinDoc.AddCodedTextFast(vbNewLine & vbNewLine & dlgGen.rtfContent.Text, False, False, True)
+                    osd.spinTab.spinDoc.AddCodedTextFast(osd.spinTab.spinDoc.artf.Text & vbNewLine & vbNewLine & dlgGen.rtfContent.Text, False, False, True)
                 End If
                 status.Text = "Content imported."
             Else

@@ -30,7 +30,7 @@ Public Class NestedFlowList
     If Me.lstSyns.SelectedItems.Count > 1 Then
       spinText.Append("{")
       For i As Integer = 0 To Me.lstSyns.SelectedItems.Count - 1
-        spinText.Append(Me.lstSyns.SelectedItems.Item(i))
+        If Me.lstSyns.SelectedItems.Item(i) <> "(blank)" Then spinText.Append(Me.lstSyns.SelectedItems.Item(i))
         If i < Me.lstSyns.SelectedItems.Count - 1 Then
           spinText.Append("|")
         End If

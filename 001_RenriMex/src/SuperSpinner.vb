@@ -245,6 +245,7 @@ Public Class SuperSpinner
 
         Me.m_rewrites = New ArrayList()
         Me.m_original = ""
+        Me.m_fileName = ""
         Me.rtfOriginal.Text = ""
         Me.rtfSpun.Text = ""
         Me.tabSuperSpinner.SelectedTab = Me.tabOriginal
@@ -362,7 +363,7 @@ Public Class SuperSpinner
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
         Dim sd As OpenSpinDocument = GlobalCode.CurrentOpenSpinDocument()
         If Not sd Is Nothing Then
-            If sd.isNull AndAlso sd.spinTab.spinDoc.artf.Text = "" Then
+            If Not sd.isNull AndAlso sd.spinTab.spinDoc.artf.Text = "" Then
                 sd.spinTab.spinDoc.artf.Text = ""
                 sd.spinTab.spinDoc.AddCodedTextFast(Me.rtfSpun.Text, False, False, True)
             Else

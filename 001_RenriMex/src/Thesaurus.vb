@@ -125,6 +125,7 @@ Public Class Thesaurus
                         lvi = Me.lvwThesaurus.Items.Add("")
                         lvi.SubItems.Add(szDescription)
                         lvi.Tag = New String() {OpenFile.FileName, szDescription, "-1", "0", "0", "0"}
+                        g_thesauri.Add(String.Join("|", CType(lvi.Tag, String())))
                         lvi.BackColor = Color.Gold
                         lvi.ImageIndex = 1
                     End If
@@ -241,6 +242,7 @@ Public Class Thesaurus
                 lvi = Me.lvwThesaurus.Items.Add("")
                 lvi.SubItems.Add(szDescription)
                 lvi.Tag = New String() {SaveFile.FileName, szDescription, "-1", "0", "0", "0"}
+                g_thesauri.Add(String.Join("|", CType(lvi.Tag, String())))
                 lvi.BackColor = Color.Gold
                 lvi.ImageIndex = 1
 

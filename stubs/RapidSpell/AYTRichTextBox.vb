@@ -86,6 +86,12 @@ Namespace Keyoti.RapidSpell
             Return at
         End Function
 
+        ' As the Windows control does, a point to the right of or below the end of the text gives the
+        ' index of its last character (Mono's gives the text's length).
+        Public Overrides Function GetCharIndexFromPosition(pt As Point) As Integer
+            Return Math.Min(MyBase.GetCharIndexFromPosition(pt), Math.Max(TextLength - 1, 0))
+        End Function
+
     End Class
 
 End Namespace

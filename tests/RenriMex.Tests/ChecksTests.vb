@@ -329,10 +329,12 @@ Public Class ChecksTests
                  spinner.btnCopy.PerformClick()
                  Assert.Equal(spinner.rtfSpun.Text, Clipboard.GetText())
 
+                 ' A blank open article takes the spun text.
+                 RenriMex.GlobalCode.OpenFileInNewTab("", False, False)
+                 m_doc = RenriMex.GlobalCode.CurrentOpenSpinDocument()
                  tabs = MainWindow.tabArticles.TabPages.Count
                  spinner.btnImport.PerformClick()
-                 m_doc = RenriMex.GlobalCode.CurrentOpenSpinDocument()
-                 Assert.Equal(tabs + 1, MainWindow.tabArticles.TabPages.Count)
+                 Assert.Equal(tabs, MainWindow.tabArticles.TabPages.Count)
                  Assert.Equal(spun, m_doc.spinTab.spinDoc.artf.Text.Replace(vbCr, ""))
              End Sub)
         ' Closing asks twice: once from the menu, once as the window closes.
@@ -365,6 +367,7 @@ Public Class ChecksTests
                  Assert.True(spinner.m_saved)
                  spinner.mnuFileNew.PerformClick()
                  Assert.Equal("", spinner.rtfOriginal.Text)
+                 Assert.Equal("", spinner.m_fileName)
                  Assert.Equal(0, spinner.cboParagraph.Items.Count)
              End Sub)
         Assert.True(IO.File.Exists(ssd))

@@ -402,6 +402,18 @@ Public Class PublishTests
                      Assert.Equal("Content imported.", MainWindow.status.Text)
                  End Sub)
 
+            ' Into an article that has text, the content comes after it.
+            gen = New Dialog(Of RenriMex.ContentGenerator)(Sub() MainWindow.toolContentGenerator.PerformClick())
+            Dim more As String = ""
+            OnUI(Sub()
+                     gen.Window.txtKeywords.Text = "pond"
+                     Click(gen.Window, "Generate")
+                     more = gen.Window.rtfContent.Text
+                     Click(gen.Window, "Import")
+                 End Sub)
+            gen.Finish()
+            OnUI(Sub() Assert.Equal((content & vbLf & vbLf & more).Replace(vbCr, ""), doc.spinTab.spinDoc.artf.Text.Replace(vbCr, "").TrimEnd(ChrW(10))))
+
             ' The suggestions saved on leaving come back the next time.
             gen = New Dialog(Of RenriMex.ContentGenerator)(Sub() MainWindow.toolContentGenerator.PerformClick())
             OnUI(Sub()

@@ -157,6 +157,12 @@ Public Class SpinningTests
                      Dim second As String = synonyms()(0).Text
                      synonyms()(0).PerformClick()
                      Assert.Equal("The {quick|" & first & "|" & second & "} dog.", doc.artf.Text)
+
+                     ' Opened with the pointer below and right of the end of the text, it finds no word there.
+                     doc.artf.Select(0, 0)
+                     Cursor.Position = doc.artf.PointToScreen(New Point(doc.artf.ClientSize.Width - 5, doc.artf.ClientSize.Height - 2))
+                     menu.Show(doc.artf, New Point(10, 10))
+                     Assert.False(menu.Items("mnuProtectWord").Visible)
                  Finally
                      Raise(doc.artf, "OnKeyDown", New KeyEventArgs(Keys.Escape))
                      CloseArticle(doc)
@@ -255,6 +261,9 @@ Public Class SpinningTests
                      FindControls(Of TextBox)(column).Single.Text = "dashed"
                      Click(column, "Add")
                      Assert.Equal("The dog {ran|sprinted|dashed} home.", doc.artf.Text)
+                     ' "(blank)" is an empty option.
+                     column.lstSyns.SetSelected(0, True)
+                     Assert.Equal("The dog {|ran|sprinted|dashed} home.", doc.artf.Text)
                  Finally
                      CloseArticle(doc)
                  End Try

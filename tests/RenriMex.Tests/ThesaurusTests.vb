@@ -157,6 +157,7 @@ Public Class ThesaurusTests
         Dim mine As String = ThesaurusFile("mine.txt", "quick|fast|speedy", "slow|sluggish")
         Dim created As String = Path.Combine(m_dir, "created.txt")
         Dim rows As String() = Nothing
+        Dim loaded As New List(Of Integer)
 
         InThesaurusWindow(Sub(form)
                               rows = form.lvwThesaurus.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems(1).Text).ToArray
@@ -166,9 +167,15 @@ Public Class ThesaurusTests
                               ChooseFile(form.SaveFile, created, "Save")
                               Type("Description", "Created")
                               Click(form, "Create New Thesaurus")
+                              ' The added rows load before the window closes.
+                              DoubleClickRow(form, "Mine")
+                              loaded.Add(RenriMex.GlobalCode.g_synonyms.Count)
+                              DoubleClickRow(form, "Created")
+                              loaded.Add(RenriMex.GlobalCode.g_synonyms.Count)
                               Click(form, "Close")
                           End Sub)
         Assert.True(AllAnswered())
+        Assert.Equal({2, 0}, loaded)
         Assert.Equal(DefaultThesaurus, rows(0))
         Assert.True(File.Exists(created))
         OnUI(Sub()
@@ -311,8 +318,9 @@ Public Class ThesaurusTests
         OnUI(Sub()
                  UseCustomThesaurus(custom, "Removing")
                  MainWindow.lstSyns.Items.Clear()
-                 MainWindow.lstSyns.Items.AddRange({"(blank)", "quick", "fast", "speedy"})
-                 RemoveMenu().Tag = 2
+                 ' With spin groups on, the list holds the word's spin group too.
+                 MainWindow.lstSyns.Items.AddRange({"(blank)", "quick", "quick | fast | speedy", "fast", "speedy"})
+                 RemoveMenu().Tag = 3
              End Sub)
         Answer("Remove Synonym", "Yes")
         OnUI(Sub()
