@@ -489,15 +489,11 @@ Public Class PublishTests
 
         ''' <summary>
         ''' Closes the window if it is still open and waits for the handler, rethrowing what it
-        ''' threw, save the NotImplementedException of PostToServer (its area writes it), which the
-        ''' generate handler calls after saving.
+        ''' threw.
         ''' </summary>
         Public Sub Finish()
             If Window IsNot Nothing Then OnUI(Sub() If Window.Visible Then Window.Close())
-            Try
-                If Not m_handler.Wait(30000) Then Throw New TimeoutException("The handler did not return; open: " & OpenWindows())
-            Catch ex As AggregateException When TypeOf ex.InnerException.InnerException Is NotImplementedException AndAlso ex.InnerException.InnerException.StackTrace.Contains("toolGenerateArticles_ButtonClick")
-            End Try
+            If Not m_handler.Wait(30000) Then Throw New TimeoutException("The handler did not return; open: " & OpenWindows())
         End Sub
 
         Private Shared Function OpenWindows() As String

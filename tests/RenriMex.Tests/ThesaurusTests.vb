@@ -272,11 +272,7 @@ Public Class ThesaurusTests
                  RenriMex.GlobalCode.g_lastThesSave = Now.AddMinutes(-31)
                  MainWindow.txtAddSyn.Text = "Speedy"
                  MainWindow.ActiveControl = MainWindow.txtAddSyn
-                 Try
-                     MainWindow.AcceptButton.PerformClick()
-                 Catch ex As NotImplementedException
-                     ' SynonymMetrics, called last, is written by the Spinning area.
-                 End Try
+                 MainWindow.AcceptButton.PerformClick()
                  Assert.Equal("quick|fast|speedy", RenriMex.GlobalCode.g_synonyms("quick"))
                  Assert.Contains("Speedy", MainWindow.lstSyns.Items.Cast(Of String))
                  Dim osd As RenriMex.OpenSpinDocument = RenriMex.GlobalCode.CurrentOpenSpinDocument()
