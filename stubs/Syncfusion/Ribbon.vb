@@ -252,6 +252,7 @@ Namespace Syncfusion.Windows.Forms.Tools
             PanelStrip.Dock = DockStyle.None
             PanelStrip.GripStyle = ToolStripGripStyle.Hidden
             PanelStrip.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow
+            AddHandler PanelStrip.ItemAdded, AddressOf OnItemAdded
             ' Mono's finalizer would take the hosted strip apart after the display is gone.
             GC.SuppressFinalize(Me)
         End Sub
@@ -299,10 +300,21 @@ Namespace Syncfusion.Windows.Forms.Tools
             Return total + New Size(width, height)
         End Function
 
+        ' A hosted control takes its item's size: Mono keeps the size it had when it was laid out with
+        ' no room, before the strip had its own.
         Protected Overrides Sub OnBoundsChanged()
             MyBase.OnBoundsChanged()
             PanelStrip.Size = Size
             PanelStrip.PerformLayout()
+            For Each item As ToolStripItem In PanelStrip.Items
+                If TypeOf item Is ToolStripControlHost Then CType(item, ToolStripControlHost).Control.Size = item.Size
+            Next
+        End Sub
+
+        ' A click on a hosted control is a click on its item, which Mono does not pass on.
+        Private Sub OnItemAdded(sender As Object, e As ToolStripItemEventArgs)
+            Dim host As ToolStripControlHost = TryCast(e.Item, ToolStripControlHost)
+            If host IsNot Nothing Then AddHandler host.Control.Click, Sub() host.PerformClick()
         End Sub
 
     End Class

@@ -382,7 +382,10 @@ Public Class DocumentTests
              End Sub)
         Answer("Color", "OK")
         OnUI(Sub()
-                 Hidden(Of ToolStripItem)("txtColor1").PerformClick()
+                 ' Its swatch is clicked on the Settings and Options tab, where the mouse finds it.
+                 MainWindow.ribbonControl.SelectedTab = MainWindow.toolTabSettings
+                 Dim swatch As ToolStripItem = MainWindow.txtColor1
+                 Press(swatch.Owner.GetChildAtPoint(New Point(swatch.Bounds.Left + 4, swatch.Bounds.Top + 4)))
                  MainWindow.txtCopyscapeUsername.Text = "copy-user"
                  MainWindow.txtCopyscapeAPIKey.Text = "copy-key"
                  MainWindow.chkDontIdentifySynonyms.Checked = Not before(3)
@@ -416,6 +419,7 @@ Public Class DocumentTests
                  MainWindow.chkSpinGroups.Checked = before(4)
                  MainWindow.cboArticleFont.Text = before(5)
                  MainWindow.cboArticleFontSize.Text = before(6)
+                 MainWindow.ribbonControl.SelectedTab = MainWindow.toolTabSpinTools
              End Sub)
     End Sub
 
