@@ -31,11 +31,40 @@ Namespace Syncfusion.Windows.Forms.Tools
         Public Property ActiveTabFont As Font
         Public Property BorderStyle As BorderStyle
         Public Property Office2007ColorScheme As Office2007Theme
-        Public Property ShowTabCloseButton As Boolean
         Public Property TabGap As Integer
         Public Property TabPanelBackColor As Color
         Public Property TabStyle As Type
         Public Property ThemesEnabled As Boolean
+
+        ' Each tab then has a close button; a click on it closes the page, which the press on the
+        ' tab has just selected.
+        Public Property ShowTabCloseButton As Boolean
+            Get
+                Return DrawMode = TabDrawMode.OwnerDrawFixed
+            End Get
+            Set(value As Boolean)
+                DrawMode = If(value, TabDrawMode.OwnerDrawFixed, TabDrawMode.Normal)
+                Padding = New Point(If(value, 16, 6), 3)
+            End Set
+        End Property
+
+        Protected Overrides Sub OnDrawItem(e As DrawItemEventArgs)
+            MyBase.OnDrawItem(e)
+            Dim bounds As Rectangle = GetTabRect(e.Index)
+            bounds.Width -= CloseButtonBounds(e.Index).Width
+            TextRenderer.DrawText(e.Graphics, TabPages(e.Index).Text, e.Font, bounds, ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+            ControlPaint.DrawCaptionButton(e.Graphics, CloseButtonBounds(e.Index), System.Windows.Forms.CaptionButton.Close, ButtonState.Flat)
+        End Sub
+
+        Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
+            MyBase.OnMouseUp(e)
+            If ShowTabCloseButton AndAlso SelectedIndex >= 0 AndAlso CloseButtonBounds(SelectedIndex).Contains(e.Location) Then SelectedTab.Close()
+        End Sub
+
+        Private Function CloseButtonBounds(index As Integer) As Rectangle
+            Dim tab As Rectangle = GetTabRect(index)
+            Return New Rectangle(tab.Right - 17, tab.Top + (tab.Height - 13) \ 2, 13, 13)
+        End Function
 
         ' Mono's TabControl takes the focus while a page is being removed, before it moves its
         ' selection; when the selected page was the last one there is then no page to enter.

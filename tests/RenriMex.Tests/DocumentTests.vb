@@ -52,6 +52,14 @@ Public Module DocumentHelpers
         Return CurrentOpenSpinDocument()
     End Function
 
+    ''' <summary>Clicks the close button at the right end of the selected article tab, as the mouse does.</summary>
+    Public Sub PressTabClose()
+        Dim tab As Rectangle = MainWindow.tabArticles.GetTabRect(MainWindow.tabArticles.SelectedIndex)
+        Dim click As New MouseEventArgs(MouseButtons.Left, 1, tab.Right - 10, tab.Top + tab.Height \ 2, 0)
+        RunPrivate(MainWindow.tabArticles, GetType(Control), "OnMouseDown", click)
+        RunPrivate(MainWindow.tabArticles, GetType(Control), "OnMouseUp", click)
+    End Sub
+
     ''' <summary>Raises the auto-save timer's Tick.</summary>
     Public Sub TickAutoSave()
         RunPrivate(MainWindow.timerAutoSave, GetType(Timer), "OnTick", EventArgs.Empty)
@@ -216,14 +224,14 @@ Public Class DocumentTests
              End Sub)
         Answer("Unsaved Changes", "Cancel")
         OnUI(Sub()
-                 Current.tabPage.Close()
+                 PressTabClose()
                  Assert.Equal(1, MainWindow.tabArticles.TabPages.Count)
                  Assert.Equal(1, g_spinDocuments.Count)
              End Sub)
         Answer("Unsaved Changes", "Yes")
         AnswerFile("Save Current Article", saved)
         OnUI(Sub()
-                 Current.tabPage.Close()
+                 PressTabClose()
                  Assert.Equal(0, MainWindow.tabArticles.TabPages.Count)
                  Assert.Equal(0, g_spinDocuments.Count)
              End Sub)
