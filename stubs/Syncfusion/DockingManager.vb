@@ -1,7 +1,7 @@
 ' Stand-in for Syncfusion Windows Forms (not served by any registry): the docking manager and its
 ' client panel (Syncfusion.Windows.Forms.Tools). The manager docks the controls it is given at the
 ' sides of its host (the first on the left, later ones on the right); the client panel fills the
-' room that is left.
+' room that is left. A hidden docked control leaves a tab with its dock label on its edge.
 
 Namespace Syncfusion.Windows.Forms.Tools
 
@@ -63,12 +63,36 @@ Namespace Syncfusion.Windows.Forms.Tools
 
     End Class
 
+    ' The tab a hidden docked control leaves on its edge of the host: its dock label, written
+    ' along the edge.
+    Friend Class DockTab
+        Inherits Control
+
+        Public Sub New(label As String)
+            Text = label
+            Width = Font.Height + 8
+        End Sub
+
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            ControlPaint.DrawBorder3D(e.Graphics, ClientRectangle, Border3DStyle.Etched)
+            e.Graphics.TranslateTransform(Width, 0)
+            e.Graphics.RotateTransform(90)
+            Using brush As New SolidBrush(ForeColor)
+                e.Graphics.DrawString(Text, Font, brush, 6, 4)
+            End Using
+        End Sub
+
+    End Class
+
     Public Class DockingManager
         Inherits Component
         Implements ISupportInitialize
 
         Private ReadOnly m_docked As New List(Of Control)
         Private ReadOnly m_shown As New Dictionary(Of Control, Boolean)
+        Private ReadOnly m_labels As New Dictionary(Of Control, String)
+        Private ReadOnly m_tabs As New Dictionary(Of Control, DockTab)
         Private m_host As Control
 
         Public Sub New(container As IContainer)
@@ -104,22 +128,27 @@ Namespace Syncfusion.Windows.Forms.Tools
                 If Not m_docked.Contains(control) Then
                     m_docked.Add(control)
                     m_shown(control) = True
+                    m_tabs(control) = NewTab(control)
                 End If
                 PlaceInHost(control)
             ElseIf m_docked.Remove(control) Then
                 m_shown.Remove(control)
                 control.Dock = DockStyle.None
+                m_tabs(control).Dispose()
+                m_tabs.Remove(control)
             End If
         End Sub
 
-        ' The label and caption buttons belong to a caption bar the stand-in does not draw.
+        ' The label names the control's tab.
         Public Sub SetDockLabel(control As Control, label As String)
+            m_labels(control) = label
         End Sub
 
+        ' The caption buttons belong to a caption bar the stand-in does not draw.
         Public Sub SetCustomCaptionButtons(control As Control, buttons As CaptionButtonsCollection)
         End Sub
 
-        ' An auto-hidden control starts hidden, until ActivateControl or LoadDockState shows it.
+        ' An auto-hidden control starts hidden, until ActivateControl, LoadDockState or its tab shows it.
         Public Sub SetAutoHideOnLoad(control As Control, value As Boolean)
             If m_docked.Contains(control) Then SetShown(control, Not value)
         End Sub
@@ -160,7 +189,17 @@ Namespace Syncfusion.Windows.Forms.Tools
         Private Sub SetShown(control As Control, shown As Boolean)
             m_shown(control) = shown
             control.Visible = shown
+            m_tabs(control).Visible = Not shown
         End Sub
+
+        ' A click on the tab shows its control.
+        Private Function NewTab(control As Control) As DockTab
+            Dim label As String = Nothing
+            m_labels.TryGetValue(control, label)
+            Dim tab As New DockTab(label) With {.Visible = False}
+            AddHandler tab.Click, Sub() SetShown(control, True)
+            Return tab
+        End Function
 
         Private Sub PlaceInHost(control As Control)
             If m_host Is Nothing Then Return
@@ -170,6 +209,9 @@ Namespace Syncfusion.Windows.Forms.Tools
                 control.Dock = DockStyle.Right
             End If
             If control.Parent IsNot m_host Then m_host.Controls.Add(control)
+            ' After the control, so it docks first, on the outer side.
+            m_tabs(control).Dock = control.Dock
+            If m_tabs(control).Parent IsNot m_host Then m_host.Controls.Add(m_tabs(control))
         End Sub
 
         Private Sub BeginInit() Implements ISupportInitialize.BeginInit

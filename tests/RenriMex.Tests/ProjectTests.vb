@@ -56,6 +56,19 @@ Public Class ProjectTests
     End Function
 
     <Fact>
+    Public Sub NewProjectsTreeIsShownFromItsEdgeTab()
+        OnUI(Sub()
+                 ' Hidden as at the start, by the designer's own setting.
+                 Hidden(Of DockingManager)("MainFormDockingManager").SetAutoHideOnLoad(MainWindow.tvwProject, True)
+                 Hidden(Of ToolStripItem)("toolNewProject").PerformClick()
+                 Assert.Equal("New Project", MainWindow.tvwProject.Nodes(0).Text)
+                 Assert.False(MainWindow.tvwProject.Visible)
+                 Press(FindControls(Of Control)(MainWindow).Single(Function(c) c.Text = "Project" AndAlso c.Visible))
+                 Assert.True(MainWindow.tvwProject.Visible)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ProjectIsCreatedAndFilesFoldersAndArticlesAdded()
         Dim one As String = MakeFile("one.txt", "{Big|Large} news" & vbLf & "Body one")
         Dim two As String = MakeFile("two.txt", "")
