@@ -52,6 +52,14 @@ Public Module DocumentHelpers
         Return CurrentOpenSpinDocument()
     End Function
 
+    ''' <summary>Clicks the close button at the right end of the selected article tab, as the mouse does.</summary>
+    Public Sub PressTabClose()
+        Dim tab As Rectangle = MainWindow.tabArticles.GetTabRect(MainWindow.tabArticles.SelectedIndex)
+        Dim click As New MouseEventArgs(MouseButtons.Left, 1, tab.Right - 10, tab.Top + tab.Height \ 2, 0)
+        RunPrivate(MainWindow.tabArticles, GetType(Control), "OnMouseDown", click)
+        RunPrivate(MainWindow.tabArticles, GetType(Control), "OnMouseUp", click)
+    End Sub
+
     ''' <summary>Raises the auto-save timer's Tick.</summary>
     Public Sub TickAutoSave()
         RunPrivate(MainWindow.timerAutoSave, GetType(Timer), "OnTick", EventArgs.Empty)
@@ -216,14 +224,14 @@ Public Class DocumentTests
              End Sub)
         Answer("Unsaved Changes", "Cancel")
         OnUI(Sub()
-                 Current.tabPage.Close()
+                 PressTabClose()
                  Assert.Equal(1, MainWindow.tabArticles.TabPages.Count)
                  Assert.Equal(1, g_spinDocuments.Count)
              End Sub)
         Answer("Unsaved Changes", "Yes")
         AnswerFile("Save Current Article", saved)
         OnUI(Sub()
-                 Current.tabPage.Close()
+                 PressTabClose()
                  Assert.Equal(0, MainWindow.tabArticles.TabPages.Count)
                  Assert.Equal(0, g_spinDocuments.Count)
              End Sub)
@@ -382,7 +390,10 @@ Public Class DocumentTests
              End Sub)
         Answer("Color", "OK")
         OnUI(Sub()
-                 Hidden(Of ToolStripItem)("txtColor1").PerformClick()
+                 ' Its swatch is clicked on the Settings and Options tab, where the mouse finds it.
+                 MainWindow.ribbonControl.SelectedTab = MainWindow.toolTabSettings
+                 Dim swatch As ToolStripItem = MainWindow.txtColor1
+                 Press(swatch.Owner.GetChildAtPoint(New Point(swatch.Bounds.Left + 4, swatch.Bounds.Top + 4)))
                  MainWindow.txtCopyscapeUsername.Text = "copy-user"
                  MainWindow.txtCopyscapeAPIKey.Text = "copy-key"
                  MainWindow.chkDontIdentifySynonyms.Checked = Not before(3)
@@ -416,6 +427,7 @@ Public Class DocumentTests
                  MainWindow.chkSpinGroups.Checked = before(4)
                  MainWindow.cboArticleFont.Text = before(5)
                  MainWindow.cboArticleFontSize.Text = before(6)
+                 MainWindow.ribbonControl.SelectedTab = MainWindow.toolTabSpinTools
              End Sub)
     End Sub
 
