@@ -340,7 +340,7 @@ Public Class ArticleDirectory
 		
 		status.Text = "Loading article list..."
 		Me.web.Navigate("http://spinserver.example/?action=app_empty")
-		Me.web.Document.Body.InnerHtml = "<html><body></body></html>"
+		If Me.web.Document IsNot Nothing Then Me.web.Document.Body.InnerHtml = "<html><body></body></html>"
 		Me.lblWordCount.Text = "0"
 		Me.lblUnique.Text = "0%"
 		Me.lblEditing.Text = "-"
@@ -377,7 +377,7 @@ Public Class ArticleDirectory
 		If temp.Length = 6 Then
 			Me.m_currentArticle = temp
 			html = "<html><head><body><h3>" & HttpUtility.HtmlEncode(temp(1)) & "</h3>" & HttpUtility.HtmlEncode(temp(2)).Replace(Chr(10) & Chr(10), "<P>")
-			Me.web.Document.Body.InnerHtml = html
+			If Me.web.Document IsNot Nothing Then Me.web.Document.Body.InnerHtml = html
 			Me.lblWordCount.Text = (temp(1) & " " & temp(2)).Split(" "c).Length
 			Me.lblUnique.Text = temp(3) & "%"
 			If temp(5) = 0 Then
@@ -458,7 +458,7 @@ Public Class ArticleDirectory
 			status.Text = "Loading article list..."
 		
 			Me.web.Navigate("http://spinserver.example/?action=app_empty")
-			Me.web.Document.Body.InnerHtml = "<html><body></body></html>"
+			If Me.web.Document IsNot Nothing Then Me.web.Document.Body.InnerHtml = "<html><body></body></html>"
 			Me.lblWordCount.Text = "0"
 			Me.lblUnique.Text = "0%"
 			Me.lblEditing.Text = "-"

@@ -7,6 +7,11 @@ Partial Public Class MainForm
     Inherits RibbonForm
 
     Public Sub New()
+        ' Mono's browser without an engine stops whenever a browser is disposed, as its list of bound
+        ' browsers, which nothing fills, is then empty; a browser made before and not yet used then throws
+        ' on its next navigation or refresh. One entry keeps it going. Elsewhere the type is not there.
+        Dim engine As Type = Type.GetType("Mono.NullBrowser.Base, Mono.WebBrowser, Version=4.0.0.0, Culture=neutral, PublicKeyToken=0738eb9f132ed756")
+        If engine IsNot Nothing Then CType(engine.GetField("boundControls", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), Hashtable)(engine) = engine
         Me.InitializeComponent()
     End Sub
 

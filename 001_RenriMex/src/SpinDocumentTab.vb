@@ -184,7 +184,14 @@ Public Class SpinDocumentTab
             End If
         Next
         spun &= "</div>"
-        If osd.spinTab.webSpun.Document IsNot Nothing Then osd.spinTab.webSpun.Document.Body.InnerHtml = spun
+        If osd.spinTab.webSpun.Document IsNot Nothing Then
+            osd.spinTab.webSpun.Document.Body.InnerHtml = spun
+        Else
+            ' A browser without a document shows nothing, so the plain spin takes its place.
+            osd.spinTab.webSpun.Visible = False
+            osd.spinTab.txtSpun.Dock = DockStyle.Fill
+            osd.spinTab.txtSpun.Visible = True
+        End If
         osd.spinTab.txtSpun.Text = text
         ' Assigning the WithEvents field rewires MouseDown to the document just built. The old
         ' document was replaced by the navigation above.

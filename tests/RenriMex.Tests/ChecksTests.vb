@@ -68,8 +68,12 @@ Public Class ChecksTests
     Public Sub SpunArticleTabShowsOneSpinAndNewSpinDrawsAnother()
         Dim tab As RenriMex.SpinDocumentTab = OpenArticle("The {quick|fast} dog {ran|sprinted} home.")
         Dim valid As HashSet(Of String) = SpinsOf("The quick dog ran home.", "The quick dog sprinted home.", "The fast dog ran home.", "The fast dog sprinted home.")
+        ' The article's browsers, made before the Super Spinner's was closed, still work.
+        OnUI(Sub() LaunchSuperSpinner("").Close())
         OnUI(Sub()
                  tab.SpinDocumentTabPage.SelectedTab = tab.tabSpunArticle
+                 ' The spin is shown in the place of a browser that has no document (Mono's).
+                 Assert.True(tab.txtSpun.Visible)
                  Assert.Contains(tab.txtSpun.Text, valid)
                  Dim seen As New HashSet(Of String)
                  For i As Integer = 1 To 40
@@ -79,6 +83,11 @@ Public Class ChecksTests
                  Next
                  Assert.True(seen.Count > 1)
              End Sub)
+        ' The duplicate check's window opens over it too.
+        StorePage(String.Join(" ", valid))
+        Expect(Function(f) TypeOf f Is RenriMex.DuplicateResults, Sub(f) f.Close())
+        OnUI(Sub() tab.btnSpunTBSCheck.PerformClick())
+        Assert.True(AllAnswered())
     End Sub
 
     <Fact>

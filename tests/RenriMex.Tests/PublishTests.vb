@@ -275,11 +275,24 @@ Public Class PublishTests
                  End Sub)
             Assert.Equal("Submission: Your article was successfully submitted for review.  A human reviewer must first check the article against the quality and content guidelines before accepting the submission.  Reviews can take up to 3 business days.", m_said.Single)
 
-            ' The article, listed and selected, loads a spin of it; copied, then modified in the editor.
+            ' The article, listed in its category and found by a keyword, previews a spin of it; copied, then modified in the editor.
+            Expect(Function(f) FindControls(Of Label)(f).Any(Function(l) l.Text = "Enter the keywords to search for:"),
+                   Sub(f)
+                       FindControls(Of TextBox)(f).Single.Text = "directory160"
+                       Click(f, "OK")
+                   End Sub)
             Tell("Copied")
             Tell("Article Loaded")
             OnUI(Sub()
-                     SelectListed(w, id)
+                     Dim cats As TreeView = Find(Of TreeView)(w, "tvCats")
+                     Dim listed As ListView = Bring(Find(Of ListView)(w, "lvwArticles"))
+                     cats.SelectedNode = cats.Nodes(1).Nodes(0)
+                     Assert.Equal({"Jane Doe", "Good Days", Date.Today.ToString("yyyy-MM-dd")}, listed.Items.Cast(Of ListViewItem).Single(Function(r) CStr(r.Tag) = id).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray)
+                     Press(w, "Keyword Search Articles")
+                     Assert.Equal(id, CStr(listed.Items.Cast(Of ListViewItem).Single.Tag))
+                     listed.Items(0).Selected = True
+                     Assert.Equal("322", Find(Of Label)(w, "lblWordCount").Text)
+                     Assert.Equal("50%", Find(Of Label)(w, "lblUnique").Text)
                      Assert.Equal(6, w.m_currentArticle.Length)
                      Assert.Equal("Good Days", w.m_currentArticle(1))
                      Assert.Matches("^((good|fine) directory\d+ ?){160}$", w.m_currentArticle(2))
@@ -291,17 +304,17 @@ Public Class PublishTests
                      edited = edit.spinTab.spinDoc.artf.Text
                      CloseArticle(edit)
                  End Sub)
-            ' The copy and the edit are recorded on threads of their own; the stats show them.
+            ' The view, the copy and the edit are recorded on threads of their own; the stats show them.
             Dim stats As String() = Nothing
             For i As Integer = 1 To 50
                 OnUI(Sub()
                          Press(w, "Refresh")
                          stats = Find(Of ListView)(w, "lvwStats").Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray
                      End Sub)
-                If stats(3) = "1" AndAlso stats(4) = "1" Then Exit For
+                If stats(2) = "1" AndAlso stats(3) = "1" AndAlso stats(4) = "1" Then Exit For
                 Threading.Thread.Sleep(100)
             Next
-            Assert.Equal({"Health:Fitness", "Good Days", "0", "1", "1", "0"}, stats)
+            Assert.Equal({"Health:Fitness", "Good Days", "1", "1", "1", "0"}, stats)
 
             Answer("Delete Article", "Yes")
             OnUI(Sub()
@@ -524,18 +537,11 @@ Public Class PublishTests
                End Sub)
     End Sub
 
-    ''' <summary>
-    ''' Lists the article and selects it, as a category's listing or a search lists it: both, and
-    ''' LoadSelectedArticle on selection, stop at the preview, whose WebBrowser has no engine
-    ''' (Document is Nothing) under Mono. LoadSelectedArticle keeps the reply before it stops.
-    ''' </summary>
+    ''' <summary>Lists the article and selects it, as a category's listing or a search lists it.</summary>
     Private Shared Sub SelectListed(ByVal w As RenriMex.ArticleDirectory, ByVal id As String)
         Dim row As ListViewItem = Bring(Find(Of ListView)(w, "lvwArticles")).Items.Add("author")
         row.Tag = id
-        Try
-            row.Selected = True
-        Catch ex As NullReferenceException
-        End Try
+        row.Selected = True
     End Sub
 
     ' Clicks the button after bringing forward the tab page it is on, as the user does.

@@ -67,12 +67,6 @@ Public Module TestHost
             End Try
         Next
 
-        ' Mono's engineless browser stops whenever a browser is disposed, as its list of bound browsers, which
-        ' nothing fills, is then empty; a browser made before that and not yet used then fails each navigation
-        ' and refresh (on Windows none does). One entry in that list keeps it going for the whole run.
-        Dim engine As Type = Type.GetType("Mono.NullBrowser.Base, Mono.WebBrowser, Version=4.0.0.0, Culture=neutral, PublicKeyToken=0738eb9f132ed756")
-        CType(engine.GetField("boundControls", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), Hashtable).Add(engine, engine)
-
         Dim ready As New Threading.ManualResetEvent(False)
         Dim ui As New Threading.Thread(
             Sub()
