@@ -49,6 +49,14 @@ Namespace Keyoti.RapidSpell
             Return result.ToString()
         End Function
 
+        ' Windows moves a box whose window was made before its parent's (reading Handle makes it) into
+        ' the parent's window once that is made; Mono moves only the boxes shown then, so a box shown
+        ' later stays outside it, never drawn. Shown, the box makes its window anew inside its parent.
+        Protected Overrides Sub SetVisibleCore(value As Boolean)
+            MyBase.SetVisibleCore(value)
+            If value AndAlso IsHandleCreated AndAlso Parent IsNot Nothing AndAlso Parent.IsHandleCreated Then RecreateHandle()
+        End Sub
+
         Public Shadows Function Find(ByVal str As String) As Integer
             Return Find(str, 0, RichTextBoxFinds.None)
         End Function

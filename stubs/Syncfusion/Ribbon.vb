@@ -213,6 +213,14 @@ Namespace Syncfusion.Windows.Forms.Tools
             If TypeOf e.Control Is ToolStrip Then e.Control.Dock = DockStyle.None
         End Sub
 
+        ' A tool strip that does not size itself (the designer gives it no height) still fits its items.
+        Protected Overrides Sub OnLayout(levent As LayoutEventArgs)
+            For Each strip As ToolStrip In Controls.OfType(Of ToolStrip)()
+                If Not strip.AutoSize Then strip.Size = strip.GetPreferredSize(Size.Empty)
+            Next
+            MyBase.OnLayout(levent)
+        End Sub
+
     End Class
 
     Public Class ToolStripEx

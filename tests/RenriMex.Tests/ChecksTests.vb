@@ -72,8 +72,9 @@ Public Class ChecksTests
         OnUI(Sub() LaunchSuperSpinner("").Close())
         OnUI(Sub()
                  tab.SpinDocumentTabPage.SelectedTab = tab.tabSpunArticle
-                 ' The spin is shown in the place of a browser that has no document (Mono's).
+                 ' The spin is shown, inside its page, in the place of a browser that has no document (Mono's).
                  Assert.True(tab.txtSpun.Visible)
+                 Assert.True(tab.tabPlainText.RectangleToScreen(tab.tabPlainText.ClientRectangle).Contains(tab.txtSpun.RectangleToScreen(tab.txtSpun.ClientRectangle)))
                  Assert.Contains(tab.txtSpun.Text, valid)
                  Dim seen As New HashSet(Of String)
                  For i As Integer = 1 To 40
@@ -297,11 +298,14 @@ Public Class ChecksTests
         Assert.True(AllAnswered())
     End Sub
 
-    ''' <summary>Opens the Super Spinner from the ribbon and splits its original text into paragraphs.</summary>
+    ''' <summary>Opens the Super Spinner from its ribbon tab and splits its original text into paragraphs.</summary>
     Private Function LaunchSuperSpinner(ByVal original As String) As RenriMex.SuperSpinner
         Dim spinner As RenriMex.SuperSpinner = Nothing
         OnUI(Sub()
+                 MainWindow.ribbonControl.SelectedTab = MainWindow.toolTabSuperSpinner
+                 Assert.Equal(ToolStripItemPlacement.Main, MainWindow.toolLaunchSuperSpinner.Placement)
                  MainWindow.toolLaunchSuperSpinner.PerformClick()
+                 MainWindow.ribbonControl.SelectedTab = MainWindow.toolTabSpinTools
                  spinner = Application.OpenForms.OfType(Of RenriMex.SuperSpinner).Last
                  spinner.rtfOriginal.Text = original
                  spinner.tabSuperSpinner.SelectedTab = spinner.tabParagraphs
