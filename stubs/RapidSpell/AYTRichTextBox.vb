@@ -86,7 +86,6 @@ Namespace Keyoti.RapidSpell
             MyBase.SelectedText = Widener
             [Select](start, length)
             MyBase.SelectedText = ""
-            m_deleting = False
             RemoveWideners()
         End Sub
 
@@ -127,7 +126,7 @@ Namespace Keyoti.RapidSpell
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
             MyBase.OnKeyDown(e)
             If Not e.Handled AndAlso (e.KeyCode = Keys.Delete OrElse (e.Control AndAlso e.KeyCode = Keys.X)) AndAlso SelectionLength > 0 AndAlso Not [ReadOnly] Then
-                If e.Shift OrElse e.Control Then Copy()
+                If e.Shift OrElse e.KeyCode = Keys.X Then Copy()
                 SelectedText = ""
                 e.Handled = True
             End If
