@@ -618,7 +618,7 @@ Partial Public Class SpinDocument
             End If
         Next
         If wordEnd = -1 Then
-            wordEnd = txt.Length - 1
+            wordEnd = txt.Length
         End If
         If wordEnd - wordStart > 0 Then
             If selectText Then

@@ -172,6 +172,27 @@ Public Class SpinningTests
     End Sub
 
     <Fact>
+    Public Sub ContextMenuTakesTheWholeWordThatEndsTheText()
+        OnUI(Sub()
+                 Dim doc As RenriMex.SpinDocument = NewArticle("The quick dog")
+                 Dim menu As ContextMenuStrip = doc.artf.ContextMenuStrip
+                 Try
+                     doc.artf.Select(11, 0)
+                     Cursor.Position = doc.artf.PointToScreen(doc.artf.GetPositionFromCharIndex(11) + New Size(2, 5))
+                     menu.Show(doc.artf, New Point(10, 10))
+                     Assert.Equal("Protect ""dog""", menu.Items("mnuProtectWord").Text)
+                     Dim first As ToolStripItem = menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Name.StartsWith("mnuSyn") AndAlso i.Name <> "mnuSynTitle" AndAlso Not TypeOf i Is ToolStripSeparator)
+                     Dim syn As String = first.Text
+                     first.PerformClick()
+                     Assert.Equal("The quick {dog|" & syn & "}", doc.artf.Text)
+                 Finally
+                     Raise(doc.artf, "OnKeyDown", New KeyEventArgs(Keys.Escape))
+                     CloseArticle(doc)
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub IdentifySynonymsMarksOpenArticlesUnlessTurnedOff()
         OnUI(Sub()
                  Dim isMarked = Function(d As RenriMex.SpinDocument, word As String)
