@@ -46,7 +46,6 @@ Partial Class NestedFlowList
     Me.txtAdd.Name = "txtAdd"
     Me.txtAdd.Size = New System.Drawing.Size(173, 22)
     Me.txtAdd.TabIndex = 1
-    AddHandler Me.txtAdd.PreviewKeyDown, AddressOf Me.TxtAddPreviewKeyDown
     AddHandler Me.txtAdd.KeyDown, AddressOf Me.TxtAddKeyDown
     '
     'btnAdd

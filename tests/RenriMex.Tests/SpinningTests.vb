@@ -292,6 +292,25 @@ Public Class SpinningTests
     End Sub
 
     <Fact>
+    Public Sub NestedSpinEnterAddsTheTextOnce()
+        OnUI(Sub()
+                 Dim doc As RenriMex.SpinDocument = NewArticle("The dog {ran|sprinted} home.")
+                 Try
+                     doc.artf.Select(doc.artf.Text.IndexOf("{"), "{ran|sprinted}".Length)
+                     MainWindow.tabSpinTools.SelectedTab = MainWindow.tabSpinToolsNestedSpin
+                     Dim box As TextBox = FindControls(Of TextBox)(FindControls(Of RenriMex.NestedFlowList)(MainWindow.spinToolsNestedSpin).Single).Single
+                     box.Text = "dashed"
+                     ' A key press raises PreviewKeyDown, then KeyDown.
+                     Raise(box, "OnPreviewKeyDown", New PreviewKeyDownEventArgs(Keys.Enter))
+                     Raise(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                     Assert.Equal("The dog {ran|sprinted|dashed} home.", doc.artf.Text)
+                 Finally
+                     CloseArticle(doc)
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SpinGroupsFromTheSpinServiceJoinTheSynonymsList()
         Dim doc As RenriMex.SpinDocument = Nothing
         OnUI(Sub()
