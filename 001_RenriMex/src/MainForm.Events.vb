@@ -66,7 +66,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub mnuProjectAddArticle_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuProjectAddArticle.Click
+    Private Sub mnuProjectAddArticle_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuProjectAddArticle.Click, toolAddArticle.Click
         Dim mb As MouseButtons = MouseButtons.Left
         Dim tmpOSD As OpenSpinDocument
         If Not g_projectRoot Is Nothing Then

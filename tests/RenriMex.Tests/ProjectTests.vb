@@ -110,6 +110,17 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub NewMenuAddsAnArticleToTheCurrentProject()
+        OnUI(Sub()
+                 CreateProject()
+                 MainWindow.tvwProject.SelectedNode = g_projectRoot
+                 Hidden(Of ToolStripItem)("toolAddArticle").PerformClick()
+                 Assert.Equal(2, g_projectRoot.Nodes.Count)
+                 Assert.Same(g_projectRoot.Nodes(1).Tag, Current)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ArticlesOpenFromTheTreeAreRenamedAndRemoved()
         Dim kept As String = MakeFile("Folder\kept.txt", "Kept {text|words}")
         Dim folder As String = Path.GetDirectoryName(kept)
