@@ -172,8 +172,7 @@ Partial Public Class SpinDocument
                 insertIdx = Me.artf.SelectionStart
                 ' The RTF coded by AddCodedText3 goes in as it is: it has no closing "\par", so the
                 ' insert adds no paragraph break after the selection. (The RTF that rtfWorking writes
-                ' back ends with one, which Mono reads as a line break, and under Mono it also leaves
-                ' a closing brace of the text unescaped.)
+                ' back ends with one, which Mono reads as a line break.)
                 artf.SelectedRtf = m_codedRtf
                 artf.SelectionStart = insertIdx
                 ' Selects the inserted text by its plain-text length.

@@ -18,26 +18,43 @@ Namespace Keyoti.RapidSpell
         ' reads it in the code page: such characters are given to it as \u escapes.
         Public Shadows Property Rtf As String
             Get
-                Return MyBase.Rtf
+                Return EscapeTextBraces(MyBase.Rtf)
             End Get
             Set(value As String)
                 Dim last As Integer = If(value Is Nothing, -1, value.LastIndexOf("\par"))
                 If last > -1 AndAlso value.Substring(last + 4).Trim() = "}" Then value = value.Substring(0, last) & "}"
+                SuspendRecalc(True)
                 MyBase.Rtf = WidenSingleRuns(EscapeUnicode(value))
                 RemoveWideners()
+                SuspendRecalc(False)
             End Set
         End Property
 
         Public Shadows Property SelectedRtf As String
             Get
-                Return MyBase.SelectedRtf
+                Return EscapeTextBraces(MyBase.SelectedRtf)
             End Get
             Set(value As String)
                 DeleteSelection()
                 MyBase.SelectedRtf = WidenSingleRuns(EscapeUnicode(value))
+                SuspendRecalc(True)
                 RemoveWideners()
+                SuspendRecalc(False)
             End Set
         End Property
+
+        ' Mono escapes the braces of a run of text only within the run's own length, counted before
+        ' escaping, so a brace that earlier escapes push past it is written bare and lost when read
+        ' back. Mono's RTF has no group after its generator's, so every brace there but the last is text.
+        Private Shared ReadOnly m_bareBrace As New System.Text.RegularExpressions.Regex("(?<=(?<!\\)(?:\\\\)*)[{}]")
+
+        Private Shared Function EscapeTextBraces(ByVal rtf As String) As String
+            Dim body As Integer = rtf.IndexOf("{\*\generator ")
+            Dim last As Integer = rtf.LastIndexOf("}")
+            If body < 0 Then Return rtf
+            body = rtf.IndexOf(";}", body) + 2
+            Return rtf.Substring(0, body) & m_bareBrace.Replace(rtf.Substring(body, last - body), "\$0") & rtf.Substring(last)
+        End Function
 
         Public Overrides Property SelectedText As String
             Get
@@ -50,6 +67,7 @@ Namespace Keyoti.RapidSpell
                 Dim colour As Color
                 Dim face As Font = Nothing
                 m_deleting = True
+                SuspendRecalc(True)
                 If length > 0 Then
                     [Select](start, 1)
                     colour = SelectionColor
@@ -65,6 +83,7 @@ Namespace Keyoti.RapidSpell
                     MyBase.SelectionFont = face
                 End If
                 [Select](start + If(value, "").Length, 0)
+                SuspendRecalc(False)
                 m_deleting = False
                 OnTextChanged(EventArgs.Empty)
             End Set
@@ -82,11 +101,13 @@ Namespace Keyoti.RapidSpell
             Dim length As Integer = SelectionLength
             If length = 0 Then Exit Sub
             m_deleting = True
+            SuspendRecalc(True)
             [Select](start + length, 0)
             MyBase.SelectedText = Widener
             [Select](start, length)
             MyBase.SelectedText = ""
             RemoveWideners()
+            SuspendRecalc(False)
         End Sub
 
         ' Mono's reader adds each run of text at the end of its line through the run before the last
@@ -121,6 +142,25 @@ Namespace Keyoti.RapidSpell
             [Select](start - before, finish - start - within)
             m_deleting = False
         End Sub
+
+        ' Mono measures its whole document again after each change, which takes long in a long text; the
+        ' steps of one change are measured once, when its last step is done. (Elsewhere than Mono, the
+        ' box has no such document.)
+        Private Sub SuspendRecalc(ByVal suspend As Boolean)
+            Dim document As Object = GetType(TextBoxBase).GetField("document", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(Me)
+            If document Is Nothing Then Exit Sub
+            document.GetType().GetMethod(If(suspend, "SuspendRecalc", "ResumeRecalc"), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(document, If(suspend, Nothing, New Object() {True}))
+        End Sub
+
+        ' Mono counts each line break of a selection twice; the Windows control counts its characters.
+        Public Overrides Property SelectionLength As Integer
+            Get
+                Return MyBase.SelectedText.Length
+            End Get
+            Set(value As Integer)
+                MyBase.SelectionLength = value
+            End Set
+        End Property
 
         ' Keys that delete or type over a selection take the same way (Mono's Cut deletes as they do).
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)

@@ -52,7 +52,8 @@ Namespace Syncfusion.Windows.Forms.Tools
             MyBase.OnDrawItem(e)
             Dim bounds As Rectangle = GetTabRect(e.Index)
             bounds.Width -= CloseButtonBounds(e.Index).Width
-            TextRenderer.DrawText(e.Graphics, TabPages(e.Index).Text, e.Font, bounds, ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+            Dim page As TabPageAdv = TabPages(e.Index)
+            TextRenderer.DrawText(e.Graphics, page.Text, If(page.TabFont, e.Font), bounds, If(page.TabForeColor.IsEmpty, ForeColor, page.TabForeColor), TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
             ControlPaint.DrawCaptionButton(e.Graphics, CloseButtonBounds(e.Index), System.Windows.Forms.CaptionButton.Close, ButtonState.Flat)
         End Sub
 
@@ -104,9 +105,31 @@ Namespace Syncfusion.Windows.Forms.Tools
         Public Property Image As Image
         Public Property ImageSize As Size
         Public Property ShowCloseButton As Boolean
-        Public Property TabFont As Font
-        Public Property TabForeColor As Color
         Public Property ThemesEnabled As Boolean
+
+        ' The tab control draws the page's tab with its own font and colour where they are set.
+        Private m_tabFont As Font
+        Private m_tabForeColor As Color
+
+        Public Property TabFont As Font
+            Get
+                Return m_tabFont
+            End Get
+            Set(value As Font)
+                m_tabFont = value
+                If Parent IsNot Nothing Then Parent.Invalidate()
+            End Set
+        End Property
+
+        Public Property TabForeColor As Color
+            Get
+                Return m_tabForeColor
+            End Get
+            Set(value As Color)
+                m_tabForeColor = value
+                If Parent IsNot Nothing Then Parent.Invalidate()
+            End Set
+        End Property
 
         ' The page is only taken out of its tab control, so it can be added again later.
         Public Sub Close()

@@ -277,6 +277,23 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub ALongSpunArticleOpensFromTheTreeAtOnce()
+        Dim paragraph As String = String.Join(" ", Enumerable.Repeat("The {quick|fast} dog {ran|{sprinted|dashed}} home to the farm before dark.", 10))
+        Dim article As String = String.Join(vbLf, Enumerable.Repeat(paragraph, 5))
+        Dim project As String = MakeFile("long.tbs", "<project name=""Long""><article file="""" title=""Long"">" & article & "</article></project>")
+        OnUI(Sub()
+                 ProjectLoad(project, False)
+                 Dim watch As Stopwatch = Stopwatch.StartNew()
+                 ClickNode(Child(g_projectRoot, "Long"))
+                 Assert.InRange(watch.ElapsedMilliseconds, 0, 15000)
+                 Assert.Equal(article, Current.spinTab.spinDoc.artf.Text)
+                 ' A nested spin's brace keeps its level's colour.
+                 Current.spinTab.spinDoc.artf.Select(article.LastIndexOf("{sprinted"), 1)
+                 Assert.Equal(g_lvlColors(2).ToArgb, Current.spinTab.spinDoc.artf.SelectionColor.ToArgb)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub UnspinTakesTheSameOptionOfEverySpin()
         Assert.Equal("Big dog ran", Unspin("{Big|Large} {dog|{hound|mutt}} ran", 0))
         Assert.Equal("Large mutt ran", Unspin("{Big|Large} {dog|{hound|mutt}} ran", 1))

@@ -178,6 +178,58 @@ Public Class StartTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub KeysDeleteExactlyTheSelectionAcrossLines()
+        Answer("Spin Paragraphs", "No")
+        OnUI(Sub()
+                 RenriMex.GlobalCode.OpenFileInNewTab("", False, False)
+                 Dim doc As RenriMex.SpinDocument = RenriMex.GlobalCode.CurrentOpenSpinDocument().spinTab.spinDoc
+                 Try
+                     doc.artf.Focus()
+                     ' From inside the first line to inside the second: Delete, Backspace and a letter typed over it.
+                     For Each key As Keys In {Keys.Delete, Keys.Back, Keys.X}
+                         doc.AddCodedTextFast("One line." & vbLf & "Two line." & vbLf)
+                         doc.artf.Select(2, 10)
+                         TypeKey(doc.artf, If(key = Keys.Delete, ChrW(0), If(key = Keys.Back, ChrW(8), "x"c)), key)
+                         Assert.Equal(If(key = Keys.X, "Onxo line.", "Ono line.") & vbLf, doc.artf.Text)
+                     Next
+                     ' Three paragraphs spun together keep the text after them.
+                     doc.AddCodedTextFast("First para." & vbLf & "Second para." & vbLf & "Third para." & vbLf & "Fourth.")
+                     doc.artf.Select(0, doc.artf.Text.IndexOf("Fourth") - 1)
+                     MainWindow.toolSpinTogether.PerformClick()
+                     Assert.Equal("{First para.|Second para.|Third para.}" & vbLf & "Fourth.", doc.artf.Text)
+                 Finally
+                     doc.HasChanges = False
+                     doc.OpenSpinDocument.tabPage.Close()
+                 End Try
+             End Sub)
+        Assert.True(AllAnswered())
+    End Sub
+
+    <Fact>
+    Public Sub UndoAndOptionRemovalKeepEveryBrace()
+        OnUI(Sub()
+                 RenriMex.GlobalCode.OpenFileInNewTab("", False, False)
+                 Dim doc As RenriMex.SpinDocument = RenriMex.GlobalCode.CurrentOpenSpinDocument().spinTab.spinDoc
+                 Try
+                     doc.artf.Focus()
+                     For Each c As Char In "The {quick|fast} dog {ran|{sprinted|dashed}} home."
+                         TypeKey(doc.artf, c)
+                     Next
+                     ' Undo goes back to the text as it was when a brace was last typed.
+                     doc.DoUndo()
+                     Assert.StartsWith("The {quick|fast} dog {ran|{sprinted|dashed}}", doc.artf.Text)
+                     ' Alt+click on "fast" takes it out of its spin.
+                     doc.artf.Select(doc.artf.Text.IndexOf("fast") + 1, 0)
+                     RunPrivate(doc, GetType(RenriMex.SpinDocument), "RemoveClickedTermFromAllSpins")
+                     Assert.StartsWith("The quick dog {ran|{sprinted|dashed}}", doc.artf.Text)
+                 Finally
+                     doc.HasChanges = False
+                     doc.OpenSpinDocument.tabPage.Close()
+                 End Try
+             End Sub)
+    End Sub
+
     ''' <summary>
     ''' Sends a key to the editor as the keyboard does: key down, its character, key up.
     ''' </summary>
