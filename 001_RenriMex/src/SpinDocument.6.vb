@@ -437,7 +437,7 @@ Partial Public Class SpinDocument
             End If
         Next
 
-        nextEndParagraph = mText.Length - 1
+        nextEndParagraph = mText.Length
         For y = startFirstWord To mText.Length - 1
             curChar = mText.Substring(y, 1)
             If delimeters.Contains(curChar) Then
@@ -448,10 +448,10 @@ Partial Public Class SpinDocument
 
         artf.StopRepaint()
 
-        ' When only line breaks remain, the loop above leaves startFirstWord at mText.Length, past
-        ' nextEndParagraph. The caret collapses and the selection is cleared.
-        If nextEndParagraph < startFirstWord Then
-            artf.Select(nextEndParagraph, 0)
+        ' When only line breaks remain, the loop above leaves startFirstWord at mText.Length, where
+        ' nextEndParagraph stands. The caret collapses on the last line break and the selection is cleared.
+        If nextEndParagraph <= startFirstWord Then
+            artf.Select(nextEndParagraph - 1, 0)
             ClearSelection()
         ElseIf mText.Substring(startFirstWord, nextEndParagraph - startFirstWord).Trim.Length = 0 Then
             artf.Select(nextEndParagraph, 0)
@@ -488,18 +488,18 @@ Partial Public Class SpinDocument
         blnIgnoreChanges = m_ignoreChanges
         If blnIgnoreChanges = False Then m_ignoreChanges = True
 
-        ' nextStartParagraph is the character just before the line break at or before the caret.
-        ' It stays 0 when there is no break.
+        ' nextStartParagraph is the end of the paragraph before the line breaks at or before the caret,
+        ' or the end of the text (its last line break). It stays 0 when there is no break.
         If selStart < mText.Length - 1 Then
             For i = selStart To 0 Step -1
                 curChar = mText.Substring(i, 1)
                 If delimeters.Contains(curChar) Then
-                    nextStartParagraph = i - 1
+                    nextStartParagraph = mText.Substring(0, i).TrimEnd(ControlChars.Cr, ControlChars.Lf).Length
                     Exit For
                 End If
             Next
         Else
-            nextStartParagraph = mText.Length - 1
+            nextStartParagraph = mText.Length - If(delimeters.Contains(Strings.Right(mText, 1)), 1, 0)
         End If
 
         startFirstWord = 0

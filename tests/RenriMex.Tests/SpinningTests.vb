@@ -141,6 +141,33 @@ Public Class SpinningTests
     End Sub
 
     <Fact>
+    Public Sub TabAndShiftTabSelectEachParagraphWhole()
+        OnUI(Sub()
+                 Dim paragraphs As String() = {"The quick dog ran. A {big|large} cat sat down!", "Second part starts here. It ends now.", "Third one."}
+                 Dim doc As RenriMex.SpinDocument = NewArticle(String.Join(vbLf, paragraphs))
+                 Try
+                     MainWindow.tabSpinTools.SelectedTab = MainWindow.tabSpinToolsParagraph
+                     Assert.Equal(paragraphs(0), doc.artf.SelectedText)
+                     ' Tab twice to the last paragraph, then Shift+Tab twice back to the first.
+                     Dim expected As Integer() = {1, 2, 1, 0}
+                     For n As Integer = 0 To 3
+                         Raise(doc.artf, "OnKeyDown", New KeyEventArgs(If(n < 2, Keys.Tab, Keys.Tab Or Keys.Shift)))
+                         Assert.Equal(paragraphs(expected(n)), doc.artf.SelectedText)
+                     Next
+                     ' Past the last paragraph only blank lines are left: the caret collapses there.
+                     doc.AddCodedTextFast(String.Join(vbLf, paragraphs) & vbLf & vbLf, False, False, True)
+                     doc.artf.Select(doc.artf.Text.IndexOf("Third") - 1, 0)
+                     doc.MoveToNextParagraph()
+                     Assert.Equal(paragraphs(2), doc.artf.SelectedText)
+                     doc.MoveToNextParagraph()
+                     Assert.Equal(0, doc.artf.SelectionLength)
+                 Finally
+                     CloseArticle(doc)
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ContextMenuOffersFiveSynonymsAndMakesThenExtendsTheSpin()
         OnUI(Sub()
                  Dim doc As RenriMex.SpinDocument = NewArticle("The quick dog.")
