@@ -36,6 +36,17 @@ Namespace Keyoti.RapidSpell
             End Get
             Set(value As String)
                 DeleteSelection()
+                ' Mono's reader puts the first line of text with paragraph breaks in at the caret but its
+                ' break at the end of the caret's line, after the rest of that line, and joins the last
+                ' line to the line below. So the line is broken at the caret first: the first break stands
+                ' there then (the reader adds none to a line that ends in one), and the last line of the
+                ' text joins what followed the caret.
+                If m_paragraphBreak.IsMatch(value) AndAlso SelectionStart < TextLength Then
+                    m_deleting = True
+                    MyBase.SelectedText = vbLf
+                    [Select](SelectionStart - 1, 0)
+                    m_deleting = False
+                End If
                 MyBase.SelectedRtf = WidenSingleRuns(EscapeUnicode(value))
                 SuspendRecalc(True)
                 RemoveWideners()
@@ -47,6 +58,7 @@ Namespace Keyoti.RapidSpell
         ' escaping, so a brace that earlier escapes push past it is written bare and lost when read
         ' back. Mono's RTF has no group after its generator's, so every brace there but the last is text.
         Private Shared ReadOnly m_bareBrace As New System.Text.RegularExpressions.Regex("(?<=(?<!\\)(?:\\\\)*)[{}]")
+        Private Shared ReadOnly m_paragraphBreak As New System.Text.RegularExpressions.Regex("(?<=(?<!\\)(?:\\\\)*)\\par(?![a-z])")
 
         Private Shared Function EscapeTextBraces(ByVal rtf As String) As String
             Dim body As Integer = rtf.IndexOf("{\*\generator ")
@@ -185,7 +197,10 @@ Namespace Keyoti.RapidSpell
         End Sub
 
         Protected Overrides Sub OnSelectionChanged(e As EventArgs)
-            If Not m_deleting Then MyBase.OnSelectionChanged(e)
+            If m_deleting Then Exit Sub
+            m_typingColour = Color.Empty
+            m_typingFont = Nothing
+            MyBase.OnSelectionChanged(e)
         End Sub
 
         Private Shared Function EscapeUnicode(ByVal value As String) As String
@@ -228,9 +243,47 @@ Namespace Keyoti.RapidSpell
                 Return If(MyBase.SelectionFont, Font)
             End Get
             Set(value As Font)
-                MyBase.SelectionFont = value
+                If SelectionLength = 0 Then
+                    m_typingFont = value
+                Else
+                    MyBase.SelectionFont = value
+                End If
             End Set
         End Property
+
+        ' A colour or font set where nothing is selected is, as under Windows, the typing format: the
+        ' next character typed takes it. Mono keeps it as an empty style run at the caret, which measuring
+        ' a wrapped line drops while the caret still holds it, so a character typed there falls outside
+        ' every run (reading or setting a format at it throws). The box keeps the typing format until the
+        ' caret moves and sets it just before the character goes in, with the measuring held till then.
+        Private m_typingColour As Color
+        Private m_typingFont As Font
+
+        Public Shadows Property SelectionColor As Color
+            Get
+                Return MyBase.SelectionColor
+            End Get
+            Set(value As Color)
+                If SelectionLength = 0 Then
+                    m_typingColour = value
+                Else
+                    MyBase.SelectionColor = value
+                End If
+            End Set
+        End Property
+
+        Protected Overrides Sub WndProc(ByRef m As Message)
+            If m.Msg <> &H102 OrElse (m_typingColour.IsEmpty AndAlso m_typingFont Is Nothing) OrElse SelectionLength > 0 Then
+                MyBase.WndProc(m)
+                Exit Sub
+            End If
+            SuspendRecalc(True)
+            If Not m_typingColour.IsEmpty Then MyBase.SelectionColor = m_typingColour
+            If m_typingFont IsNot Nothing Then MyBase.SelectionFont = m_typingFont
+            MyBase.WndProc(m)
+            SuspendRecalc(False)
+        End Sub
+
         ' Finds str from start as the Windows rich text box does: the match is selected, and with
         ' WholeWord no letter or digit touches it on either side. (Mono's Find selects nothing and
         ' takes only spaces as word edges.) A start past the end throws, as there.

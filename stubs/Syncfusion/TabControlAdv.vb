@@ -53,8 +53,24 @@ Namespace Syncfusion.Windows.Forms.Tools
             Dim bounds As Rectangle = GetTabRect(e.Index)
             bounds.Width -= CloseButtonBounds(e.Index).Width
             Dim page As TabPageAdv = TabPages(e.Index)
-            TextRenderer.DrawText(e.Graphics, page.Text, If(page.TabFont, e.Font), bounds, If(page.TabForeColor.IsEmpty, ForeColor, page.TabForeColor), TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+            TextRenderer.DrawText(e.Graphics, page.Text, If(page.TabFont, e.Font), bounds, If(page.TabForeColor.IsEmpty, ForeColor, page.TabForeColor), TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine)
             ControlPaint.DrawCaptionButton(e.Graphics, CloseButtonBounds(e.Index), System.Windows.Forms.CaptionButton.Close, ButtonState.Flat)
+        End Sub
+
+        ' Mono sizes every tab for the control's font: a tab drawn in a wider font of its own has the
+        ' room it needs added to the padding of the tabs.
+        Friend Sub FitTabFonts()
+            Dim wider As Integer = 0
+            For Each page As TabPageAdv In TabPages
+                If page.TabFont IsNot Nothing Then wider = Math.Max(wider, TextRenderer.MeasureText(page.Text, page.TabFont).Width - TextRenderer.MeasureText(page.Text, Font).Width)
+            Next
+            Padding = New Point(If(ShowTabCloseButton, 16, 6) + (wider + 1) \ 2, 3)
+            Invalidate()
+        End Sub
+
+        Protected Overrides Sub OnControlAdded(e As ControlEventArgs)
+            MyBase.OnControlAdded(e)
+            FitTabFonts()
         End Sub
 
         Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
@@ -117,7 +133,7 @@ Namespace Syncfusion.Windows.Forms.Tools
             End Get
             Set(value As Font)
                 m_tabFont = value
-                If Parent IsNot Nothing Then Parent.Invalidate()
+                If TypeOf Parent Is TabControlAdv Then CType(Parent, TabControlAdv).FitTabFonts()
             End Set
         End Property
 

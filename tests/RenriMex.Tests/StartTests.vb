@@ -230,6 +230,66 @@ Public Class StartTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub TypingBeforeTheSpinThatOpensAWrappedLine()
+        Dim first As String = "{The|A} {quick|fast|speedy} {brown|dark} fox {jumps|leaps {over|across}} the {lazy|sleepy|idle} dog and {runs|goes} {far|a long way} {away|off} into the {deep|dark} {woods|forest} {where|in which} {nobody|no one} can {find|see} it {again|any more}."
+        Dim wrapped As String = Path.Combine(ServerData, "wrapped.txt")
+        File.WriteAllText(wrapped, first & vbCrLf & "Second line.")
+        OnUI(Sub()
+                 RenriMex.GlobalCode.OpenFileInNewTab(wrapped, False, False)
+                 Dim doc As RenriMex.SpinDocument = RenriMex.GlobalCode.CurrentOpenSpinDocument().spinTab.spinDoc
+                 Try
+                     Assert.True(doc.artf.GetLineFromCharIndex(first.Length - 1) > 0)
+                     doc.artf.Focus()
+                     doc.artf.Select(0, 0)
+                     TypeKey(doc.artf, "a"c)
+                     TypeKey(doc.artf, "b"c)
+                     doc.artf.Refresh()
+                     Assert.Equal("ab" & first & vbLf & "Second line.", doc.artf.Text)
+                     ' The letters are outside every spin and take its colour.
+                     doc.artf.Select(0, 2)
+                     Assert.Equal(RenriMex.GlobalCode.g_lvlColors(0).ToArgb, doc.artf.SelectionColor.ToArgb)
+                 Finally
+                     doc.HasChanges = False
+                     doc.OpenSpinDocument.tabPage.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LinesPutIntoALineKeepTheRestOfItAfterThem()
+        Answer("Spin Paragraphs", "Yes")
+        Answer("Spin Paragraphs", "Yes")
+        Answer("Spin Paragraphs", "No")
+        OnUI(Sub()
+                 RenriMex.GlobalCode.OpenFileInNewTab("", False, False)
+                 Dim doc As RenriMex.SpinDocument = RenriMex.GlobalCode.CurrentOpenSpinDocument().spinTab.spinDoc
+                 Try
+                     ' Spin Together over three paragraphs, with the line break after them and without it.
+                     Dim paragraphs As String = "First para." & vbLf & "Second para." & vbLf & "Third para." & vbLf & "Fourth."
+                     Dim withBlank As String = "{First para." & vbLf & vbLf & "|Second para." & vbLf & vbLf & "|Third para." & vbLf & vbLf & "|}"
+                     Dim spun As String() = {withBlank, withBlank, "{First para.|Second para.|Third para.}"}
+                     For i As Integer = 0 To 2
+                         doc.AddCodedTextFast(paragraphs)
+                         doc.artf.Select(0, paragraphs.IndexOf("Fourth") - If(i = 1, 1, 0))
+                         MainWindow.toolSpinTogether.PerformClick()
+                         Assert.Equal(spun(i) & vbLf & "Fourth.", doc.artf.Text)
+                     Next
+                     ' Two lines pasted inside a line.
+                     doc.AddCodedTextFast("Alpha beta." & vbLf & "Gamma delta.")
+                     doc.artf.Select(6, 11)
+                     MainWindow.toolClipboardCopy.PerformClick()
+                     doc.artf.Select(doc.artf.Text.IndexOf("delta") + 1, 0)
+                     doc.ClipboardPaste()
+                     Assert.Equal("Alpha beta." & vbLf & "Gamma dbeta." & vbLf & "Gammaelta.", doc.artf.Text)
+                 Finally
+                     doc.HasChanges = False
+                     doc.OpenSpinDocument.tabPage.Close()
+                 End Try
+             End Sub)
+        Assert.True(AllAnswered())
+    End Sub
+
     ''' <summary>
     ''' Sends a key to the editor as the keyboard does: key down, its character, key up.
     ''' </summary>
