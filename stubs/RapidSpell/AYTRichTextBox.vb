@@ -278,6 +278,11 @@ Namespace Keyoti.RapidSpell
                 Exit Sub
             End If
             SuspendRecalc(True)
+            ' Put where it stands, the caret holds a run of its own line again (measuring may have
+            ' merged the one it held into another).
+            m_deleting = True
+            [Select](SelectionStart, 0)
+            m_deleting = False
             If Not m_typingColour.IsEmpty Then MyBase.SelectionColor = m_typingColour
             If m_typingFont IsNot Nothing Then MyBase.SelectionFont = m_typingFont
             MyBase.WndProc(m)

@@ -57,14 +57,15 @@ Namespace Syncfusion.Windows.Forms.Tools
             ControlPaint.DrawCaptionButton(e.Graphics, CloseButtonBounds(e.Index), System.Windows.Forms.CaptionButton.Close, ButtonState.Flat)
         End Sub
 
-        ' Mono sizes every tab for the control's font: a tab drawn in a wider font of its own has the
-        ' room it needs added to the padding of the tabs.
+        ' Mono sizes every tab for the control's font: a tab this control draws in a wider font of its
+        ' own has the room it needs added to the padding of the tabs.
         Friend Sub FitTabFonts()
+            If Not ShowTabCloseButton Then Exit Sub
             Dim wider As Integer = 0
             For Each page As TabPageAdv In TabPages
                 If page.TabFont IsNot Nothing Then wider = Math.Max(wider, TextRenderer.MeasureText(page.Text, page.TabFont).Width - TextRenderer.MeasureText(page.Text, Font).Width)
             Next
-            Padding = New Point(If(ShowTabCloseButton, 16, 6) + (wider + 1) \ 2, 3)
+            Padding = New Point(16 + (wider + 1) \ 2, 3)
             Invalidate()
         End Sub
 

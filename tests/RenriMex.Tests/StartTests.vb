@@ -249,6 +249,13 @@ Public Class StartTests
                      ' The letters are outside every spin and take its colour.
                      doc.artf.Select(0, 2)
                      Assert.Equal(RenriMex.GlobalCode.g_lvlColors(0).ToArgb, doc.artf.SelectionColor.ToArgb)
+                     ' A click before the spin's closing brace, Enter, and a word typed before the brace.
+                     doc.artf.Select(8, 0)
+                     Press(doc.artf)
+                     For Each c As Char In vbCr & "new"
+                         TypeKey(doc.artf, c, If(c = vbCr, Keys.Enter, Keys.None))
+                     Next
+                     Assert.StartsWith("ab{The|A" & vbLf & "new} {quick", doc.artf.Text)
                  Finally
                      doc.HasChanges = False
                      doc.OpenSpinDocument.tabPage.Close()
