@@ -159,9 +159,9 @@ Namespace Keyoti.RapidSpell
         ' steps of one change are measured once, when its last step is done. (Elsewhere than Mono, the
         ' box has no such document.)
         Private Sub SuspendRecalc(ByVal suspend As Boolean)
-            Dim document As Object = GetType(TextBoxBase).GetField("document", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(Me)
+            Dim document As Object = Hidden(Me, "document")
             If document Is Nothing Then Exit Sub
-            document.GetType().GetMethod(If(suspend, "SuspendRecalc", "ResumeRecalc"), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(document, If(suspend, Nothing, New Object() {True}))
+            document.GetType().GetMethod(If(suspend, "SuspendRecalc", "ResumeRecalc"), m_hidden).Invoke(document, If(suspend, Nothing, New Object() {True}))
         End Sub
 
         ' Mono counts each line break of a selection twice; the Windows control counts its characters.
@@ -240,6 +240,7 @@ Namespace Keyoti.RapidSpell
         ' where Windows gives the face with the styles all of it shares; the box's font stands for it.
         Public Shadows Property SelectionFont As Font
             Get
+                ForgetLostLength()
                 Return If(MyBase.SelectionFont, Font)
             End Get
             Set(value As Font)
@@ -251,6 +252,15 @@ Namespace Keyoti.RapidSpell
             End Set
         End Property
 
+        ' Mono remembers the last selection length set, also once the selection is gone (past the end of
+        ' the text, after a click or a key), and reads a format after the caret then, where an empty line
+        ' has none. With nothing selected, the format is read at the caret, as in the Windows control.
+        Private Shared ReadOnly m_selectionLength As Reflection.FieldInfo = GetType(TextBoxBase).GetField("selection_length", m_hidden)
+
+        Private Sub ForgetLostLength()
+            If SelectionLength = 0 Then m_selectionLength?.SetValue(Me, -1)
+        End Sub
+
         ' A colour or font set where nothing is selected is, as under Windows, the typing format: the
         ' next character typed takes it. Mono keeps it as an empty style run at the caret, which measuring
         ' a wrapped line drops while the caret still holds it, so a character typed there falls outside
@@ -261,6 +271,7 @@ Namespace Keyoti.RapidSpell
 
         Public Shadows Property SelectionColor As Color
             Get
+                ForgetLostLength()
                 Return MyBase.SelectionColor
             End Get
             Set(value As Color)
@@ -271,6 +282,42 @@ Namespace Keyoti.RapidSpell
                 End If
             End Set
         End Property
+
+        ' Mono keeps one SelectionBackColor for the whole box and paints none, though its document paints
+        ' a back colour kept with each run of text. As in the Windows control, the colour is set on the
+        ' selected text and read from its first character: the box's BackColor where none was set.
+        Public Shadows Property SelectionBackColor As Color
+            Get
+                Dim document As Object = Hidden(Me, "document")
+                If document Is Nothing Then Return MyBase.SelectionBackColor
+                Dim place As Object() = {SelectionStart, Nothing, Nothing, 0}
+                document.GetType().GetMethod("CharIndexToLineTag", m_hidden).Invoke(document, place)
+                Dim colour As Color = place(2).BackColor
+                Return If(colour.IsEmpty, BackColor, colour)
+            End Get
+            Set(value As Color)
+                Dim document As Object = Hidden(Me, "document")
+                If document Is Nothing OrElse SelectionLength = 0 Then
+                    MyBase.SelectionBackColor = value
+                    Exit Property
+                End If
+                Dim first As Object = Hidden(document, "selection_start")
+                Dim last As Object = Hidden(document, "selection_end")
+                Dim format As Reflection.MethodInfo = document.GetType().GetMethod("FormatText", m_hidden)
+                format.Invoke(document, {Hidden(first, "line"), Hidden(first, "pos") + 1, Hidden(last, "line"), Hidden(last, "pos") + 1, Nothing, Color.Empty, value, [Enum].ToObject(format.GetParameters()(7).ParameterType, 2)})
+                ' Selected again, the selection stands on the runs that the colour split.
+                m_deleting = True
+                [Select](SelectionStart, SelectionLength)
+                m_deleting = False
+                Invalidate()
+            End Set
+        End Property
+
+        Private Const m_hidden As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+
+        Private Shared Function Hidden(ByVal target As Object, ByVal name As String) As Object
+            Return target.GetType().GetField(name, m_hidden)?.GetValue(target)
+        End Function
 
         Protected Overrides Sub WndProc(ByRef m As Message)
             If m.Msg <> &H102 OrElse (m_typingColour.IsEmpty AndAlso m_typingFont Is Nothing) OrElse SelectionLength > 0 Then

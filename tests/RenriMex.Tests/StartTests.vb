@@ -297,6 +297,70 @@ Public Class StartTests
         Assert.True(AllAnswered())
     End Sub
 
+    <Fact>
+    Public Sub WordToolAtTheEndOfAnArticleThatEndsInALineBreak()
+        OnUI(Sub()
+                 RenriMex.GlobalCode.OpenFileInNewTab("", False, False)
+                 Dim doc As RenriMex.SpinDocument = RenriMex.GlobalCode.CurrentOpenSpinDocument().spinTab.spinDoc
+                 Try
+                     Dim text As String = "One {two|three} four." & vbLf & "Five six." & vbLf
+                     doc.AddCodedTextFast(text)
+                     MainWindow.tabSpinTools.SelectedTab = MainWindow.tabSpinToolsSentence
+                     doc.artf.Select(text.Length, 0)
+                     MainWindow.tabSpinTools.SelectedTab = MainWindow.tabSpinToolsWordPhrase
+                     Assert.Equal(text.Length, doc.artf.SelectionStart)
+                     ' The Right button walks the words, then stays at the end.
+                     doc.artf.Select(0, 0)
+                     Dim words As New List(Of String)
+                     For i As Integer = 1 To 7
+                         MainWindow.btnRight.PerformClick()
+                         words.Add(doc.artf.SelectedText)
+                     Next
+                     Assert.Equal({"One", "{two|three}", "four", "Five", "six", "", ""}, words)
+                     Assert.Equal(text.Length, doc.artf.SelectionStart)
+                 Finally
+                     doc.HasChanges = False
+                     doc.OpenSpinDocument.tabPage.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BracesOfTheSpinThatHoldsTheCaretShowOnTheirColour()
+        OnUI(Sub()
+                 RenriMex.GlobalCode.OpenFileInNewTab("", False, False)
+                 Dim doc As RenriMex.SpinDocument = RenriMex.GlobalCode.CurrentOpenSpinDocument().spinTab.spinDoc
+                 Try
+                     doc.AddCodedTextFast("A {b|c} d {e|f} g.")
+                     doc.artf.Focus()
+                     doc.artf.Select(1, 0)
+                     Dim level As Integer = RenriMex.GlobalCode.g_lvlColors(1).ToArgb
+                     Dim colours = Function(at As Integer)
+                                       doc.artf.Select(at, 1)
+                                       Return {doc.artf.SelectionColor.ToArgb, doc.artf.SelectionBackColor.ToArgb}
+                                   End Function
+                     ' The arrow keys put the caret into {b|c}, then into {e|f}: its braces stand on their colour.
+                     For i As Integer = 1 To 11
+                         TypeKey(doc.artf, ChrW(0), Keys.Right)
+                     Next
+                     doc.artf.Refresh()
+                     Assert.Equal({doc.artf.BackColor.ToArgb, level}, colours(10))
+                     Assert.Equal({doc.artf.BackColor.ToArgb, level}, colours(14))
+                     ' Out of the spins, every brace is back in its colour.
+                     doc.artf.Select(12, 0)
+                     For i As Integer = 1 To 4
+                         TypeKey(doc.artf, ChrW(0), Keys.Right)
+                     Next
+                     For Each at As Integer In {2, 6, 10, 14}
+                         Assert.Equal({level, doc.artf.BackColor.ToArgb}, colours(at))
+                     Next
+                 Finally
+                     doc.HasChanges = False
+                     doc.OpenSpinDocument.tabPage.Close()
+                 End Try
+             End Sub)
+    End Sub
+
     ''' <summary>
     ''' Sends a key to the editor as the keyboard does: key down, its character, key up.
     ''' </summary>
