@@ -18,21 +18,21 @@ Namespace Keyoti.RapidSpell
         ' reads it in the code page: such characters are given to it as \u escapes.
         Public Shadows Property Rtf As String
             Get
-                Return EscapeTextBraces(MyBase.Rtf)
+                Return WithBackColours(EscapeTextBraces(MyBase.Rtf), 0)
             End Get
             Set(value As String)
                 Dim last As Integer = If(value Is Nothing, -1, value.LastIndexOf("\par"))
                 If last > -1 AndAlso value.Substring(last + 4).Trim() = "}" Then value = value.Substring(0, last) & "}"
                 SuspendRecalc(True)
-                MyBase.Rtf = WidenSingleRuns(EscapeUnicode(value))
-                RemoveWideners()
+                MyBase.Rtf = WidenSingleRuns(EscapeUnicode(MarkHighlights(value)))
+                RemoveWideners(HighlightColours(value))
                 SuspendRecalc(False)
             End Set
         End Property
 
         Public Shadows Property SelectedRtf As String
             Get
-                Return EscapeTextBraces(MyBase.SelectedRtf)
+                Return WithBackColours(EscapeTextBraces(MyBase.SelectedRtf), SelectionStart)
             End Get
             Set(value As String)
                 DeleteSelection()
@@ -47,9 +47,9 @@ Namespace Keyoti.RapidSpell
                     [Select](SelectionStart - 1, 0)
                     m_deleting = False
                 End If
-                MyBase.SelectedRtf = WidenSingleRuns(EscapeUnicode(value))
+                MyBase.SelectedRtf = WidenSingleRuns(EscapeUnicode(MarkHighlights(value)))
                 SuspendRecalc(True)
-                RemoveWideners()
+                RemoveWideners(HighlightColours(value))
                 SuspendRecalc(False)
             End Set
         End Property
@@ -118,7 +118,7 @@ Namespace Keyoti.RapidSpell
             MyBase.SelectedText = Widener
             [Select](start, length)
             MyBase.SelectedText = ""
-            RemoveWideners()
+            RemoveWideners(New List(Of Color))
             SuspendRecalc(False)
         End Sub
 
@@ -132,14 +132,17 @@ Namespace Keyoti.RapidSpell
             Return If(rtf Is Nothing, Nothing, m_singleRun.Replace(rtf, "$1$2" & Widener))
         End Function
 
-        Private Sub RemoveWideners()
+        Private Sub RemoveWideners(ByVal colours As List(Of Color))
             Dim txt As String = Text
             Dim start As Integer = SelectionStart
             Dim finish As Integer = start + SelectionLength
             Dim removed, before, within As Integer
+            Dim marks As New List(Of KeyValuePair(Of Integer, Color))
             m_deleting = True
             For at As Integer = 0 To txt.Length - 1
-                If txt(at) = Widener Then
+                Dim entry As Integer = AscW(txt(at)) - AscW(Highlight)
+                If txt(at) = Widener OrElse (entry >= 0 AndAlso entry < colours.Count) Then
+                    If txt(at) <> Widener Then marks.Add(New KeyValuePair(Of Integer, Color)(at - removed, colours(entry)))
                     [Select](at - removed, 1)
                     MyBase.SelectedText = ""
                     removed += 1
@@ -150,10 +153,101 @@ Namespace Keyoti.RapidSpell
                     End If
                 End If
             Next
+            For i As Integer = 0 To marks.Count - 2
+                If Not marks(i).Value.IsEmpty AndAlso marks(i + 1).Key > marks(i).Key Then
+                    [Select](marks(i).Key, marks(i + 1).Key - marks(i).Key)
+                    SelectionBackColor = marks(i).Value
+                End If
+            Next
             ' Selecting again also sets Mono's remembered selection length, which a replacement leaves as it was.
+            m_deleting = True
             [Select](start - before, finish - start - within)
             m_deleting = False
         End Sub
+
+        ' Mono's RTF keeps no back colours. As in the Windows control's, a run of text with a back colour
+        ' has \highlightN before it, N the colour's entry in the colour table (added there), and
+        ' \highlight0 after it. The RTF's text begins at the character index start.
+        Private Shared ReadOnly m_rtfText As New Regex("(?<text>\\par(?![a-z])|\\'[0-9a-fA-F]{2}|\\[^a-z]|[^\\{}\r\n]+)|\\[a-z]+-?\d* ?|[\s\S]")
+
+        Private Shared ReadOnly m_lineTag As Type = GetType(TextBoxBase).Assembly.GetType("System.Windows.Forms.LineTag")
+        Private Shared ReadOnly m_tagNext As Reflection.FieldInfo = m_lineTag?.GetField("next", m_hidden)
+        Private Shared ReadOnly m_tagStart As Reflection.FieldInfo = m_lineTag?.GetField("start", m_hidden)
+        Private Shared ReadOnly m_tagBackColor As Reflection.FieldInfo = m_lineTag?.GetField("back_color", m_hidden)
+
+        Private Function WithBackColours(ByVal rtf As String, ByVal start As Integer) As String
+            Dim document As Object = Hidden(Me, "document")
+            If document Is Nothing Then Return rtf
+            ' Where the back colour changes, as indexes into the RTF's text.
+            Dim marks As New Dictionary(Of Integer, Color)
+            Dim current As Color = Color.Empty
+            Dim index As Integer = -start
+            Dim getLine As Reflection.MethodInfo = document.GetType().GetMethod("GetLine", m_hidden)
+            For number As Integer = 1 To Hidden(document, "lines")
+                Dim line As Object = getLine.Invoke(document, {number})
+                Dim tag As Object = Hidden(line, "tags")
+                Do While tag IsNot Nothing
+                    Dim following As Object = m_tagNext.GetValue(tag)
+                    Dim length As Integer = If(following Is Nothing, DirectCast(Hidden(line, "text"), System.Text.StringBuilder).Length + 1, CInt(m_tagStart.GetValue(following))) - CInt(m_tagStart.GetValue(tag))
+                    Dim colour As Color = DirectCast(m_tagBackColor.GetValue(tag), Color)
+                    If length > 0 AndAlso colour <> current Then
+                        marks(Math.Max(index, 0)) = colour
+                        current = colour
+                    End If
+                    index += Math.Max(length, 0)
+                    tag = following
+                Loop
+            Next
+            If marks.Count = 0 Then Return rtf
+            If Not rtf.Contains("{\colortbl") Then rtf = rtf.Insert(rtf.IndexOf("{\*\generator "), "{\colortbl ;}" & vbCrLf)
+            Dim table As Integer = rtf.IndexOf("{\colortbl")
+            Dim tableEnd As Integer = rtf.IndexOf("}", table)
+            Dim entries As Integer = rtf.Substring(table, tableEnd - table).Count(Function(c) c = ";"c)
+            Dim body As Integer = rtf.IndexOf(";}", rtf.IndexOf("{\*\generator ")) + 2
+            Dim last As Integer = rtf.LastIndexOf("}")
+            Dim result As New System.Text.StringBuilder(rtf.Substring(0, body))
+            Dim colours As New List(Of Color)
+            Dim count As Integer
+            current = Color.Empty
+            For Each token As Match In m_rtfText.Matches(rtf.Substring(0, last), body)
+                Dim size As Integer = If(Not token.Groups("text").Success, 0, If(token.Value(0) = "\"c, 1, token.Length))
+                Dim from As Integer = 0
+                For at As Integer = count To count + size - 1
+                    If marks.ContainsKey(at) Then
+                        result.Append(token.Value, from, at - count - from)
+                        from = at - count
+                        current = marks(at)
+                        If Not current.IsEmpty AndAlso Not colours.Contains(current) Then colours.Add(current)
+                        result.Append("\highlight" & If(current.IsEmpty, 0, entries + colours.IndexOf(current)) & " ")
+                    End If
+                Next
+                result.Append(token.Value, from, token.Length - from)
+                count += size
+            Next
+            ' The last run of a colour ends with the text.
+            If Not current.IsEmpty Then result.Append("\highlight0 ")
+            result.Append(rtf.Substring(last))
+            Return result.Insert(tableEnd, String.Concat(colours.Select(Function(c) "\red" & c.R & "\green" & c.G & "\blue" & c.B & ";"))).ToString()
+        End Function
+
+        ' Each \highlightN of RTF given to the box is read as a mark, a character of its own taken out again
+        ' with the wideners, from which the text up to the next mark takes entry N's back colour (none for 0).
+        Private Const Highlight As Char = ChrW(&HE000)
+        Private Shared ReadOnly m_highlight As New Regex("(?<=(?<!\\)(?:\\\\)*)\\highlight(\d+) ?")
+
+        Private Shared Function MarkHighlights(ByVal rtf As String) As String
+            Return If(rtf Is Nothing, Nothing, m_highlight.Replace(rtf, Function(m) ChrW(AscW(Highlight) + CInt(m.Groups(1).Value))))
+        End Function
+
+        Private Shared Function HighlightColours(ByVal rtf As String) As List(Of Color)
+            Dim colours As New List(Of Color)
+            For Each entry As String In Regex.Match(If(rtf, ""), "{\\colortbl([^}]*)}").Groups(1).Value.Split(";"c)
+                Dim rgb As Match = Regex.Match(entry, "\\red(\d+)\\green(\d+)\\blue(\d+)")
+                colours.Add(If(rgb.Success, Color.FromArgb(CInt(rgb.Groups(1).Value), CInt(rgb.Groups(2).Value), CInt(rgb.Groups(3).Value)), Color.Empty))
+            Next
+            colours(0) = Color.Empty
+            Return colours
+        End Function
 
         ' Mono measures its whole document again after each change, which takes long in a long text; the
         ' steps of one change are measured once, when its last step is done. (Elsewhere than Mono, the
@@ -285,14 +379,17 @@ Namespace Keyoti.RapidSpell
 
         ' Mono keeps one SelectionBackColor for the whole box and paints none, though its document paints
         ' a back colour kept with each run of text. As in the Windows control, the colour is set on the
-        ' selected text and read from its first character: the box's BackColor where none was set.
+        ' selected text and read from its first character: the box's BackColor where none was set. (The
+        ' run that holds a line's first character may follow an empty one, which an empty line has alone;
+        ' a selection's end on a line below its start is counted from that line's start, where Mono's own
+        ' formats add one.)
         Public Shadows Property SelectionBackColor As Color
             Get
                 Dim document As Object = Hidden(Me, "document")
                 If document Is Nothing Then Return MyBase.SelectionBackColor
                 Dim place As Object() = {SelectionStart, Nothing, Nothing, 0}
                 document.GetType().GetMethod("CharIndexToLineTag", m_hidden).Invoke(document, place)
-                Dim colour As Color = place(2).BackColor
+                Dim colour As Color = If(place(1).GetType().GetMethod("FindTag", m_hidden).Invoke(place(1), {place(3) + 1}), place(2)).BackColor
                 Return If(colour.IsEmpty, BackColor, colour)
             End Get
             Set(value As Color)
@@ -304,7 +401,7 @@ Namespace Keyoti.RapidSpell
                 Dim first As Object = Hidden(document, "selection_start")
                 Dim last As Object = Hidden(document, "selection_end")
                 Dim format As Reflection.MethodInfo = document.GetType().GetMethod("FormatText", m_hidden)
-                format.Invoke(document, {Hidden(first, "line"), Hidden(first, "pos") + 1, Hidden(last, "line"), Hidden(last, "pos") + 1, Nothing, Color.Empty, value, [Enum].ToObject(format.GetParameters()(7).ParameterType, 2)})
+                format.Invoke(document, {Hidden(first, "line"), Hidden(first, "pos") + 1, Hidden(last, "line"), Hidden(last, "pos") + If(Hidden(first, "line") Is Hidden(last, "line"), 1, 0), Nothing, Color.Empty, value, [Enum].ToObject(format.GetParameters()(7).ParameterType, 2)})
                 ' Selected again, the selection stands on the runs that the colour split.
                 m_deleting = True
                 [Select](SelectionStart, SelectionLength)

@@ -237,10 +237,18 @@ Public Class ChecksTests
                                                                  End Sub)
         OnUI(Sub()
                  tab.SpinDocumentTabPage.SelectedTab = tab.tabCopyscape
-                 ' The tags are stripped before the text is searched and sent.
-                 tab.txtCopyscape.Text = Duplicated & " <b>are</b> a delight."
+                 ' The tags are stripped before the text is searched and sent. Words before the duplicate
+                 ' wrap its line inside it: it is marked exactly, as each of its characters reads back.
+                 Dim before As String = ""
+                 Do
+                     before &= "Some words first. "
+                     tab.txtCopyscape.Text = before & Duplicated & " <b>are</b> a delight."
+                 Loop Until tab.txtCopyscape.GetLineFromCharIndex(before.Length + Duplicated.Length - 1) > tab.txtCopyscape.GetLineFromCharIndex(before.Length)
                  tab.btnTBSCheck.PerformClick()
-                 Assert.Equal(Color.Yellow, tab.txtCopyscape.SelectionBackColor)
+                 For at As Integer = before.Length - 1 To before.Length + Duplicated.Length
+                     tab.txtCopyscape.Select(at, 1)
+                     Assert.Equal(at >= before.Length AndAlso at < before.Length + Duplicated.Length, tab.txtCopyscape.SelectionBackColor = Color.Yellow)
+                 Next
              End Sub)
         Assert.True(AllAnswered())
         Assert.Equal({url, "9", PageText}, rows.Single())

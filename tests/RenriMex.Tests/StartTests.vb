@@ -335,24 +335,20 @@ Public Class StartTests
                      doc.artf.Focus()
                      doc.artf.Select(1, 0)
                      Dim level As Integer = RenriMex.GlobalCode.g_lvlColors(1).ToArgb
-                     Dim colours = Function(at As Integer)
-                                       doc.artf.Select(at, 1)
-                                       Return {doc.artf.SelectionColor.ToArgb, doc.artf.SelectionBackColor.ToArgb}
-                                   End Function
                      ' The arrow keys put the caret into {b|c}, then into {e|f}: its braces stand on their colour.
                      For i As Integer = 1 To 11
                          TypeKey(doc.artf, ChrW(0), Keys.Right)
                      Next
                      doc.artf.Refresh()
-                     Assert.Equal({doc.artf.BackColor.ToArgb, level}, colours(10))
-                     Assert.Equal({doc.artf.BackColor.ToArgb, level}, colours(14))
+                     Assert.Equal({doc.artf.BackColor.ToArgb, level}, ColoursAt(doc.artf, 10))
+                     Assert.Equal({doc.artf.BackColor.ToArgb, level}, ColoursAt(doc.artf, 14))
                      ' Out of the spins, every brace is back in its colour.
                      doc.artf.Select(12, 0)
                      For i As Integer = 1 To 4
                          TypeKey(doc.artf, ChrW(0), Keys.Right)
                      Next
                      For Each at As Integer In {2, 6, 10, 14}
-                         Assert.Equal({level, doc.artf.BackColor.ToArgb}, colours(at))
+                         Assert.Equal({level, doc.artf.BackColor.ToArgb}, ColoursAt(doc.artf, at))
                      Next
                  Finally
                      doc.HasChanges = False
@@ -360,6 +356,48 @@ Public Class StartTests
                  End Try
              End Sub)
     End Sub
+
+    <Fact>
+    Public Sub UndoToACaretInASpinGivesItsBracesBackOnTheirColour()
+        OnUI(Sub()
+                 RenriMex.GlobalCode.OpenFileInNewTab("", False, False)
+                 Dim doc As RenriMex.SpinDocument = RenriMex.GlobalCode.CurrentOpenSpinDocument().spinTab.spinDoc
+                 Try
+                     doc.AddCodedTextFast("One {red|blue|green} day.")
+                     doc.artf.Focus()
+                     doc.artf.Select(25, 0)
+                     Dim level As Integer = RenriMex.GlobalCode.g_lvlColors(1).ToArgb
+                     ' The caret goes into the spin, where a key let go of after a pause keeps the state for undo;
+                     ' an "x" typed, then undone.
+                     For i As Integer = 1 To 6
+                         TypeKey(doc.artf, ChrW(0), Keys.Left)
+                     Next
+                     Threading.Thread.Sleep(2100)
+                     TypeKey(doc.artf, ChrW(0), Keys.Left)
+                     TypeKey(doc.artf, "x"c)
+                     doc.DoUndo()
+                     Assert.Equal("One {red|blue|green} day.", doc.artf.Text)
+                     Assert.Equal({doc.artf.BackColor.ToArgb, level}, ColoursAt(doc.artf, 4))
+                     Assert.Equal({doc.artf.BackColor.ToArgb, level}, ColoursAt(doc.artf, 19))
+                     ' The caret on "day": the braces are in their colour again.
+                     doc.artf.Select(21, 0)
+                     TypeKey(doc.artf, ChrW(0), Keys.Right)
+                     Assert.Equal({level, doc.artf.BackColor.ToArgb}, ColoursAt(doc.artf, 4))
+                     Assert.Equal({level, doc.artf.BackColor.ToArgb}, ColoursAt(doc.artf, 19))
+                 Finally
+                     doc.HasChanges = False
+                     doc.OpenSpinDocument.tabPage.Close()
+                 End Try
+             End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The text and back colours of the editor's character at the index.
+    ''' </summary>
+    Private Function ColoursAt(ByVal box As RenriMex.RichTextBoxScroll, ByVal at As Integer) As Integer()
+        box.Select(at, 1)
+        Return {box.SelectionColor.ToArgb, box.SelectionBackColor.ToArgb}
+    End Function
 
     ''' <summary>
     ''' Sends a key to the editor as the keyboard does: key down, its character, key up.
