@@ -144,6 +144,9 @@ Public Class ArticleDirectory
 			Case "-5"
 				icon = MessageBoxIcon.Error
 				submit = "You have reached the maximum number of unreviewed submissions.  Please wait until your other submissions have been reviewed before submitting more articles."
+			Case Else
+				icon = MessageBoxIcon.Error
+				submit = "Your article could not be submitted.  Please make sure you are logged in and try again."
 		End Select
 		MessageBox.Show(submit, "Submission", MessageBoxButtons.OK, icon)
 		
@@ -301,6 +304,8 @@ Public Class ArticleDirectory
 			Me.rtfSubArticle.Text = temp(2)
 			If temp(3) = "2" Then
 				Me.txtSubReason.Text = temp(4)
+			Else
+				Me.txtSubReason.Text = ""
 			End If
 		End If
 	End Sub
@@ -374,6 +379,7 @@ Public Class ArticleDirectory
 		
 		result = EasyHttp.Send("http://spinserver.example/", "uniq=" & g_uniq & "&action=app_article_loadspin&id=" & Me.lvwArticles.SelectedItems(0).Tag, EasyHttp.HTTPMethod.HTTP_POST, "")
 		temp = result.Split(Chr(9))
+		Me.m_currentArticle = Nothing
 		If temp.Length = 6 Then
 			Me.m_currentArticle = temp
 			html = "<html><head><body><h3>" & HttpUtility.HtmlEncode(temp(1)) & "</h3>" & HttpUtility.HtmlEncode(temp(2)).Replace(Chr(10) & Chr(10), "<P>")
@@ -395,15 +401,17 @@ Public Class ArticleDirectory
 		If Me.lvwArticles.SelectedItems.Count > 0 Then
 			LoadSelectedArticle()
 			
-			t = New System.Threading.Thread(AddressOf RecordView)
-			t.Start()
+			If Me.m_currentArticle IsNot Nothing Then
+				t = New System.Threading.Thread(AddressOf RecordView)
+				t.Start()
+			End If
 			
 		End If
 	End Sub
 	
 	Public Sub BtnCopyToClipboardClick(sender As Object, e As System.EventArgs) Handles btnCopyToClipboard.Click
 		Dim t As System.Threading.Thread
-		If Me.lvwArticles.SelectedItems.Count > 0 AndAlso m_currentArticle.Length > 0 Then
+		If Me.lvwArticles.SelectedItems.Count > 0 AndAlso m_currentArticle IsNot Nothing AndAlso m_currentArticle.Length > 0 Then
 			Clipboard.SetText(m_currentArticle(1) & Chr(13) & Chr(10) & Chr(13) & Chr(10) & m_currentArticle(2))
 			MessageBox.Show("Article copied to clipboard.", "Copied", MessageBoxButtons.OK, MessageBoxIcon.Information)
 			
@@ -418,9 +426,6 @@ Public Class ArticleDirectory
 		Dim edit As OpenSpinDocument
 		Dim t As System.Threading.Thread
 		
-		OpenFileInNewTab("", False, False)
-		edit = CurrentOpenSpinDocument()
-		
 		If Me.lvwArticles.SelectedItems.Count > 0 Then
 			result = EasyHttp.Send("http://spinserver.example/", "uniq=" & g_uniq & "&action=app_article_load&id=" & Me.lvwArticles.SelectedItems(0).Tag, EasyHttp.HTTPMethod.HTTP_POST, "")
 			temp = result.Split(Chr(9))
@@ -429,14 +434,18 @@ Public Class ArticleDirectory
 					' article set to not allow edits
 					MessageBox.Show("The author of this article is not allowing the modification of the original source text.", "Not Allowed", MessageBoxButtons.OK, MessageBoxIcon.Information)
 				Else
+					OpenFileInNewTab("", False, False)
+					edit = CurrentOpenSpinDocument()
 					Me.status.Text = "Loading article into editor..."
 					Application.DoEvents()
 					edit.spinTab.spinDoc.AddCodedTextFast(temp(1) & Chr(13) & Chr(10) & Chr(13) & Chr(10) & temp(2), False, False, True)
 					Me.status.Text = "Article loaded into editor."
 					MessageBox.Show("Article loaded into main editor.", "Article Loaded", MessageBoxButtons.OK, MessageBoxIcon.Information)
 					
-					t = New System.Threading.Thread(AddressOf RecordEdit)
-					t.Start()
+					If Me.m_currentArticle IsNot Nothing Then
+						t = New System.Threading.Thread(AddressOf RecordEdit)
+						t.Start()
+					End If
 				End If
 			End If
 		End If
@@ -506,7 +515,7 @@ Public Class ArticleDirectory
 	Public Sub BtnPostToBlogClick(sender As Object, e As System.EventArgs) Handles btnPostToBlog.Click
 		Dim dlg As PostToBlog
 		Dim t As System.Threading.Thread
-		If Me.lvwArticles.SelectedItems.Count > 0 Then
+		If Me.lvwArticles.SelectedItems.Count > 0 AndAlso Me.m_currentArticle IsNot Nothing Then
 			dlg = New PostToBlog
 			dlg.SetTitle(Me.m_currentArticle(1))
 			dlg.SetText(Me.m_currentArticle(2))

@@ -370,13 +370,12 @@ Public Class PublishTests
                           "You have reached the maximum number of unreviewed submissions.  Please wait until your other submissions have been reviewed before submitting more articles."},
                          m_said.Skip(1).Distinct.Select(Function(s) s.Substring("Submission: ".Length)).ToArray)
 
-            ' An author who allows only spun versions keeps the source out of the editor.
+            ' An author who allows only spun versions keeps the source out of the editor, and no tab is opened for it.
             Tell("Not Allowed")
             OnUI(Sub()
                      Dim tabs As Integer = MainWindow.tabArticles.TabPages.Count
                      SelectListed(w, CStr(Find(Of ListView)(w, "lvwSubmissions").Items(0).Tag))
                      Press(w, "Modify In Editor")
-                     CloseArticle(RenriMex.GlobalCode.CurrentOpenSpinDocument())
                      Assert.Equal(tabs, MainWindow.tabArticles.TabPages.Count)
                  End Sub)
             Assert.Equal("Not Allowed: The author of this article is not allowing the modification of the original source text.", m_said.Last)
