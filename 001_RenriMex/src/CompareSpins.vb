@@ -123,7 +123,7 @@ Public Class CompareSpins
             MessageBox.Show("The formatted article has been copied to the clipboard.  You will need to paste this article into a word processor that supports Rich Text Formatting (such as MS Word or Wordpad).", "Article Copied", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             'TEXT
-            Clipboard.SetText(rtf1.Text)
+            If rtf1.Text = "" Then Clipboard.Clear() Else Clipboard.SetText(rtf1.Text)
             MessageBox.Show("The article has been copied to the clipboard.", "Article Copied", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
@@ -135,7 +135,7 @@ Public Class CompareSpins
             MessageBox.Show("The formatted article has been copied to the clipboard.  You will need to paste this article into a word processor that supports Rich Text Formatting (such as MS Word or Wordpad).", "Article Copied", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             'TEXT
-            Clipboard.SetText(rtf2.Text)
+            If rtf2.Text = "" Then Clipboard.Clear() Else Clipboard.SetText(rtf2.Text)
             MessageBox.Show("The article has been copied to the clipboard.", "Article Copied", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
