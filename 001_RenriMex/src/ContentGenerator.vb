@@ -15,7 +15,7 @@ Public Class ContentGenerator
 
     Private Sub btnGenerate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGenerate.Click
         'Check for correct word count
-        If Not IsNumeric(txtWordCount.Text) OrElse CInt(txtWordCount.Text) < 100 OrElse CInt(txtWordCount.Text) > 1000 Then
+        If Not IsNumeric(txtWordCount.Text) OrElse Math.Abs(CDbl(txtWordCount.Text)) > Integer.MaxValue OrElse CInt(txtWordCount.Text) < 100 OrElse CInt(txtWordCount.Text) > 1000 Then
             MessageBox.Show("Please enter a number between 100 and 1000 as the word count.", "Word Count", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
