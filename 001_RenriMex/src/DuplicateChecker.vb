@@ -71,6 +71,11 @@ Friend Module DuplicateChecker
 
         Dim pos_start As Integer = results.IndexOf("[****DUPLICATES****]")
 
+        If pos_start < 0 Then
+            MessageBox.Show("Unexpected response from the duplicate check service.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return word
+        End If
+
         windows = results.Substring(0, pos_start).Split(vbLf)
 
         word = results.Substring(pos_start + 20)
