@@ -9,7 +9,7 @@ Public Partial Class EasySpinTerm
 		If e.Button = Windows.Forms.MouseButtons.Right Then
 			Dim sNewSyn As String = InputBox("Enter Synonym To Add For " & Chr(34) & lblTerm.Text & Chr(34), "Add Synonym")
 			' Cancel returns an empty string, so nothing is added.
-			If sNewSyn.Length > 0 Then
+			If sNewSyn.Trim.Length > 0 Then
 				lstSyns.Items.Add(sNewSyn.Trim)
 				' The new item is last, so Count - 1 selects it alongside earlier picks.
 				lstSyns.SelectedIndices.Add(lstSyns.Items.Count - 1)
