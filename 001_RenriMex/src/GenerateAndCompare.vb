@@ -81,13 +81,14 @@ Public Class GenerateAndCompare
             frmCompare.CompareTexts(False)
             frmCompare.ShowDialog(Me)
         End If
+        frmCompare.Dispose()
     End Sub
 
     Private Sub btnCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopy.Click
         If tabSpins.SelectedTab IsNot Nothing Then
             ' The rich text box is the only control added to each generated page.
             Dim rch As RichTextBox = tabSpins.SelectedTab.Controls(0)
-            Clipboard.SetText(rch.Text)
+            If rch.Text = "" Then Clipboard.Clear() Else Clipboard.SetText(rch.Text)
             status.Text = "Article copied to clipboard."
         End If
 
