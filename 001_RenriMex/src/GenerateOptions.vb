@@ -36,6 +36,11 @@ Public Class GenerateOptions
     End Sub
 
     Sub BtnGenerateClick(sender As Object, e As EventArgs) Handles btnGenerate.Click
+        If Not IsNumeric(txtCount.Text) OrElse Math.Abs(CDbl(txtCount.Text)) > Integer.MaxValue Then
+            MessageBox.Show("Invalid value.", "Invalid Value", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            txtCount.Focus()
+            Return
+        End If
         ' CInt rounds halves to even, so "2.5" gives 2.
         m_options.Count = CInt(txtCount.Text)
         m_options.Prefix = txtPrefix.Text
@@ -63,7 +68,7 @@ Public Class GenerateOptions
             If Not IsNumeric(txtCount.Text) Then
                 MessageBox.Show("Invalid value.", "Invalid Value", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 txtCount.Focus()
-            ElseIf CInt(txtCount.Text) > 1000 Then
+            ElseIf CDbl(txtCount.Text) > 1000 Then
                 MessageBox.Show("Invalid value.", "Invalid Value", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ' Setting "0" raises TextChanged again; "0" passes both checks, so it does not
                 ' loop.

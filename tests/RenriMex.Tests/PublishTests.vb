@@ -68,9 +68,15 @@ Public Class PublishTests
 
             Dim zip As String = Path.Combine(m_folder, "merged.zip")
             Dim options As New Dialog(Of RenriMex.GenerateOptions)(Sub() Press(doc.tabPage, "Merge Data With Article"))
+            ' An emptied count is refused, not taken.
+            Tell("Invalid Value")
             SaveAs("Save Generate Articles", zip)
             OnUI(Sub()
-                     Assert.Equal("1", Find(Of TextBox)(options.Window, "txtCount").Text)
+                     Dim count As TextBox = Find(Of TextBox)(options.Window, "txtCount")
+                     Assert.Equal("1", count.Text)
+                     count.Text = ""
+                     Click(options.Window, "Generate Articles")
+                     count.Text = "1"
                      Click(options.Window, "Generate Articles")
                  End Sub)
             options.Finish()
