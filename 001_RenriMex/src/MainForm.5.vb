@@ -899,9 +899,9 @@ Partial Public Class MainForm
                 "&action=app_spin" & _
                 "&unique=False" & _
                 "&count=" & optionsStruct.Count & _
-                "&prefix=" & optionsStruct.Prefix & _
+                "&prefix=" & HttpUtility.UrlEncode(optionsStruct.Prefix) & _
                 "&singlefile=" & optionsStruct.SingleTextFile.ToString & _
-                "&septext=" & optionsStruct.SeperatorText & _
+                "&septext=" & HttpUtility.UrlEncode(optionsStruct.SeperatorText) & _
                 "&article=" & HttpUtility.UrlEncode(spinDoc.spinTab.spinDoc.artf.Text) & _
                 "&indexspin=" & optionsStruct.NthSynonym.ToString & _
                 "&csv=" & HttpUtility.UrlEncode(spinDoc.spinTab.MergeData), _
@@ -912,9 +912,9 @@ Partial Public Class MainForm
                 "&action=app_spin" & _
                 "&unique=True" & _
                 "&count=" & optionsStruct.Count & _
-                "&prefix=" & optionsStruct.Prefix & _
+                "&prefix=" & HttpUtility.UrlEncode(optionsStruct.Prefix) & _
                 "&singlefile=" & optionsStruct.SingleTextFile.ToString & _
-                "&septext=" & optionsStruct.SeperatorText & _
+                "&septext=" & HttpUtility.UrlEncode(optionsStruct.SeperatorText) & _
                 "&article=" & HttpUtility.UrlEncode(spinDoc.spinTab.spinDoc.artf.Text) & _
                 "&indexspin=" & optionsStruct.NthSynonym.ToString, _
                 "", "")
