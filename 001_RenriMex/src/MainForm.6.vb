@@ -219,7 +219,7 @@ Partial Public Class MainForm
         category = data(2)
         Dim cat As String = data(3)
 
-        Dim result As String = EasyHttp.Send("http://favsync.example/?uniq=" & g_uniq & "&action=app_newfavorite&language=&category=" & cat & "&favs=" & selections, "", EasyHttp.HTTPMethod.HTTP_GET, "")
+        Dim result As String = EasyHttp.Send("http://favsync.example/?uniq=" & g_uniq & "&action=app_newfavorite&language=&category=" & Uri.EscapeDataString(cat) & "&favs=" & Uri.EscapeDataString(selections), "", EasyHttp.HTTPMethod.HTTP_GET, "")
         If result <> "1" Then
             MessageBox.Show("There was a problem saving the favorite to the server.", "Error", MessageBoxButtons.OK, _
             MessageBoxIcon.Exclamation)
@@ -245,7 +245,7 @@ Partial Public Class MainForm
                 For Each item As String In syns
                     newFavoriteMerge.Add(item.ToLower)
                 Next
-                For Each item As String In lstSyns.SelectedItems()
+                For Each item As String In selections.Split("|"c)
                     If Not newFavoriteMerge.Contains(item.ToLower) Then
                         newFavoriteMerge.Add(item)
                     End If
@@ -271,9 +271,9 @@ Partial Public Class MainForm
                     category(first.ToLower()) = selections
                 End If
             ElseIf (r = DialogResult.No) Then
-                category(first) = selections
+                If category.Contains(first) Then category(first) = selections Else category(first.ToLower()) = selections
             Else
-                status.Text = "Aborted."
+                Me.Invoke(New MethodInvoker(Sub() status.Text = "Aborted."))
                 Exit Sub
             End If
 
@@ -430,7 +430,8 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub toolProtectedTerms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles toolProtectedTerms.Click
         Dim protect As New ProtectedTerms
-        Dim s As String = cboProtectedCategory.Items(cboProtectedCategory.SelectedIndex)
+        Dim s As String = ""
+        If cboProtectedCategory.SelectedIndex > -1 Then s = cboProtectedCategory.Items(cboProtectedCategory.SelectedIndex)
         protect.ShowDialog(Me)
         cboProtectedCategory.Items.Clear()
         For Each c As String In g_protected.Keys
