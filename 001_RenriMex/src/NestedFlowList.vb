@@ -37,8 +37,10 @@ Public Class NestedFlowList
       Next
       spinText.Append("}")
     Else
-      ' Index 0 is always "(blank)", so index 1 is the first loaded term.
-      spinText.Append(Me.lstSyns.Items(1))
+      ' A single selection is used as it is; "(blank)" or no selection gives empty text.
+      If Me.lstSyns.SelectedItems.Count = 1 AndAlso Me.lstSyns.SelectedItems.Item(0) <> "(blank)" Then
+        spinText.Append(Me.lstSyns.SelectedItems.Item(0))
+      End If
     End If
 
     Return spinText.ToString

@@ -312,6 +312,11 @@ Public Class SpinningTests
                      ' "(blank)" is an empty option.
                      column.lstSyns.SetSelected(0, True)
                      Assert.Equal("The dog {|ran|sprinted|dashed} home.", doc.artf.Text)
+                     ' One option left selected is the text itself.
+                     For Each i As Integer In {0, 1, 3}
+                         column.lstSyns.SetSelected(i, False)
+                     Next
+                     Assert.Equal("The dog sprinted home.", doc.artf.Text)
                  Finally
                      CloseArticle(doc)
                  End Try
