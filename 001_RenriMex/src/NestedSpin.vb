@@ -23,7 +23,10 @@ Public Class NestedSpin
     lst.SetParents(Me)
     lst.lstSyns.Tag = 1
 
-    Me.flowNestedSpin.Controls.Clear()
+    While Me.flowNestedSpin.Controls.Count > 0
+      Me.flowNestedSpin.Controls(0).Dispose()
+    End While
+    m_lastListBox = Nothing
     Me.flowNestedSpin.Controls.Add(lst)
     lst.Height = Me.flowNestedSpin.Height
     AddHandler lst.lstSyns.Click, AddressOf HandleMouseClick
@@ -50,7 +53,10 @@ Public Class NestedSpin
       m_currentHoverIdx = i
       ' Keeps columns up to the clicked one. Clicking column 2 of 4 removes columns 3 and 4.
       While flowNestedSpin.Controls.Count > currentLvl
+        Dim removed As Control = flowNestedSpin.Controls(flowNestedSpin.Controls.Count - 1)
         flowNestedSpin.Controls.RemoveAt(flowNestedSpin.Controls.Count - 1)
+        If removed.Contains(m_lastListBox) Then m_lastListBox = Nothing
+        removed.Dispose()
       End While
       ' Only a selected item opens a deeper column. Clicking an unselected one only trims.
       If lst.SelectedIndices.Contains(i) Then
