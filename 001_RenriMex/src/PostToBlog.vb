@@ -98,7 +98,7 @@ Public Class PostToBlog
         Dim serverResponse As String = ""
 
         If lstBlogs.SelectedIndex > -1 Then
-            serverResponse = EasyHttp.Send("http://blogservice.example/", "uniq=" + GlobalCode.g_uniq + "&action=app_blog_delete&" + "desc=" + HttpUtility.UrlEncode(txtDesc.Text), EasyHttp.HTTPMethod.HTTP_POST, "")
+            serverResponse = EasyHttp.Send("http://blogservice.example/", "uniq=" + GlobalCode.g_uniq + "&action=app_blog_delete&" + "desc=" + HttpUtility.UrlEncode(lstBlogs.Text), EasyHttp.HTTPMethod.HTTP_POST, "")
             If serverResponse = "-1" Then
                 GlobalCode.PleaseLogin()
             ElseIf serverResponse = "1" Then
@@ -121,6 +121,8 @@ Public Class PostToBlog
 
         If lstBlogs.SelectedIndex > -1 Then
             serverResponse = EasyHttp.Send("http://blogservice.example/", "uniq=" + GlobalCode.g_uniq + "&action=app_blog_details&" + "desc=" + HttpUtility.UrlEncode(lstBlogs.Text), EasyHttp.HTTPMethod.HTTP_POST, "")
+            cboCategory.Items.Clear()
+            m_cats = New ArrayList
             If serverResponse = "-1" Then
                 GlobalCode.PleaseLogin()
             Else
@@ -132,8 +134,6 @@ Public Class PostToBlog
                     txtUrl.Text = params(1)
                     txtUsername.Text = params(2)
                     txtPassword.Text = params(3)
-                    cboCategory.Items.Clear()
-                    m_cats = New ArrayList
                     temp = params(4).Split("*")
                     For Each cat In temp
                         temp1 = cat.Split("=")

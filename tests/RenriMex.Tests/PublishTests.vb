@@ -239,8 +239,10 @@ Public Class PublishTests
         End Try
         Assert.Equal(4, m_said.Count)
 
+        ' Delete takes the selected blog, whatever the description box holds.
         Tell("Blog Deleted")
         OnUI(Sub()
+                 Find(Of TextBox)(w, "txtDesc").Text = "Renamed"
                  Press(w, "Delete Blog")
                  Assert.Equal(0, Find(Of ListBox)(w, "lstBlogs").Items.Count)
              End Sub)
