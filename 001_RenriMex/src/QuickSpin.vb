@@ -9,6 +9,7 @@ Public Class QuickSpin
     End Sub
     Friend Function DoQuickSpin(ByRef osd As OpenSpinDocument) As Boolean
         Dim isDone As Boolean = False
+        Const resultTimeoutSeconds As Integer = 30
         wb.Navigate("http://translate.google.com/")
         WaitForWeb(wb, 0)
         ' A missing source box leaves the article untouched and returns False.
@@ -17,9 +18,12 @@ Public Class QuickSpin
             wb.Document.GetElementById("gt-submit").InvokeMember("click")
             Application.DoEvents()
 
-            ' Pumps messages until the first translation fills the result box.
+            ' Pumps messages until the first translation fills the result box or the wait runs out.
+            Dim waitTimer As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
             While wb.Document.GetElementById("result_box").InnerText = ""
                 Application.DoEvents()
+                If waitTimer.Elapsed.TotalSeconds > resultTimeoutSeconds Then Return False
+                Threading.Thread.Sleep(10)
             End While
             Dim origText As String = wb.Document.GetElementById("result_box").InnerText
             Application.DoEvents()
@@ -35,8 +39,11 @@ Public Class QuickSpin
             wb.Document.GetElementById("source").SetAttribute("value", origText)
             wb.Document.GetElementById("gt-submit").InvokeMember("click")
             Application.DoEvents()
+            waitTimer = Diagnostics.Stopwatch.StartNew()
             While wb.Document.GetElementById("result_box").InnerText = ""
                 Application.DoEvents()
+                If waitTimer.Elapsed.TotalSeconds > resultTimeoutSeconds Then Return False
+                Threading.Thread.Sleep(10)
             End While
             osd.spinTab.spinDoc.artf.Text = wb.Document.GetElementById("result_box").InnerText
             isDone = True
