@@ -242,10 +242,12 @@ Public Partial Class RewriteSentences
 	
 	Sub BtnNextClick(sender As Object, e As EventArgs)
 		If m_index < m_sentences.Count - 1 Then
+			Dim start As Integer = m_index
 			m_index += 1
 			' Skips entries that are blank after trimming, so only real sentences are shown.
 			While m_sentences(m_index).ToString().Trim().Length = 0
 				If m_index >= (m_sentences.Count - 1) Then
+					m_index = start
 					Exit Sub
 				Else
 					m_index += 1
@@ -262,9 +264,11 @@ Public Partial Class RewriteSentences
 	
 	Sub BtnNextPClick(sender As Object, e As EventArgs)
 		If m_indexP < m_paragraphs.Count - 1 Then
+			Dim start As Integer = m_indexP
 			m_indexP += 1
 			While m_paragraphs(m_indexP).ToString().Trim().Length = 0
 				If m_indexP >= (m_paragraphs.Count - 1) Then
+					m_indexP = start
 					Exit Sub
 				Else
 					m_indexP += 1
@@ -281,9 +285,11 @@ Public Partial Class RewriteSentences
 	
 	Sub BtnPrevClick(sender As Object, e As EventArgs)
 		If m_index > 0 Then
+			Dim start As Integer = m_index
 			m_index -= 1
 			While m_sentences(m_index).ToString().Trim().Length = 0
 				If m_index <= 0 Then
+					m_index = start
 					Exit Sub
 				Else
 					m_index -= 1
@@ -300,9 +306,11 @@ Public Partial Class RewriteSentences
 	
 	Sub BtnPrevPClick(sender As Object, e As EventArgs)
 		If m_indexP > 0 Then
+			Dim start As Integer = m_indexP
 			m_indexP -= 1
 			While m_paragraphs(m_indexP).ToString().Trim().Length = 0
 				If m_indexP <= 0 Then
+					m_indexP = start
 					Exit Sub
 				Else
 					m_indexP -= 1
