@@ -38,7 +38,7 @@ Public Class RichTextBoxScroll
     Alias "SendMessage" (ByVal hwndLock As IntPtr, _
     ByVal wMsg As Int32, _
     ByVal wParam As Int32, _
-    ByRef pt As IntPtr) As Int32
+    ByVal pt As IntPtr) As Int32
 
     Private m_eventMask As IntPtr
     Private Const WM_SETREDRAW As Int32 = &HB
