@@ -262,12 +262,13 @@ Partial Public Class SpinDocument
             ShowCurrentSentence(Me)
         End If
         ' Ctrl+Z and Ctrl+Y are excluded, so undo and redo do not push a new undo state or mark
-        ' the document unsaved.
+        ' the document unsaved. Movement keys push one but change only the caret and the bracket
+        ' colours, which are not saved, so they do not mark it unsaved.
         If Not (e.Control AndAlso (e.KeyCode = Keys.Z OrElse e.KeyCode = Keys.Y)) Then
             ' IgnoreChanges is cleared before SaveUndo so this keystroke is recorded.
             m_ignoreChanges = False
             SaveUndo()
-            MarkAsUnsaved()
+            If Not m_movementKeys.Contains(e.KeyCode) Then MarkAsUnsaved()
         End If
     End Sub
 
@@ -286,6 +287,8 @@ Partial Public Class SpinDocument
                     'found the start of our tag...
                     findStart = i
                     tag = txt.Substring(i + 1, pos - (i + 1))
+                    Exit For
+                ElseIf c = ">"c Then
                     Exit For
                 End If
             Next
@@ -452,6 +455,8 @@ Partial Public Class SpinDocument
         Dim startpos = artf.RTBScrollPos
         tempRTB.Font = artf.Font
         tempRTB.Text = artf.Text
+        Dim boldFont As New Font(tempRTB.Font.FontFamily, tempRTB.Font.Size, FontStyle.Bold)
+        Dim openBraces As New List(Of Integer)
 
         If Not MatchingBrackets(text) Then
             Dim start As Integer
@@ -463,24 +468,26 @@ Partial Public Class SpinDocument
                 Dim s = text.Substring(i, 1)
                 If s = "{"c Then
                     pos += 1
-                    ' An opening brace is flagged only when SpinLevel reports a leading stray
-                    ' closing brace before it.
-                    If SpinLevel(i) = -1 Then
-                        tempRTB.Select(i, 1)
-                        tempRTB.SelectionColor = g_settings("mismatch_color")
-                        tempRTB.SelectionFont = New Font(tempRTB.Font.FontFamily, tempRTB.Font.Size, FontStyle.Bold)
-                    End If
+                    ' Each opening brace is remembered until a closing brace pairs with it; any
+                    ' left unpaired are flagged after the loop.
+                    openBraces.Add(i)
 
                 ElseIf s = "}"c Then
                     pos -= 1
-                    ' A closing brace is flagged when the running count falls below zero, meaning
-                    ' there is no open brace for it to close.
-                    If pos < 0 Then
+                    ' A closing brace is flagged when there is no open brace for it to close.
+                    If openBraces.Count = 0 Then
                         tempRTB.Select(i, 1)
                         tempRTB.SelectionColor = g_settings("mismatch_color")
-                        tempRTB.SelectionFont = New Font(tempRTB.Font.FontFamily, tempRTB.Font.Size, FontStyle.Bold)
+                        tempRTB.SelectionFont = boldFont
+                    Else
+                        openBraces.RemoveAt(openBraces.Count - 1)
                     End If
                 End If
+            Next
+            For Each o As Integer In openBraces
+                tempRTB.Select(o, 1)
+                tempRTB.SelectionColor = g_settings("mismatch_color")
+                tempRTB.SelectionFont = boldFont
             Next
 
             artf.Rtf = tempRTB.Rtf
@@ -496,6 +503,8 @@ Partial Public Class SpinDocument
         End If
         ' The scroll position is restored on both paths, because replacing the Rtf resets it.
         artf.RTBScrollPos = startpos
+        tempRTB.Dispose()
+        boldFont.Dispose()
         Return m_lastCheckMismatched
     End Function
 

@@ -332,13 +332,16 @@ Public Class StartTests
                  Dim doc As RenriMex.SpinDocument = RenriMex.GlobalCode.CurrentOpenSpinDocument().spinTab.spinDoc
                  Try
                      doc.AddCodedTextFast("A {b|c} d {e|f} g.")
+                     doc.LastSavedRTF = doc.artf.Rtf
                      doc.artf.Focus()
                      doc.artf.Select(1, 0)
                      Dim level As Integer = RenriMex.GlobalCode.g_lvlColors(1).ToArgb
-                     ' The arrow keys put the caret into {b|c}, then into {e|f}: its braces stand on their colour.
+                     ' The arrow keys put the caret into {b|c}, then into {e|f}: its braces stand on their colour,
+                     ' and the saved article is not marked unsaved.
                      For i As Integer = 1 To 11
                          TypeKey(doc.artf, ChrW(0), Keys.Right)
                      Next
+                     Assert.False(doc.HasChanges)
                      doc.artf.Refresh()
                      Assert.Equal({doc.artf.BackColor.ToArgb, level}, ColoursAt(doc.artf, 10))
                      Assert.Equal({doc.artf.BackColor.ToArgb, level}, ColoursAt(doc.artf, 14))
