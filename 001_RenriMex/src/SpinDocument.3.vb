@@ -155,7 +155,9 @@ Partial Public Class SpinDocument
             Me.m_lastBracketStart = -1
             Me.m_lastBracketEnd = -1
             ' The working box takes the editor's font so the generated RTF carries the same font.
-            Me.rtfWorking.Font = New Font(Me.artf.Font.FontFamily, Me.artf.Font.Size)
+            If Me.rtfWorking.Font.Name <> Me.artf.Font.Name OrElse Me.rtfWorking.Font.Size <> Me.artf.Font.Size OrElse Me.rtfWorking.Font.Style <> FontStyle.Regular Then
+                Me.rtfWorking.Font = New Font(Me.artf.Font.FontFamily, Me.artf.Font.Size)
+            End If
             Me.rtfWorking.Text = ""
 
             'mark protected terms
@@ -645,10 +647,10 @@ Partial Public Class SpinDocument
         Dim hasBadTerms As Boolean
         Dim terms() As String
         Try
-            tmpRes = CType(EasyHttp.Send("http://spinservice.example/", "uniq=" & g_uniq & "&action=app_spingroups&article=" & txt, EasyHttp.HTTPMethod.HTTP_POST, ""), String)
-            ' The table is replaced before it is filled, so a reader during loading sees a partial
-            ' table.
-            m_spinGroups = New Hashtable
+            tmpRes = CType(EasyHttp.Send("http://spinservice.example/", "uniq=" & g_uniq & "&action=app_spingroups&article=" & UrlEncode(txt), EasyHttp.HTTPMethod.HTTP_POST, ""), String)
+            ' The table is filled locally and replaced once complete, so a reader during loading
+            ' sees the previous table.
+            Dim groups As New Hashtable
             ' Converting vbCrLf to Char yields only the carriage return, so each following line
             ' keeps a leading line feed in its first field.
             lines = tmpRes.Split(CType(vbCrLf, Char))
@@ -671,10 +673,11 @@ Partial Public Class SpinDocument
                         thglist.Add(terms(j)) ' so we don't get terms containing bad words
                     End If
                 Next
-                ' Hashtable.Add throws on a repeated key. The Catch then ends the load, leaving
-                ' later lines out.
-                m_spinGroups.Add(terms(0), thglist)
+                ' Hashtable.Add throws on a repeated key. The Catch then ends the load and the
+                ' previous table is kept.
+                groups.Add(terms(0), thglist)
             Next
+            m_spinGroups = groups
         Catch ex As Exception
             'this will occur if the internet
             'has a problem - let's not crash though
