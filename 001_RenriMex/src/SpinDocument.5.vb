@@ -105,7 +105,7 @@ Partial Public Class SpinDocument
 
                 Next
 
-                reply = EasyHttp.Send("http://favorites-api.example/", "uniq=" & g_uniq & "&action=app_favoriteseditwithcategories&favs=" & favs, EasyHttp.HTTPMethod.HTTP_POST, "")
+                reply = EasyHttp.Send("http://favorites-api.example/", "uniq=" & g_uniq & "&action=app_favoriteseditwithcategories&favs=" & System.Net.WebUtility.UrlEncode(favs), EasyHttp.HTTPMethod.HTTP_POST, "")
 
                 MainForm.status.Text = "Selection saved as favorite."
 
@@ -406,7 +406,7 @@ stop05:
         ' When the stop came at the final character and that character is not a delimiter, the
         ' selection keeps that last character.
         If i = s.Length - 1 And Not al.Contains(s.Substring(s.Length - 1, 1)) Then
-            Me.artf.SelectionLength = i - iStart
+            Me.artf.SelectionLength = s.Length - Me.artf.SelectionStart
 
         End If
 
@@ -637,10 +637,10 @@ stop05:
             Next
 
             ' The loop ran out with no delimiter before the word. The selection then runs from the
-            ' start of the text through iEnd, a length of iEnd + 1.
+            ' start of the text up to iEnd, leaving out iEnd when it is a delimiter.
             If i = -1 Then
                 Me.artf.SelectionStart = 0
-                Me.artf.SelectionLength = iEnd - i
+                Me.artf.SelectionLength = iEnd - i - If(al.Contains(s.Substring(iEnd, 1)), 1, 0)
             End If
 
         End If
@@ -700,7 +700,7 @@ stop05:
 
         ' A blank result moves on once more. This happens only while a space remains at or after
         ' the selection start.
-        If Me.artf.SelectedText.Trim.Length = 0 And s.IndexOf(" ", Me.artf.SelectionStart) > -1 Then
+        If Me.artf.SelectionStart > 0 AndAlso Me.artf.SelectedText.Trim.Length = 0 And s.IndexOf(" ", Me.artf.SelectionStart) > -1 Then
             MoveToPreviousWord()
         End If
 

@@ -341,6 +341,20 @@ Public Class DocumentTests
                  Dim second As String = artf.SelectedText
                  Press(MainWindow.btnLeft)
                  Assert.Equal({"dog", "and", "dog"}, {first, second, artf.SelectedText})
+
+                 ' The first word is taken without the comma after it; at the start there is no word before.
+                 Current.spinTab.spinDoc.AddCodedTextFast("dog, and cat", False, False, True)
+                 artf.Select(5, 3)
+                 Press(MainWindow.btnLeft)
+                 Assert.Equal("dog", artf.SelectedText)
+                 artf.Select(0, 0)
+                 Press(MainWindow.btnLeft)
+                 Assert.Equal(0, artf.SelectionStart)
+                 ' From the start, a word that ends the text is taken whole.
+                 Current.spinTab.spinDoc.AddCodedTextFast("dogs", False, False, True)
+                 artf.Select(0, 0)
+                 Press(MainWindow.btnRight)
+                 Assert.Equal("dogs", artf.SelectedText)
              End Sub)
     End Sub
 
