@@ -302,6 +302,9 @@ Partial Public Class SpinDocument
                 If strOrig.StartsWith("|") Then
                     strOrig = strOrig.Substring(1)
                 End If
+                If strOrig.EndsWith("|") Then
+                    strOrig = strOrig.Substring(0, strOrig.Length - 1)
+                End If
 
                 strFirstTerm = GetFirstTerm(strFullSpin).Trim.ToLower()
 
@@ -560,6 +563,7 @@ Partial Public Class SpinDocument
             ' Single targets - closer the bracket, higher seloffset
             ' technically, single taget selection offet should not account for brackets yet
 
+            blnSingleTarget = True
             spinstart = spinstart - 1
             spinend = spinend + 1
         ElseIf strTextCursor = "{" Then
@@ -595,6 +599,7 @@ Partial Public Class SpinDocument
         End If
 
         ' is the spin a single target?
+        If blnSingleTarget Then Exit Sub
 
         ' seek backwards 
         For i = spinstart To 0 Step -1
@@ -705,7 +710,7 @@ Partial Public Class SpinDocument
 
         ' With nothing selected, the whole article is copied.
         If artf.SelectedText.Length = 0 Then
-            Clipboard.SetText(Me.artf.Text)
+            If Me.artf.Text.Length > 0 Then Clipboard.SetText(Me.artf.Text)
         Else
             Clipboard.SetText(artf.SelectedText)
         End If
@@ -739,7 +744,7 @@ Partial Public Class SpinDocument
     Private Sub MnuRTFCutClick(sender As Object,
                                e As EventArgs) Handles mnuRTFCut.Click
 
-        Clipboard.SetText(Me.artf.SelectedText)
+        If Me.artf.SelectedText.Length > 0 Then Clipboard.SetText(Me.artf.SelectedText)
         Me.artf.SelectedText = ""
         m_currentDoNotClose = False
         mnuRTF.Close()
