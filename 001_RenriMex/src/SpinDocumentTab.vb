@@ -56,7 +56,7 @@ Public Class SpinDocumentTab
             MessageBox.Show("In order to check text against Copyscape, you need to add your Copyscape Username and API Key on the Settings and Options tab.", "Copyscape", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
-        Dim data As String = "uniq=" & GlobalCode.g_uniq & "&action=app_copyscape2&article=" & HttpUtility.UrlEncode(txtCopyscape.Text) & "&username=" & MainForm.txtCopyscapeUsername.Text.Trim & "&apikey=" & MainForm.txtCopyscapeAPIKey.Text.Trim
+        Dim data As String = "uniq=" & GlobalCode.g_uniq & "&action=app_copyscape2&article=" & HttpUtility.UrlEncode(txtCopyscape.Text) & "&username=" & HttpUtility.UrlEncode(MainForm.txtCopyscapeUsername.Text.Trim) & "&apikey=" & HttpUtility.UrlEncode(MainForm.txtCopyscapeAPIKey.Text.Trim)
         response = CStr(EasyHttp.Send(url, data, EasyHttp.HTTPMethod.HTTP_POST, ""))
 
 
@@ -73,6 +73,10 @@ Public Class SpinDocumentTab
         Else
             'parse response and switch tabs and show dup tab
             i = response.IndexOf("[****DUPLICATES****]")
+            If i < 0 Then
+                MessageBox.Show("Copyscape returned an unexpected response.", "Copyscape Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
             dupPart = response.Substring(0, i)
 
             copyscapechecker = New Copyscape
@@ -279,14 +283,14 @@ Public Class SpinDocumentTab
     Private Sub btnDataLoad_Click(sender As Object, e As System.EventArgs) Handles btnDataLoad.Click
         Dim dataText As String = ""
         If dataOpen.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim fs As New IO.FileStream(dataOpen.FileName, IO.FileMode.Open)
+            Dim fs As New IO.FileStream(dataOpen.FileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
             Dim sr As New IO.StreamReader(fs)
             dataText = sr.ReadToEnd
             sr.Close()
             m_mergeDataText = dataText
-            ' Split is given a string here, so it breaks on the carriage return only. Each later
-            ' piece starts with the line feed, which the Replace below strips.
-            Dim lines() As String = dataText.Split(vbNewLine)
+            ' Split breaks on the line feed. A carriage return left at the end of a piece is
+            ' stripped by the Replace below.
+            Dim lines() As String = dataText.Split(vbLf)
             Dim csv As ArrayList
             Dim part As String
             Dim header As String
@@ -298,6 +302,7 @@ Public Class SpinDocumentTab
 
             m_mergeData = New ArrayList
             m_mergeHeaders = New ArrayList
+            lvwData.Items.Clear()
             While lvwData.Columns.Count > 0
                 lvwData.Columns.RemoveAt(0)
             End While
