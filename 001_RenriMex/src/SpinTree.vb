@@ -37,6 +37,8 @@ Partial Public Class SpinTree
         _paragraphs = spinText.Split(Chr(10))
         For Each _paraText As String In _paragraphs
             _newNode = parentNode.Nodes.Add(_paraText)
+            _lastIndex = 0
+            _builder.Length = 0
 
             _index = _paraText.IndexOf("{")
             While _index > -1
@@ -71,11 +73,17 @@ Partial Public Class SpinTree
                     End If
                 Next
 
+                If _depth <> 0 Then
+                    _depth = 0
+                    _lastIndex = _index
+                    Exit While
+                End If
+
                 ' Resumes after the closed group so that later groups on the same line are found.
                 _index = _paraText.IndexOf("{", _lastIndex)
             End While
 
-            _builder.Append(spinText.Substring(_lastIndex))
+            _builder.Append(_paraText.Substring(_lastIndex))
             _newNode.Nodes.Add(_builder.ToString)
 
         Next
