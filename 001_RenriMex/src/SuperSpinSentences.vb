@@ -149,6 +149,9 @@ Public Class SuperSpinSentences
         Dim sen As SuperSpinnerSentence
 
         rtfSentence.Text = CStr(cboSentence.Items(cboSentence.SelectedIndex))
+        For i As Integer = flowSentences.Controls.Count - 1 To 0 Step -1
+            flowSentences.Controls(i).Dispose()
+        Next
         flowSentences.Controls.Clear()
 
         r = CType(m_rewrites(cboSentence.SelectedIndex), ArrayList)
@@ -187,6 +190,9 @@ Public Class SuperSpinSentences
             m_rewrites(cboSentence.SelectedIndex) = r
 
             flowSentences.Controls.Remove(sender)
+            RemoveHandler sender.DeleteSentence, AddressOf DeleteSentence
+            RemoveHandler sender.MarkUnsaved, AddressOf MarkUnsaved
+            sender.Dispose()
         End If
 
         lblRewrites.Text = flowSentences.Controls.Count.ToString.Trim & " Sentence Rewrites"
@@ -292,6 +298,7 @@ Public Class SuperSpinSentences
             btnModifySentences.Enabled = True
             ToolTip.SetToolTip(btnModifySentences, "Edit Sentence Breaks")
         End If
+        dlg.Dispose()
     End Sub
 
     Private Sub flowSentences_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles flowSentences.Resize
