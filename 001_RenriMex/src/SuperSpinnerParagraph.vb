@@ -51,6 +51,8 @@ Public Class SuperSpinnerParagraph
             SetAsSpun()
             RaiseEvent MarkUnsaved(Me)
         End If
+        RemoveHandler spinRewrites.RequestSave, AddressOf DoRequestSave
+        spinRewrites.Dispose()
     End Sub
 
     Private Sub DoRequestSave()
