@@ -88,7 +88,7 @@ Public Class Thesaurus
         Dim bIsFound As Boolean = False
 
         If OpenFile.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            fs = New System.IO.FileStream(OpenFile.FileName, System.IO.FileMode.Open)
+            fs = New System.IO.FileStream(OpenFile.FileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             sr = New System.IO.StreamReader(fs, System.Text.Encoding.Default)
             strAllText = sr.ReadToEnd
             fs.Close()
