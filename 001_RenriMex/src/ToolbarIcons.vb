@@ -10,9 +10,9 @@ Partial Public Class ToolbarIcons
     Public m_icons As New ArrayList
 
     Public Sub LoadIcons(ByRef icons As ArrayList)
-        ' Keeps a reference to the caller's list, so checkbox changes edit that same list even
-        ' before Save.
-        m_icons = icons
+        ' Keeps a copy of the caller's list, so checkbox changes reach the caller only
+        ' on Save.
+        m_icons = New ArrayList(icons)
     End Sub
 
     Public Sub ToolbarIconsLoad(ByVal sender As Object, ByVal e As System.EventArgs)
