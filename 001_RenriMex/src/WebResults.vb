@@ -242,9 +242,9 @@ Public Class WebResults
         ' If the phrase already has quotes, they are encoded as %22 and left where they are.
         ' Otherwise the whole phrase is wrapped in %22 for an exact-phrase search. querySuffix is
         ' appended after this, so its spaces are not turned into '+'.
-        keywords = keywords.Replace(" ", "+")
+        keywords = System.Web.HttpUtility.UrlEncode(keywords)
 
-        If keywords.IndexOf(""""c) > -1 Then
+        If keywords.IndexOf("%22") > -1 Then
             keywords = keywords.Replace("""", "%22")
             searchUrl = "http://" & google & "/search?hl=en&as_qdr=all&q=" & _
                           keywords & querySuffix & "&btnG=Search"
@@ -707,7 +707,7 @@ Public Class WebResults
         Dim timeout As Integer = 65 - m_maxThreads / 2
         ' PDF searches get a fixed 30-second limit whatever MaxThreads is.
         If m_source = "Google PDFs" Then timeout = 30
-        m_threads = New ArrayList
+        m_threads = ArrayList.Synchronized(New ArrayList)
         Dim job As ThreadJob
         If (Not m_progressBar Is Nothing) Then
             m_progressBar.Value = 0
@@ -761,7 +761,7 @@ Public Class WebResults
             ' If the URL is already known, a completed placeholder job (no thread) is added so the
             ' result still counts toward m_complete.
             If m_urls.ContainsKey(result.url) Then
-                m_complete += 1
+                Interlocked.Increment(m_complete)
                 m_threads.Add(New ThreadJob() With {.completed = True})
             ElseIf counted < m_maxThreads Then
                 ' The URL is reserved before the thread starts, so a later result with the same
@@ -771,6 +771,7 @@ Public Class WebResults
                 t.Start(r)
             Else
                 Sleep(250)
+                r -= 1
             End If
 
             If (Not m_progressBar Is Nothing) Then
@@ -787,10 +788,10 @@ Public Class WebResults
 
         If Not m_abort Then
             Dim st As Date = Date.Now
-            ' The wait ends when m_complete reaches m_results.Count - 1. It also ends once timeout
+            ' The wait ends when m_complete reaches m_results.Count. It also ends once timeout
             ' seconds have passed since the wait began, and then m_complete is forced to that
             ' value.
-            Do While m_complete < m_results.Count - 1
+            Do While m_complete < m_results.Count
                 counted = 0
                 For t As Integer = 0 To m_threads.Count - 1
 
@@ -817,7 +818,7 @@ Public Class WebResults
                 Next
 
                 If Date.Now.Subtract(st).TotalSeconds > timeout Then
-                    m_complete = m_results.Count - 1
+                    m_complete = m_results.Count
                     Exit Do
                 End If
 
@@ -885,10 +886,10 @@ Public Class WebResults
 
         Try
 
-            Dim webrequest As HttpWebRequest = CType(HttpWebRequest.Create(result.url), HttpWebRequest)
+            Dim webrequest As HttpWebRequest = CType(HttpWebRequest.Create(doc.url), HttpWebRequest)
             webrequest.UserAgent = "Googlebot/2.1 (+http://www.google.com/bot.html)"
             webrequest.Timeout = 10000
-            Dim webresponse As HttpWebResponse = CType(webrequest.GetResponse(), HttpWebResponse)
+            Using webresponse As HttpWebResponse = CType(webrequest.GetResponse(), HttpWebResponse)
             ' The body is always decoded as UTF-8, whatever charset the server declares.
             Dim respStream As New StreamReader(webresponse.GetResponseStream, Encoding.UTF8)
             ' Entities are decoded before title and paragraph extraction so the later tests see
@@ -917,15 +918,17 @@ Public Class WebResults
 
             doc.content = content
 
-            webresponse.Close()
+            End Using
         Catch ex As Exception
             doc.title = "ERROR"
             doc.content = ""
         End Try
 
-        m_documents.Add(doc)
+        SyncLock m_documents
+            m_documents.Add(doc)
+        End SyncLock
 
-        m_complete += 1
+        Interlocked.Increment(m_complete)
         job.completed = True
 
         ' FetchResults replaces m_threads with a new list on each call, so the slot may no longer
@@ -1296,6 +1299,7 @@ Public Class WebResults
                         t += 1
                         p = temp.IndexOf("<" & tag, t)
                     Else
+                        t = p
                         Exit While
                     End If
                 End While
@@ -1599,7 +1603,7 @@ Public Class WebResults
                     If m_punctuation.Contains(last) Then
                         Exit For
                     Else
-                        If word.StartsWith("""") Then word = word.Substring(1)
+                        If temp.StartsWith("""") Then temp = temp.Substring(1)
                         If s.Length > 0 Then s.Append(" ")
                         s.Append(temp)
 
@@ -1773,7 +1777,7 @@ Public Class WebResults
                 total = 0
 
                 Do
-                    rnd = rand.Next(0, refs.Count - 1)
+                    rnd = rand.Next(0, refs.Count)
 
                     If (Not sens.Contains(rnd)) Then
 
@@ -1807,7 +1811,7 @@ Public Class WebResults
                     total = 0
 
                     Do
-                        rnd = rand.Next(0, refs.Count - 1)
+                        rnd = rand.Next(0, refs.Count)
 
                         If (Not sens.Contains(rnd)) Then
 
@@ -1833,7 +1837,7 @@ Public Class WebResults
                     Loop Until found Or total >= 1000
                 End If
 
-                If contentSen.Length > 0 Then
+                If found AndAlso contentSen.Length > 0 Then
                     If sb.Length > 0 Then
                         sb.Append("  ")
                     End If
