@@ -15,6 +15,14 @@ Public Class EasySpin
     m_parent = ParentForm
   End Sub
 
+  Private Sub ReleaseTiles()
+    For Each ctl As Control In m_easySpinControls
+      ctl.Dispose()
+    Next
+    m_easySpinControls.Clear()
+    m_easySpinBlanks.Clear()
+  End Sub
+
   ''' <summary>
   ''' Level 0 parses markup, 1 splits plain text into runs, 2 builds a term or phrase tile, and 3
   ''' builds a fixed text tile. Only level 0 clears and suspends layout, so the recursive calls
@@ -26,7 +34,7 @@ Public Class EasySpin
 
     If level = 0 Then
       flowEasySpin.SuspendLayout()
-      m_easySpinControls.Clear()
+      ReleaseTiles()
       flowEasySpin.Controls.Clear()
       flowEasySpin.HorizontalScroll.Value = 0
       flowEasySpin.VerticalScroll.Value = 0
@@ -63,6 +71,7 @@ Public Class EasySpin
             ' An unmatched "{" abandons the load and leaves the panel empty. ResumeLayout pairs
             ' with the SuspendLayout above.
             If lastbrace = -1 Then
+              ReleaseTiles()
               flowEasySpin.Controls.Clear()
               flowEasySpin.ResumeLayout()
               Exit Sub
@@ -206,6 +215,8 @@ Public Class EasySpin
                 Else
                   easyspinControl.lstSyns.SelectedIndices.Add(easyspinControl.lstSyns.Items.Add(synonym))
                 End If
+              ElseIf easyspinControl.lstSyns.FindStringExact("(blank)") > -1 Then
+                easyspinControl.lstSyns.SelectedIndices.Add(easyspinControl.lstSyns.FindStringExact("(blank)"))
               End If
             Next
           End If
@@ -246,9 +257,10 @@ Public Class EasySpin
             termControl.BorderStyle = System.Windows.Forms.BorderStyle.None
             termControl.lblTerm.Text = x(index)
             termControl.Dock = DockStyle.Fill
-            ' A word with no dictionary entry keeps an unfilled list.
+            ' A word with no dictionary entry lists and selects only itself.
             If Not GlobalCode.g_synonyms.ContainsKey(x(index).ToLower) Then
               m_easySpinBlanks.Add(termControl)
+              termControl.lstSyns.SelectedIndices.Add(termControl.lstSyns.Items.Add(x(index)))
             Else
               For Each synonym As String In GlobalCode.g_synonyms.Item(x(index).ToLower).Split("|")
                 If synonym.Trim.Length > 0 Then
@@ -374,7 +386,7 @@ Public Class EasySpin
           spinString = spinString.Substring(0, spinString.Length - 1)
           spinString &= "}"
           myBuilder.Append(spinString)
-        ElseIf term.lstSyns.SelectedItems.Count > 0 Then
+        ElseIf term.lstSyns.SelectedItems.Count > 0 AndAlso CStr(term.lstSyns.SelectedItems(0)) <> "(blank)" Then
           myBuilder.Append(term.lstSyns.SelectedItems(0))
         End If
       ElseIf TypeOf ctl Is EasySpinPhrase Then
@@ -401,7 +413,7 @@ Public Class EasySpin
             spinString = spinString.Substring(0, spinString.Length - 1)
             spinString &= "} "
 
-          ElseIf term.lstSyns.SelectedItems.Count > 0 Then
+          ElseIf term.lstSyns.SelectedItems.Count > 0 AndAlso CStr(term.lstSyns.SelectedItems(0)) <> "(blank)" Then
             spinString &= term.lstSyns.SelectedItems(0) & " "
           End If
         Next term
@@ -424,7 +436,7 @@ Public Class EasySpin
           spinString &= "}"
           myBuilder.Append(spinString)
         ElseIf phrase.lstSyns.SelectedItems.Count = 1 And numTerms = 0 Then
-          myBuilder.Append(phrase.lstSyns.SelectedItems(0))
+          If CStr(phrase.lstSyns.SelectedItems(0)) <> "(blank)" Then myBuilder.Append(phrase.lstSyns.SelectedItems(0))
         Else
           myBuilder.Append(spinString)
         End If
