@@ -31,7 +31,7 @@ Partial Public Class EasySpinPhrase
 
       response = InputBox("Enter Synonym To Add For """ & theterm.Trim & """", "Add Synonym")
       ' InputBox returns an empty string on cancel, so nothing is added.
-      If response.Length > 0 Then
+      If response.Trim.Length > 0 Then
         lstSyns.Items.Add(response.Trim)
         lstSyns.SelectedIndices.Add(lstSyns.Items.Count - 1)
       End If
