@@ -30,7 +30,7 @@ Public Class EasyHttp
             Catch ex As Exception
                 Throw ex
             Finally
-                sw.Close()
+                If sw IsNot Nothing Then sw.Close()
             End Try
         End If
         
@@ -44,11 +44,12 @@ Public Class EasyHttp
         Catch ex As WebException
             Dim MyEx As WebException
             MyEx = ex
+            If MyEx.Response Is Nothing Then Throw
             r = New StreamReader(MyEx.Response.GetResponseStream())
             ResString = r.ReadToEnd()
             Throw New Exception(ResString)
         Finally
-            r.Close()
+            If r IsNot Nothing Then r.Close()
         End Try
         
         Return ResString
