@@ -14,7 +14,7 @@ Public Class MainForm
         
         Dim versionArray() As String = CStr(http.Send("http://vendor.example/", "action=app_version_new", EasyHttp.HTTPMethod.HTTP_POST)).Split("|")
         lblVersion.Text = versionArray(0)
-        If versionArray(1) = "1" Then
+        If versionArray.Length > 1 AndAlso versionArray(1) = "1" Then
             Dim result As DialogResult = MessageBox.Show("This update requires that you install the new version manually.  Click OK to download the new version now, or Cancel to quit.", "Manual Install Required", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
             If result = DialogResult.OK Then
                 Diagnostics.Process.Start("http://vendor.example/?action=getlatestversion")
@@ -36,7 +36,7 @@ Public Class MainForm
         Try
             dim MyFile as FileStream
             dim MyWriter as BinaryWriter
-            MyFile = System.IO.File.Create("RenriMex.exe")
+            MyFile = System.IO.File.Create(Application.StartupPath & "\RenriMex.exe")
             MyWriter = new BinaryWriter(MyFile)
             MyWriter.Write(binFile)
             MyWriter.Close()
@@ -73,10 +73,10 @@ Public Class MainForm
             Catch ex As Exception
                 Throw ex
             Finally
-                writer.Close()
+                If writer IsNot Nothing Then writer.Close()
             End Try
             If Len(UserName) > 0 Then
-				req.Credentials = New NetworkCredential("YOUR_USERNAME", "YOUR_PASSWORD")
+				req.Credentials = New NetworkCredential(UserName, Password)
 			End If
 			
             resp = req.GetResponse()
