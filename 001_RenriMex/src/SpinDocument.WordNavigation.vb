@@ -105,7 +105,7 @@ Partial Public Class SpinDocument
 
                 Next
 
-                reply = EasyHttp.Send("http://favorites-api.example/", "uniq=" & g_uniq & "&action=app_favoriteseditwithcategories&favs=" & System.Net.WebUtility.UrlEncode(favs), EasyHttp.HTTPMethod.HTTP_POST, "")
+                reply = EasyHttp.Send("http://favorites-api.example/", "uniq=" & g_uniq & "&action=app_favoriteseditwithcategories&favs=" & System.Web.HttpUtility.UrlEncode(favs), EasyHttp.HTTPMethod.HTTP_POST, "")
 
                 MainForm.status.Text = "Selection saved as favorite."
 
