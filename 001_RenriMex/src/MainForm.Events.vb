@@ -416,7 +416,7 @@ Partial Public Class MainForm
                         tmpOSD.blank = False
                     End If
                 End If
-                If result Then SaveArticleToFile(tmpOSD)
+                If tmpOSD.fileName <> "" Then SaveArticleToFile(tmpOSD)
             Else
                 If Not SaveAllDocuments(node.Nodes) Then result = False
             End If

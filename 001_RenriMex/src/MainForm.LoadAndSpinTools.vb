@@ -229,9 +229,9 @@ Partial Public Class MainForm
         Dim doc As OpenSpinDocument = CurrentOpenSpinDocument()
         info = GetThesaurusInfo(g_currentThesaurus)
 
-        If Not doc.isNull Then
-            ' Item 1 of the list is used as the thesaurus key, so the list must already hold
-            ' at least two entries or this line throws.
+        ' Item 1 of the list is used as the thesaurus key, so with fewer than two entries (no
+        ' term selected) nothing is added.
+        If Not doc.isNull AndAlso lstSyns.Items.Count > 1 Then
             Dim key As String = lstSyns.Items(1).ToString.ToLower
             ' The duplicate check ignores case. A match is selected rather than added again,
             ' and in multi-select mode it joins the current selection.

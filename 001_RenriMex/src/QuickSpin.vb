@@ -63,11 +63,4 @@ Public Class QuickSpin
             End If
         Loop
     End Sub
-
-    ''' <summary>
-    ''' End stops the whole application when this form closes.
-    ''' </summary>
-    Private Sub QuickSpin_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        End
-    End Sub
 End Class

@@ -143,9 +143,9 @@ Partial Public Class SpinDocument
         End If
 
         Dim bracMatch As Integer = BracketsMatch(txt)
-        ' A positive result is the index of an unmatched brace. The plain text is then shown with
+        ' A result of 0 or more is the index of an unmatched brace. The plain text is then shown with
         ' that brace marked and nothing is coded.
-        If bracMatch > 0 Then
+        If bracMatch > -1 Then
             IdentifyMismatch(txt, bracMatch)
             Exit Sub
         Else
@@ -413,8 +413,9 @@ Partial Public Class SpinDocument
     End Function
 
     ''' <summary>
-    ''' Returns 0 when balanced, else the index of the first unmatched brace. An extra "}" stops at
-    ''' once: "{a}}" gives 3. An unclosed group reports its outermost open brace: "a{b{c}" gives 1.
+    ''' Returns -1 when balanced, else the index of the first unmatched brace. An extra "}" stops at
+    ''' once: "{a}}" gives 3. An unclosed group reports its outermost open brace: "a{b{c}" gives 1,
+    ''' and "{a" gives 0.
     ''' </summary>
     Friend Function BracketsMatch(ByVal txt As String) As Integer
         Dim x As Integer
@@ -442,7 +443,7 @@ Partial Public Class SpinDocument
             End If
         Next
         If bracmatch = 0 Then
-            i = 0
+            i = -1
         Else
             i = firstmismatchIdx
         End If
@@ -536,7 +537,7 @@ Partial Public Class SpinDocument
                     ' A span that is only a line break is not recoded.
                     If spinTxt <> vbCr AndAlso spinTxt <> vbLf Then
                         Dim spinMismatchIdx As Integer = BracketsMatch(spinTxt)
-                        If spinMismatchIdx = 0 Then
+                        If spinMismatchIdx = -1 Then
                             Me.artf.Select(startidx, spinTxt.Length)
                             AddCodedTextFast(spinTxt, True, False, False)
                             If bracket = "}" Then

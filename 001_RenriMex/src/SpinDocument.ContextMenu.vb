@@ -145,9 +145,9 @@ Partial Public Class SpinDocument
 
     Private Sub MnuRTFClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripDropDownClosingEventArgs) Handles mnuRTF.Closing
         ' Keeps the menu open after a synonym click so several options can be added in a row.
-        ' Handlers that must close the menu clear this flag before calling Close, or the close is
-        ' cancelled.
-        If m_currentDoNotClose Then e.Cancel = True
+        ' Handlers that must close the menu on a click clear this flag before calling Close, or the
+        ' close is cancelled. Escape and a click outside the menu close it.
+        If m_currentDoNotClose AndAlso e.CloseReason = ToolStripDropDownCloseReason.ItemClicked Then e.Cancel = True
     End Sub
 
     Private Sub MenuSynonymClick(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -428,8 +428,10 @@ Partial Public Class SpinDocument
                     Dim previousFind As Integer = -1
                     Do While lngStart > -1
                         Dim skipLength As Integer = l_link.keywords.Length
-                        ' Matches inside a spin are left as they are.
-                        If Not InSpin(rtfClean) Then
+                        Dim before As String = rtfClean.Text.Substring(0, lngStart)
+                        ' Matches inside a spin, or inside a link made for a longer keyword, are
+                        ' left as they are.
+                        If Not InSpin(rtfClean) AndAlso before.LastIndexOf("<a ") <= before.LastIndexOf("</a>") Then
                             rtfClean.SelectedText = replaceHyperlink
                             skipLength = replaceHyperlink.Length
                             lngCount += 1

@@ -229,7 +229,7 @@ Partial Public Class SpinDocument
             ' While braces are mismatched, a full recolour runs only once they balance again. The
             ' caret position is saved before that call and restored after it.
             If m_mismatched Then
-                If BracketsMatch(artf.Text) = 0 Then
+                If BracketsMatch(artf.Text) = -1 Then
                     Dim start As Integer = artf.SelectionStart
                     AddCodedTextFast(artf.Text, False, False, True)
                     artf.Select(start, 0)
@@ -240,7 +240,7 @@ Partial Public Class SpinDocument
             End If
         ElseIf e.KeyCode = Keys.OemOpenBrackets Then
             If m_mismatched Then
-                If BracketsMatch(artf.Text) = 0 Then
+                If BracketsMatch(artf.Text) = -1 Then
 
                     Dim start As Integer = artf.SelectionStart
                     AddCodedTextFast(artf.Text, False, False, True)

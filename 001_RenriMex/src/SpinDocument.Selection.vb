@@ -345,7 +345,7 @@ Partial Public Class SpinDocument
                 ElseIf txt.Length > i AndAlso txt.Substring(i, 1) = g_lvlChars(2) Then
                     currLevel -= 1
                     strSpin.Append(g_lvlChars(2))
-                ElseIf txt.Length > i AndAlso txt.Substring(i, 1) = "<" Then
+                ElseIf txt.Length > i AndAlso txt.Substring(i, 1) = "<" AndAlso txt.IndexOf(">", i) > -1 Then
                     i += 1
                     endAt = txt.IndexOf(">", i)
                     strSpin.Append("<" & txt.Substring(i, endAt - i) & ">")
@@ -365,9 +365,9 @@ Partial Public Class SpinDocument
                 ElseIf Not insideSpin Then
                     Dim matchStr As Boolean = False
                     For Each fav In sortedKeys
-                        If fav.Trim.Length > 0 AndAlso txt.Length > i + fav.Length AndAlso txt.Substring(i, fav.Length).ToLower = fav.ToLower Then
+                        If fav.Trim.Length > 0 AndAlso txt.Length >= i + fav.Length AndAlso txt.Substring(i, fav.Length).ToLower = fav.ToLower Then
 
-                            If txt.Length > i + fav.Length AndAlso chars.Contains(txt.Substring(i + fav.Length, 1)) OrElse txt.Length = i + fav.Length + 1 Then
+                            If txt.Length > i + fav.Length AndAlso chars.Contains(txt.Substring(i + fav.Length, 1)) OrElse txt.Length = i + fav.Length Then
                                 matchStr = True
                                 Exit For
                             End If
@@ -473,7 +473,7 @@ Partial Public Class SpinDocument
         Dim InQuote As Boolean
         Dim spinAfter As Boolean
         Dim Txt As String = rtf.Text
-        For i As Integer = curr To 0 Step -1
+        For i As Integer = Math.Min(curr, Txt.Length - 1) To 0 Step -1
             If Txt.Substring(i, 1) = "|" Or Txt.Substring(i, 1) = "{" Then
                 InQuote = True
                 Exit For
@@ -521,7 +521,7 @@ Partial Public Class SpinDocument
 
         ' Walking back, each "}" must be cancelled by a "{" before an unmatched "{" is taken as
         ' the start.
-        For i As Integer = curr To 0 Step -1
+        For i As Integer = Math.Min(curr, txt.Length - 1) To 0 Step -1
 
             word = txt.Substring(i, 1)
             If word = "{" AndAlso depth = 0 Then
@@ -598,7 +598,7 @@ Partial Public Class SpinDocument
             curr = artf.GetCharIndexFromPosition(artf.PointToClient(Cursor.Position))
         End If
 
-        For i As Integer = curr To 0 Step -1
+        For i As Integer = Math.Min(curr, txt.Length - 1) To 0 Step -1
             word = txt.Substring(i, 1)
             If chars.Contains(word) Then
                 wordStart = i
@@ -650,7 +650,7 @@ Partial Public Class SpinDocument
 
         artf.SelectionStart = curr
         If (artf.SelectionFont.Style And System.Drawing.FontStyle.Underline) = 0 Then
-            Return CurrentWord()
+            Return CurrentWord(selectText, useSelectionStart)
         End If
         For i As Integer = curr To 0 Step -1
             artf.SelectionStart = i

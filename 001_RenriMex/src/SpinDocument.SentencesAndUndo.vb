@@ -270,7 +270,7 @@ Partial Public Class SpinDocument
         selStart = artf.SelectionStart
         ' When the caret sits at the very end after a delimiter, that delimiter becomes the end
         ' point. Searching from it again would otherwise stop on the same delimiter.
-        If selStart = mText.Length AndAlso delimeters.Contains(mText.Substring(selStart - 1, 1)) Then
+        If selStart > 0 AndAlso selStart = mText.Length AndAlso delimeters.Contains(mText.Substring(selStart - 1, 1)) Then
             '-1 to avoid over-writing multiple delimeters next time
             nextStartSentence = selStart - 1
             nextChar = mText.Substring(selStart - 1, 1)
@@ -278,7 +278,7 @@ Partial Public Class SpinDocument
             'if we are at the end of our selection, move the cursor back so that we can make sure we go backwards from where we originally plan to go
             If selStart = mText.Length Then selStart = selStart - 1
 
-            If selStart = 0 Then
+            If selStart <= 0 Then
                 If blnIgnoreChanges = False Then m_ignoreChanges = False
                 Exit Sub
             End If
@@ -797,7 +797,7 @@ Partial Public Class SpinDocument
         selEnd = -1
 
         'first find the end of the previous block
-        For i As Integer = selLast To 0 Step -1
+        For i As Integer = Math.Min(selLast, bText.Length - 1) To 0 Step -1
 
             curChar = bText.Substring(i, 1)
 

@@ -45,9 +45,9 @@ Partial Public Class SpinDocument
 
         If txtNeedle.Length = 0 Then Exit Sub
 
-        ' A result above zero is treated as mismatched braces. The check runs before parsing, so
-        ' ParseSpins and ParseSpin only ever get text whose braces pair up.
-        If BracketsMatch(txtNeedle) > 0 Then
+        ' A result of zero or above is treated as mismatched braces. The check runs before parsing,
+        ' so ParseSpins and ParseSpin only ever get text whose braces pair up.
+        If BracketsMatch(txtNeedle) > -1 Then
             MessageBox.Show("In order to save all spins in an article or the selected text as favorites, " + _
                 "the brackets have to be properly matched in the article or the selected text.", _
                 "Mismatched Brackets", MessageBoxButtons.OK, MessageBoxIcon.Error)

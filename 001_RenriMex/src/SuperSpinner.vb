@@ -261,6 +261,7 @@ Public Class SuperSpinner
     Private Sub mnuFileOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileOpen.Click
 
         Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+        bf.Binder = New DocumentBinder()
         If Me.m_saved = False Then
             Dim r As DialogResult = MessageBox.Show("You have unsaved changes. Would you like to save first?", "Unsaved Changes", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation)
             If r = Windows.Forms.DialogResult.Cancel Then
@@ -304,6 +305,19 @@ Public Class SuperSpinner
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' A saved document holds only lists and text, so a file naming any other type is refused
+    ''' before that type is made.
+    ''' </summary>
+    Private Class DocumentBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            If typeName = GetType(ArrayList).FullName OrElse typeName = GetType(String).FullName Then Return Type.GetType(typeName)
+            Throw New System.Runtime.Serialization.SerializationException("A Super Spinner document cannot hold " & typeName & ".")
+        End Function
+    End Class
 
     Private Sub cboParagraph_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cboParagraph.MouseDown
         ' KLUDGE to make sure the datachanges are saved, even when clicking straight into a rewrite and then clicking the drop-down menu for the next/prev paragraph without clicking anything in between.

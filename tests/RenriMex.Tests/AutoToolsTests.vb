@@ -341,6 +341,11 @@ Public Class AutoToolsTests
                  RenriMex.GlobalCode.DoReplaceFavorites(osd, New RenriMex.FavoritesCategory.FavoritesOptions With {.Category = "Cars"}, True)
                  Assert.Equal("The {car park|parking lot}, {car|auto}, {car|van}, [car], my car and {car|auto}.", TextOf(osd))
                  CloseArticle(osd)
+                 ' A key that ends the text is replaced, and a "<" with no ">" after it is plain text.
+                 osd = OpenArticle("A car < 3 car")
+                 RenriMex.GlobalCode.DoReplaceFavorites(osd, New RenriMex.FavoritesCategory.FavoritesOptions With {.Category = "Cars"}, True)
+                 Assert.Equal("A {car|auto} < 3 {car|auto}", TextOf(osd))
+                 CloseArticle(osd)
                  protectedTerms.Remove("my car")
                  RenriMex.GlobalCode.g_favorites.Remove("Cars")
              End Sub)

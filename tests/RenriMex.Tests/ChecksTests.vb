@@ -405,6 +405,18 @@ Public Class ChecksTests
                  Assert.Equal("Birds chirp.", Paragraph(spinner, 1).spinDoc.artf.Text)
              End Sub)
 
+        ' A file that holds any type but the document's lists and text is refused before it is read.
+        Dim foreign As String = Path.Combine(ServerData, "checks-" & Guid.NewGuid.ToString & ".ssd")
+        m_files.Add(foreign)
+        Using stream As New FileStream(foreign, FileMode.Create)
+            Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(stream, New ArrayList From {"Birds fly.", New Hashtable})
+        End Using
+        Expect(Function(f) f.Text = "Open Super Spun Document..", chooseFile(foreign))
+        OnUI(Sub()
+                 Assert.Throws(Of Runtime.Serialization.SerializationException)(Sub() spinner.mnuFileOpen.PerformClick())
+                 Assert.Equal("Birds sing." & vbLf & "Fish swim.", spinner.rtfOriginal.Text)
+             End Sub)
+
         ' A text file becomes the original text of a new document.
         Expect(Function(f) f.Text = "Open Super Spun Document..", chooseFile(txt))
         OnUI(Sub()

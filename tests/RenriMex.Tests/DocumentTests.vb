@@ -355,6 +355,15 @@ Public Class DocumentTests
                  artf.Select(0, 0)
                  Press(MainWindow.btnRight)
                  Assert.Equal("dogs", artf.SelectedText)
+                 ' Alt+Left from the end of the text selects the last spin; an empty article has no sentence before the caret.
+                 Current.spinTab.spinDoc.AddCodedTextFast("{a|b} c", False, False, True)
+                 artf.Select(artf.TextLength, 0)
+                 RunPrivate(artf, GetType(Control), "OnKeyDown", New KeyEventArgs(Keys.Left Or Keys.Alt))
+                 Assert.Equal("{a|b}", artf.SelectedText)
+                 artf.Text = ""
+                 MainWindow.tabSpinTools.SelectedTab = MainWindow.tabSpinToolsSentence
+                 Press(MainWindow.btnLeft)
+                 Assert.Equal(0, artf.SelectionStart)
              End Sub)
     End Sub
 

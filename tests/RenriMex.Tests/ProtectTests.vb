@@ -257,7 +257,7 @@ Public Class ProtectTests
                  Dim saved As ArrayList = RenriMex.GlobalCode.g_links
                  RenriMex.GlobalCode.g_links = New ArrayList From {
                      New RenriMex.Hyperlink With {.category = "Cars", .keywords = "car", .replaceKeywords = "new car", .replaceHyperlinks = "http://cars.example/"},
-                     New RenriMex.Hyperlink With {.category = "Cars", .keywords = "car insurance", .replaceKeywords = "cover", .replaceHyperlinks = "http://cover.example/"},
+                     New RenriMex.Hyperlink With {.category = "Cars", .keywords = "car insurance", .replaceKeywords = "car cover", .replaceHyperlinks = "http://cover.example/"},
                      New RenriMex.Hyperlink With {.category = "Boats", .keywords = "boat", .replaceKeywords = "boat", .replaceHyperlinks = "http://boats.example/"}}
                  Doc.AddCodedTextFast("My car. {A car|An auto} or a car, cars, car insurance, boat.", False, False, True)
                  Dim categories As String() = Nothing
@@ -272,7 +272,7 @@ Public Class ProtectTests
                  RenriMex.GlobalCode.g_links = saved
                  Assert.True(AllAnswered())
                  Assert.Equal({"Boats", "Cars"}, categories)
-                 Assert.Equal("My <a href=""http://cars.example/"">new car</a>. {A car|An auto} or a <a href=""http://cars.example/"">new car</a>, cars, <a href=""http://cover.example/"">cover</a>, boat.", Doc.artf.Text)
+                 Assert.Equal("My <a href=""http://cars.example/"">new car</a>. {A car|An auto} or a <a href=""http://cars.example/"">new car</a>, cars, <a href=""http://cover.example/"">car cover</a>, boat.", Doc.artf.Text)
              End Sub)
     End Sub
 

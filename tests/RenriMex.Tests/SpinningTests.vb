@@ -212,6 +212,9 @@ Public Class SpinningTests
                      Dim syn As String = first.Text
                      first.PerformClick()
                      Assert.Equal("The quick {dog|" & syn & "}", doc.artf.Text)
+                     ' The menu stays open after a synonym click, but Escape or a click outside closes it.
+                     menu.Close(ToolStripDropDownCloseReason.Keyboard)
+                     Assert.False(menu.Visible)
                  Finally
                      Raise(doc.artf, "OnKeyDown", New KeyEventArgs(Keys.Escape))
                      CloseArticle(doc)

@@ -132,6 +132,13 @@ Public Class StartTests
                      Assert.Equal(0, MainWindow.lstSyns.Items.Count)
                      MainWindow.tabArticles.SelectedTab = doc.OpenSpinDocument.tabPage
                      Assert.Equal("was", MainWindow.lstSyns.Items(1))
+
+                     ' A brace left open, even as the first character, is marked and nothing is coded.
+                     Answer("Mismatched Brackets", "OK")
+                     doc.AddCodedTextFast("{quick dog", False, False, True)
+                     Assert.True(AllAnswered())
+                     doc.artf.Select(0, 1)
+                     Assert.Equal(CType(RenriMex.GlobalCode.g_settings("mismatch_color"), Color).ToArgb, doc.artf.SelectionBackColor.ToArgb)
                  Finally
                      doc.HasChanges = False
                      doc.OpenSpinDocument.tabPage.Close()

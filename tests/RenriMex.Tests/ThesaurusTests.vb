@@ -266,6 +266,11 @@ Public Class ThesaurusTests
                  Dim doc As RenriMex.SpinDocument = RenriMex.GlobalCode.CurrentOpenSpinDocument().spinTab.spinDoc
                  doc.artf.Text = "quick"
                  doc.artf.Select(0, 5)
+                 ' With no term selected the list is empty, and Add adds nothing.
+                 MainWindow.lstSyns.Items.Clear()
+                 MainWindow.txtAddSyn.Text = "Speedy"
+                 MainWindow.btnAddSyn.PerformClick()
+                 Assert.Equal(0, MainWindow.lstSyns.Items.Count)
                  ' ShowSynonyms fills this list for the selected word; here the test fills it.
                  MainWindow.lstSyns.Items.Clear()
                  MainWindow.lstSyns.Items.AddRange({"(blank)", "quick", "fast"})
